@@ -1,0 +1,3 @@
+Friend NotInheritable Class Settings
+
+End Class

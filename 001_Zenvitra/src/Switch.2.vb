@@ -1,0 +1,485 @@
+Imports System.Text.RegularExpressions
+Imports Zenvitra.Terminal
+
+Partial Public Class Switch
+
+    'Switch members
+
+    'Reload (really reboot...) members
+
+    ''' <summary>
+    ''' Every entry of _stps must be non-Nothing, because vlanID is read on all 64 slots. A VLAN
+    ''' that already has an instance is reused. Otherwise the first slot with vlanID -1 is taken.
+    ''' When all 64 slots belong to other VLANs, nothing is started and no error is raised.
+    ''' </summary>
+    Public Sub StartSTPInstance(ByVal vlan As Integer)
+        Dim vlanactive As Boolean = False
+        For i = 0 To 63
+            If _stps(i).vlanID = vlan Then
+                ' Bridge and root are both set to this switch's base MAC, so a restarted instance
+                ' again claims to be root.
+                _stps(i).bridgeAddress = basemac
+                _stps(i).rootAddress = basemac
+                _stps(i).Running = True
+                vlanactive = True
+                Exit For
+            End If
+        Next
+
+        If Not vlanactive Then
+            For i = 0 To 63
+                If _stps(i).vlanID = -1 Then
+                    _stps(i) = New STP(ID, vlan)
+                    _stps(i).bridgeAddress = basemac
+                    _stps(i).rootAddress = basemac
+                    _stps(i).Running = True
+
+                    vlanactive = True
+                    Exit For
+                End If
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' This only queues the boot text and returns at once. ReloadTimer_Tick writes it step by step
+    ''' to the terminal saved in ReloadTermID.
+    ''' </summary>
+    Public Sub reload2(ByVal PSign As String, ByVal termID As Integer) 'Sub used to simulate a 'reload' of the switch. In reality the switch is not rebooted
+        ReloadTermID = termID
+        ReloadPSign = PSign
+        Form1.terminal(PingingTermID).busy = True
+        TermOutput(vbCrLf & vbCrLf, termID)
+        ' The first tick fires after whatever Interval the timer holds now, which is 500 ms after
+        ' a completed reload.
+        ReloadTimer.Enabled = True
+    End Sub
+
+    Private Sub ReloadTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReloadTimer.Tick
+        Dim reloadstring, copyrightstr, reloadstring2, reloadstring3 As String
+
+        ' Tag holds the boot step counter across ticks. It is reset to 0 in the last step, so the
+        ' next reload starts again at step 1.
+        ReloadTimer.Tag += 1
+        ' Every tick first falls back to 500 ms. An Interval set inside a case is only the pause
+        ' before the next step, so step 2's 2500 ms is undone when step 3 runs.
+        ReloadTimer.Interval = 500
+
+        Select Case ReloadTimer.Tag
+            Case 1
+                TermOutput("TEC2950 Boot Loader simulating (C2950-HBOOT-M) Version 12.1(11r)EA1" & vbCrLf & vbCrLf, ReloadTermID)
+            Case 2
+                TermOutput("Compiled Wed 27-Jul-06 06:51 by daltetia" & vbCrLf & vbCrLf & platform & " starting..." & vbCrLf & vbCrLf, ReloadTermID)
+                ReloadTimer.Interval = 2500
+            Case 3
+                TermOutput("Base ethernet MAC Address: " & basemac & vbCrLf, ReloadTermID)
+                TermOutput("Xmodem file system is available." & vbCrLf, ReloadTermID)
+                TermOutput("Initializing Flash..." & vbCrLf, ReloadTermID)
+                TermOutput("flashfs[0]: 15 files, 2 directories" & vbCrLf & "flashfs[0]: 0 orphaned files, 0 orphaned directories" & vbCrLf & "flashfs[0]: Total bytes: 7741440" & vbCrLf & "flashfs[0]: Bytes used: 4164608" & vbCrLf & "flashfs[0]: Bytes available: 3576832" & vbCrLf, ReloadTermID)
+                TermOutput("flashfs[0]: flashfs fsck took 2 seconds." & vbCrLf, ReloadTermID)
+                TermOutput("...done initializing flash." & vbCrLf & vbCrLf, ReloadTermID)
+                TermOutput("File ""flash:/c2950-i6q4l2-mz.121-9.EA1.bin"" uncompressed and installed, entry point: 0x80010000." & vbCrLf & vbCrLf, ReloadTermID)
+                TermOutput("executing..." & vbCrLf & vbCrLf, ReloadTermID)
+                ReloadTimer.Interval = 1000
+            Case 4
+                TermOutput("Boot Sector Filesystem (bs:) installed, fsid: 3" & vbCrLf, ReloadTermID)
+                TermOutput("Parameter Block Filesystem (pb:) installed, fsid: 4" & vbCrLf & vbCrLf, ReloadTermID)
+                TermOutput("Loading ""flash:/c2950-i6q4l2-mz.121-9.EA1.bin""...#", ReloadTermID)
+                Dim j As Integer 'loop for the ####
+                ' These sleeps run inside the Tick handler on the UI thread. The loops take about
+                ' 53 x 30 ms + 100 x 25 ms, roughly 4.1 s, and no other timer tick or input is
+                ' handled meanwhile.
+                For j = 1 To 53
+                    TermOutput("#", ReloadTermID)
+                    Threading.Thread.Sleep(30)
+                Next
+                TermOutput(vbCrLf, ReloadTermID)
+                For j = 1 To 100
+                    TermOutput("#", ReloadTermID)
+                    Threading.Thread.Sleep(25)
+                Next
+                ' The last row of 100 marks has no delay.
+                For j = 1 To 100
+                    TermOutput("#", ReloadTermID)
+                Next
+                TermOutput(vbCrLf & vbCrLf, ReloadTermID)
+                ReloadTimer.Interval = 500
+
+            Case 5
+                TermOutput("00:00:13: %SPANTREE-5-EXTENDED_SYSID: Extended SysId enabled for type vlan" & vbCrLf, ReloadTermID)
+            Case 6
+                TermOutput("00:00:16: %SYS-5-CONFIG_I: Configured from memory by console" & vbCrLf, ReloadTermID)
+            Case 7
+                TermOutput("00:00:16: %SYS-5-RESTART: System restarted --" & vbCrLf, ReloadTermID)
+            Case 8
+                copyrightstr = "ZalbeRex.net Virtual Network Trainer (VNT)" & vbCrLf & _
+                "Simulating Cisco IOS (tm) C2950 Software Version 12.1(9)EA1" & vbCrLf & _
+                "Copyright (c) 2006 ZalbeRex.net" & vbCrLf & _
+                "Compiled Wed 27-Jul-06 06:51 by daltetia" & vbCrLf
+                TermOutput(copyrightstr & vbCrLf, ReloadTermID)
+                ReloadTimer.Interval = 1000
+            Case 9
+                TermOutput("Initializing flashfs..." & vbCrLf, ReloadTermID)
+            Case 10
+                TermOutput("flashfs[1]: 15 files, 2 directories" & vbCrLf & "flashfs[1]: 0 orphaned files, 0 orphaned directories" & vbCrLf & "flashfs[1]: Total bytes: 7741440" & vbCrLf & "flashfs[1]: Bytes used: 4164608" & vbCrLf & "flashfs[1]: Bytes available: 3576832" & vbCrLf, ReloadTermID)
+                ReloadTimer.Interval = 2000
+            Case 11
+                TermOutput("flashfs[1]: flashfs fsck took 2 seconds." & vbCrLf, ReloadTermID)
+                ReloadTimer.Interval = 300
+            Case 12
+                TermOutput("flashfs[1]: Initialization complete." & vbCrLf, ReloadTermID)
+                TermOutput("Done initializing flashfs." & vbCrLf, ReloadTermID)
+            Case 13
+                TermOutput("POST: System Board Test : ", ReloadTermID)
+                ReloadTimer.Interval = 1500
+            Case 14
+                TermOutput("Passed" & vbCrLf, ReloadTermID)
+                TermOutput("POST: Ethernet Controller Test : ", ReloadTermID)
+                ReloadTimer.Interval = 500
+            Case 15
+                TermOutput("Passed" & vbCrLf, ReloadTermID)
+            Case 16
+                TermOutput("ASIC Initialization Passed" & vbCrLf & vbCrLf, ReloadTermID)
+            Case 17
+                TermOutput("POST: FRONT-END LOOPBACK TEST : ", ReloadTermID)
+            Case 18
+                TermOutput("Passed" & vbCrLf, ReloadTermID)
+                ReloadTimer.Interval = 1000
+            Case 19
+                reloadstring = "cisco " & platform & " (RC32300) processor with 20710K bytes of memory." & vbCrLf
+                reloadstring += "Processor board ID FOC0B27ZE2E" & vbCrLf & "Last reset from system-reset" & vbCrLf
+                reloadstring += "Running Standard Image" & vbCrLf & "12 FastEthernet/IEEE 802.3 interface(s)" & vbCrLf
+                reloadstring += "32K bytes of flash-simulated non-volatile configuration memory." & vbCrLf
+                reloadstring += "Base ethernet MAC Address: " & basemac & vbCrLf
+                reloadstring += "Motherboard assembly number: 73-5782-11" & vbCrLf
+                reloadstring += "Power supply part number: 34-0965-01" & vbCrLf
+                reloadstring += "Motherboard serial number: FOC0B27TEXP" & vbCrLf
+                reloadstring += "Power supply serial number: TEI0B200F6P" & vbCrLf
+                reloadstring += "Model revision number: J0" & vbCrLf
+                reloadstring += "Motherboard revision number: A0" & vbCrLf
+                reloadstring += "Model(number) : WS(-C2950 - 12)" & vbCrLf
+                reloadstring += "System serial number: FOC0B27ZE2E" & vbCrLf
+
+                TermOutput(reloadstring & vbCrLf, ReloadTermID)
+            Case 20
+                reloadstring2 = "ZalbeRex.Net is not sponsored by, endorsed by or affiliated with Cisco Systems, Inc. Cisco(c), " & _
+                                "Cisco Systems(c), Catalyst(tm), CCDA(tm), CCNA(tm), CCDP(tm), CCNP(tm), CCIE(tm), CCSI(tm); the Cisco " & _
+                                "Systems logo and the CCIE logo are trademarks or registered trademarks of Cisco Systems, Inc. in the United States and other countries." & vbCrLf
+                TermOutput(reloadstring2 & vbCrLf, ReloadTermID)
+                ReloadTimer.Interval = 1500
+            Case 21
+                reloadstring3 = vbCrLf & "% Please answer 'yes' or 'no'. Would you like to enter the initial configuration dialog? [yes/no]no" & vbCrLf
+                TermOutput(reloadstring3 & vbCrLf, ReloadTermID)
+            Case 22
+                reloadstring3 = vbCrLf & "00:00:20: %LINEPROTO-5-UPDOWN: Line protocol on Interface Vlan1, changed state to state down" & vbCrLf
+                reloadstring3 += vbCrLf & "Switch con0 is now available" & vbCrLf & vbCrLf & vbCrLf & vbCrLf
+                reloadstring3 += vbCrLf & "Press RETURN to get started." & vbCrLf
+
+                TermOutput(reloadstring3, ReloadTermID)
+
+                ' This is the final step. It stops the timer and restores the 500 ms interval and
+                ' step 0 before the terminal is released, so a later reload2 replays the whole
+                ' sequence.
+                ReloadTimer.Enabled = False
+                ReloadTimer.Interval = 500
+                ReloadTimer.Tag = 0
+                Form1.terminal(PingingTermID).busy = False
+                Form1.terminal(ReloadTermID).SessionStart = True
+                ReloadPSign = ""
+                ' -1 marks that no reload is in progress.
+                ReloadTermID = -1
+        End Select
+
+
+    End Sub
+
+    Public Sub TermOutput(ByVal output As String, ByVal termID As Integer, Optional ByVal useMore As Boolean = False) 'Main output procedure for the switch
+        ' Any exception, such as a termID outside Form1.terminal, is swallowed. The text is then
+        ' silently not shown.
+        Try
+            If useMore = False Then
+                Form1.terminal(termID).TextBoxConsole.AppendText(output)
+            Else
+                Dim splitarray
+                Dim loopvariable As Integer
+                ' Splitting on vbCrLf yields one more element than there are line breaks. For
+                ' example "a" & vbCrLf & "b" & vbCrLf gives 3 elements, so UBound is 2.
+                splitarray = Split(output, vbCrLf)
+                loopvariable = UBound(splitarray)
+                ' Output that fits in the terminal's termsize is appended directly. Longer output
+                ' is handed to the terminal's own TermOutput with a leading line break.
+                If loopvariable <= Form1.terminal(termID).termsize Then
+                    Form1.terminal(termID).TextBoxConsole.AppendText(output)
+                Else
+                    Form1.terminal(termID).TermOutput(vbCrLf & output)
+                End If
+            End If
+
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' type 0 is a console connection and type 1 is Telnet. Any other type prints nothing, but
+    ''' SessionStart is still set.
+    ''' </summary>
+    Public Sub NewTermSession(ByVal termID As Integer, ByVal type As Integer) 'If the same terminal is used to connect to different parts of the network, this Sub is used to initialize a new terminal session
+        Dim connectionstr As String = ""
+        If type = 0 Then
+            connectionstr = vbCrLf & "Switch con0 is now available" & vbCrLf & vbCrLf & vbCrLf & vbCrLf & _
+            vbCrLf & "Press RETURN to get started." & vbCrLf
+        ElseIf type = 1 Then
+            connectionstr = vbCrLf & "Telnet connection established, Press RETURN to get started." & vbCrLf & vbCrLf & vbCrLf & vbCrLf
+        End If
+
+        Form1.terminal(termID).SessionStart = True
+        TermOutput(connectionstr, termID)
+    End Sub
+
+    Public Sub NotifyTerms(ByVal output As String) 'Used to notify all logged-in terminals on this switch of network events
+        Dim i As Integer
+        For i = 0 To Form1.terminal.Length - 1
+            If Not Form1.terminal(i) Is Nothing Then
+                ' Only terminals attached to this switch get the message. Empty slots in
+                ' Form1.terminal are skipped above.
+                If Form1.terminal(i).deviceID = ID And Form1.terminal(i).devicetype = DevType_enum.Switch Then
+                    ' The prefix is the uptime as hh:mm:ss. For example 1 h 5 min 9 s gives
+                    ' "01:05:09: ". PadLeft only pads, so 100 hours or more prints three hour
+                    ' digits.
+                    Form1.terminal(i).Notify(_upHours.ToString.PadLeft(2, "0") & ":" & _upMins.ToString.PadLeft(2, "0") & ":" & upsecs.ToString.PadLeft(2, "0") & ": " & output & vbCrLf)
+                End If
+            End If
+        Next
+    End Sub
+
+    Public Sub ExitConfigMode(ByVal termID As Integer, ByVal prompt As String) 'Return from configuration mode to normal enabled mode
+        ' The prompt must match exactly, including the current hostname. Only VLAN config mode
+        ' applies pending VLAN changes, and VLAN database mode discards them. The other modes and
+        ' unknown prompts need no action.
+        Select Case prompt
+            Case hostname & "(config)#" 'Global configuration mode
+            Case hostname & "(config-if)#" 'Interface configuration mode
+            Case hostname & "(config-subif)#" 'Sub interface configuration mode
+            Case hostname & "(config-router)#" 'Router configuration mode
+            Case hostname & "(config-line)#" 'Line configuration mode
+            Case hostname & "(config-vlan)#" 'VLAN configuration mode
+                VLAN_apply(termID, "vlanconfigmode")
+            Case hostname & "(vlan)#" 'VLAN database mode
+                VLAN_abort()
+        End Select
+    End Sub
+
+    Public Function ChangeCLIMode(ByVal mode As CLImodeEnum, Optional ByVal ID As Integer = -1) As Boolean
+        Select Case mode
+            Case CLImodeEnum.user
+            Case CLImodeEnum.privileged
+            Case CLImodeEnum.globalconfig
+            Case CLImodeEnum.interfaceconfig
+            Case CLImodeEnum.subinterfaceconfig
+            Case CLImodeEnum.lineconfig
+            Case CLImodeEnum.vlanconfig
+            Case CLImodeEnum.vlandatabase
+        End Select
+        Return False
+    End Function
+
+    Public Sub Delete()
+        Finalize()
+    End Sub
+
+    Public Sub CompleteCommand(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+    End Sub
+
+    Public Function FinalCommand(ByVal command As String) As String
+    End Function
+
+    Public Sub ParseCommand(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+    End Sub
+
+    Public Sub HelpQ(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+    End Sub
+
+    Public Sub showHelp(ByVal termID As String)
+        Dim helpstr As String = vbCrLf & "Help may be requested at any point in a command by entering" & vbCrLf & _
+            "a question mark '?'.  If nothing matches, the help list will" & vbCrLf & _
+            "be empty and you must backup until entering a '?' shows the" & vbCrLf & _
+            "available options." & vbCrLf & _
+            "Two styles of help are provided:" & vbCrLf & _
+            "1. Full help is available when you are ready to enter a" & vbCrLf & _
+            "   command argument (e.g. 'show ?') and describes each possible" & vbCrLf & _
+            "   argument." & vbCrLf & _
+            "2. Partial help is provided when an abbreviated argument is entered" & vbCrLf & _
+            "   and you want to know what arguments match the input" & vbCrLf & _
+            "   (e.g. 'show pr?'.)" & vbCrLf
+        ' CInt throws on a non-numeric termID before TermOutput's Try is reached.
+        TermOutput(vbCrLf & helpstr, CInt(termID))
+    End Sub
+
+    Public Sub Debugcmd(ByVal keyw As String, ByVal turnOn As Boolean)
+        ' Keywords are matched exactly and case-sensitively. Anything else leaves both debug flags
+        ' unchanged.
+        Select Case keyw
+            Case "cdp packets"
+                _cdpDebugPackets = turnOn
+            Case "arp"
+                _arpDebugPackets = turnOn
+        End Select
+    End Sub
+
+    Public Sub ShowDebugging(ByVal termID As Integer)
+        TermOutput(vbCrLf & "blabla is on", termID)
+    End Sub
+
+    Public Sub ClockCommand(ByVal termID As Integer, ByVal setclock As Boolean, Optional ByVal timedate As String = "")
+        Dim rnd As New Random
+        If Not setclock Then
+            ' A clock still in 1993 is shown with a leading "*".
+            If Clock.Year = 1993 Then
+                ' rnd.Next(0, 999) gives 0 to 998, padded to three digits, for example 7 becomes
+                ' "007". DayOfWeek.ToString gives the English day name, cut to three letters.
+                ' strMonths is indexed from 0, hence Month - 1.
+                TermOutput(vbCrLf & "*" & Clock.ToLongTimeString & "." & rnd.Next(0, 999).ToString.PadLeft(3, "0") & " UTC " & Clock.DayOfWeek.ToString.Substring(0, 3) & " " & Form1.strMonths(Clock.Month - 1) & " " & Clock.Day & " " & Clock.Year, termID)
+            Else
+                TermOutput(vbCrLf & Clock.ToLongTimeString & "." & rnd.Next(0, 999).ToString.PadLeft(3, "0") & " UTC " & Clock.DayOfWeek.ToString.Substring(0, 3) & " " & Form1.strMonths(Clock.Month - 1) & " " & Clock.Day & " " & Clock.Year, termID)
+            End If
+        ElseIf Regex.IsMatch(timedate, "^\b\d{1,2}\b:\b\d{1,2}\b:\b\d{1,2}\b \b\d{1,2}\b \b\w{3}\b \b\d{1,4}\b$") Then
+            Try
+                ' A string that matches the pattern can still fail DateTime.Parse under the
+                ' current culture. It then gets the same message as one that does not match.
+                Clock = DateTime.Parse(timedate)
+                TermOutput(vbCrLf & "% Clock set to " & Clock.ToLongTimeString & "." & rnd.Next(0, 999).ToString & " UTC " & Clock.DayOfWeek.ToString.Substring(0, 3) & " " & Form1.strMonths(Clock.Month - 1) & " " & Clock.Day & " " & Clock.Year, termID)
+            Catch ex As Exception
+                TermOutput(vbCrLf & "% Invalid date or time.", termID)
+            End Try
+        Else
+            TermOutput(vbCrLf & "% Invalid date or time.", termID)
+        End If
+    End Sub
+
+    Public Sub ShowIntTrunkMod(ByVal termID As Integer, Optional ByVal intID As Integer = -1, Optional ByVal keyw As String = "")
+        Dim trunkinfo As String = "Port        Mode         Encapsulation  Status        Native vlan" & vbCrLf
+        If intID < 0 Then
+            ' This assumes ports 0 to 11 exist.
+            For i = 0 To 11
+                ' Mode names are mapped for the Mode column: "dynamic" is removed, access becomes
+                ' "Off" and trunk becomes "On". The padding of 12, 13, 15 and 14 keeps the columns
+                ' aligned under the header.
+                trunkinfo = trunkinfo & Me(i).name.Replace("FastEthernet", "Fa").PadRight(12, " ") & Me(i).mode.ToString.Replace("dynamic", "").Replace("access", "Off").Replace("trunk", "On").PadRight(13, " ") & "802.1q         " & Me(i).trunkstatus.PadRight(14, " ") & "1" & vbCrLf
+            Next
+            ' Only the trailing line break of the full table is trimmed. The single-port row below
+            ' is built without one.
+            trunkinfo = trunkinfo.TrimEnd(vbCrLf.ToCharArray)
+        Else
+            trunkinfo = trunkinfo & Me(intID).name.Replace("FastEthernet", "Fa").PadRight(12, " ") & Me(intID).mode.ToString.Replace("dynamic", "").Replace("access", "Off").Replace("trunk", "On").PadRight(13, " ") & "802.1q         " & Me(intID).trunkstatus.PadRight(14, " ") & "1"
+        End If
+        TermOutput(vbCrLf & trunkinfo, termID)
+    End Sub
+
+    Public Sub ShowInterfaces(ByVal shintinfo As String, ByVal termID As Integer, Optional ByVal intID As Integer = -1, Optional ByVal keyw As String = "")
+        Dim i As Integer
+        Dim vlanname As String
+        Select Case keyw
+            Case ""
+                For i = 0 To 11
+                    ' When one port is asked for, i jumps to intID and the loop exits after one
+                    ' pass, so only that port is printed.
+                    If intID > -1 Then
+                        i = intID
+                    End If
+                    shintinfo = shintinfo & Me(i).name & " is " & Me(i).link.ToString.Replace("administrativelydown", "administratively down") & ", line protocol is " & Me(i).line.ToString & vbCrLf
+                    shintinfo = shintinfo & "  Hardware is Fast Ethernet, address is " & Me(i).mac & " (bia " & Me(i).mac & ")" & vbCrLf
+                    shintinfo += "  MTU 1500 bytes, BW 10000 Kbit, DLY 1000 usec," & vbCrLf
+                    shintinfo += "    reliability 255/255, txload 1/255, rxload 1/255" & vbCrLf
+                    Select Case Me(i).duplex
+                        ' Default and auto duplex are both shown as Auto-duplex, and likewise for
+                        ' speed below.
+                        Case SwitchPort.Duplex_enum.[default]
+                            shintinfo += "  Auto-duplex, "
+                        Case SwitchPort.Duplex_enum.auto
+                            shintinfo += "  Auto-duplex, "
+                        Case SwitchPort.Duplex_enum.half
+                            shintinfo += "  Half-duplex, "
+                        Case SwitchPort.Duplex_enum.full
+                            shintinfo += "  Full-duplex, "
+                    End Select
+                    Select Case Me(i).speed
+                        Case SwitchPort.Speed_enum.[default]
+                            shintinfo += "Auto-speed"
+                        Case SwitchPort.Speed_enum.auto
+                            shintinfo += "Auto-speed"
+                        Case SwitchPort.Speed_enum.ten
+                            shintinfo += "10-speed"
+                        Case SwitchPort.Speed_enum.hundred
+                            shintinfo += "100-speed"
+                    End Select
+                    shintinfo += vbCrLf & "  Encapsulation ARPA, loopback not set" & vbCrLf
+                    shintinfo += "  ARP type: ARPA, ARP Timeout 04:00:00" & vbCrLf
+                    shintinfo += "  Last input 02:29:44, output never, output hang never" & vbCrLf
+                    shintinfo += "  Last clearing of ""show interface"" counters never" & vbCrLf
+                    shintinfo += "  Input queue: 0/75/0/0 (size/max/drops/flushes); Total output drops: 0" & vbCrLf
+                    shintinfo += "  Queueing(strategy) : fifo()" & vbCrLf
+                    shintinfo += "  Output queue :0/40 (size/max)" & vbCrLf
+                    shintinfo += "  5 minute input rate 0 bits/sec, 0 packets/sec" & vbCrLf
+                    shintinfo += "  5 minute output rate 0 bits/sec, 0 packets/sec" & vbCrLf
+                    shintinfo += "     269 packets input, 71059 bytes, 0 no buffer" & vbCrLf
+                    shintinfo += "     Received 6 broadcasts, 0 runts, 0 giants, 0 throttles" & vbCrLf
+                    shintinfo += "     0 input errors, 0 CRC, 0 frame, 0 overrun, 0 ignored" & vbCrLf
+                    shintinfo += "     7290 packets output, 429075 bytes, 0 underruns" & vbCrLf
+                    shintinfo += "     0 output errors, 0 interface resets" & vbCrLf
+                    shintinfo += "     0 output buffer failures, 0 output buffers swapped out" & vbCrLf
+                    If intID > -1 Then
+                        Exit For
+                    End If
+                Next
+            Case "trunk"
+                ShowIntTrunkMod(termID, intID, "")
+            Case "switchport"
+                ' This needs intID >= 0. The port name is numbered from 1, so intID 0 gives Fa0/1.
+                shintinfo = shintinfo & "Name: Fa0/" & (intID + 1) & vbCrLf
+                shintinfo += "  Switchport: Enabled" & vbCrLf
+                shintinfo = shintinfo & "  Administrative Mode: " & Me(intID).mode.ToString.Replace("access", "static access").Replace("dynamic", "dynamic ") & vbCrLf
+                shintinfo = shintinfo & "  Operational Mode: " & Me(intID).trunkstatus.ToString & vbCrLf
+                shintinfo += "  Administrative Trunking Encapsulation: dot1q" & vbCrLf
+                If Me(intID).trunknonegotiate Then
+                    shintinfo += "  Negotiation of Trunking: Off" & vbCrLf
+                Else
+                    shintinfo += "  Negotiation of Trunking: On" & vbCrLf
+                End If
+                shintinfo = shintinfo & "  Access Mode VLAN: " & Me(intID).vlan
+                vlanname = ""
+                For v = 0 To 63
+                    ' Only entries with ID >= 1 count, and the last matching entry's name wins.
+                    ' With no match the parentheses stay empty.
+                    If vlan(v).ID >= 1 AndAlso vlan(v).ID = Me(intID).vlan Then
+                        vlanname = vlan(v).name
+                    End If
+                Next
+                shintinfo = shintinfo & " (" & vlanname & ")" & vbCrLf
+                shintinfo = shintinfo & "  Trunking Native Mode VLAN: " & nativeVlan
+                For n = 0 To 63
+                    If vlan(n).ID >= 1 AndAlso vlan(n).ID = nativeVlan Then
+                        vlanname = vlan(n).name
+                    End If
+                Next
+                shintinfo = shintinfo & " (" & vlanname & ")" & vbCrLf
+                shintinfo += "  Voice VLAN: none" & vbCrLf
+                shintinfo += "  Administrative private-vlan host-association: none" & vbCrLf
+                shintinfo += "  Administrative private-vlan mapping: none" & vbCrLf
+                shintinfo += "  Administrative private-vlan trunk native VLAN: none" & vbCrLf
+                shintinfo += "  Administrative private-vlan trunk encapsulation: dot1q" & vbCrLf
+                shintinfo += "  Administrative private-vlan trunk normal VLANs: none" & vbCrLf
+                shintinfo += "  Administrative private-vlan trunk private VLANs: none" & vbCrLf
+                shintinfo += "  Operational private-vlan: none" & vbCrLf
+                shintinfo += "  Trunking VLANs Enabled: ALL" & vbCrLf
+                shintinfo += "  Pruning VLANs Enabled: 2-1001" & vbCrLf
+                shintinfo += "  Capture Mode Disabled" & vbCrLf
+                shintinfo += "  Capture VLANs Allowed: ALL" & vbCrLf
+                shintinfo += "  Protected: false" & vbCrLf
+                shintinfo += "  Appliance trust: none" & vbCrLf
+        End Select
+        ' useMore lets output longer than the terminal size go through the terminal's own output
+        ' path.
+        TermOutput(vbCrLf & shintinfo, termID, True)
+    End Sub
+
+End Class
