@@ -1,6 +1,18 @@
 Public Class DialogNew
 
     ''' <summary>
+    ''' Hands the chosen title and size ("800x600" is 800 by 600 pixels) to Form1.NewMap.
+    ''' </summary>
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+
+        Form1.sizeNewDoc = New Size(Split(cbNewSize.Text, "x")(0), Split(cbNewSize.Text, "x")(1))
+        Form1.strNewDocName = tbNewTitle.Text
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.Close()
+
+    End Sub
+
+    ''' <summary>
     ''' Undoes the Load increment, so a cancelled dialog does not use up a title number.
     ''' </summary>
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click

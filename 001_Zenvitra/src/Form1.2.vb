@@ -85,6 +85,9 @@ Partial Public Class Form1
         ' Add virtual device to network
         If Not AddVirtualDevice(iconTag, newIconinMap, , name) Then
             MsgBox("ERROR: Failed adding virtual device to network", MsgBoxStyle.Exclamation, "Zenvitra ERROR")
+            ' An icon without its device is not kept.
+            devinmap(newIconinMap).ID = -1
+            selDevInMap = -1
         End If
 
         ' A discovered device is linked to the device in the slot just before it, so slot 0 never
@@ -178,8 +181,58 @@ Partial Public Class Form1
         End If
 
         devinmap(newIconinMap).Name = devName
+
+        ' Routers, switches and PCs get their virtual device. A new router or switch takes its
+        ' icon's slot as ID, a new PC the first free of the 25 PC slots; LoadMap passes the saved
+        ' ID. Base MACs differ by type and ID, e.g. router 0 has 00d0.bc00.8000.
+        If devID = -1 Then devID = IIf(type = 2, Array.IndexOf(pc, Nothing), newIconinMap)
+        devinmap(newIconinMap).VnetdevID = devID
+        If devID = -1 Then Return False
+        Dim mac As String = "00d0.bc" & type.ToString("x2") & "." & (128 + devID).ToString("x2") & "00"
+        Select Case type
+            Case 0
+                router(devID) = New Zenvitra.Router(devID, devName, True, mac)
+                ' Booting erases the running config, hostname included, so the name is set again.
+                router(devID).reload()
+                router(devID).hostname = devName
+            Case 1
+                switch(devID) = New Zenvitra.Switch(devID, devName, True, mac)
+                switch(devID).reload()
+                switch(devID).hostname = devName
+            Case 2
+                pc(devID) = New PC(devID, devName, True)
+                pc(devID).mac = mac
+                ' The ARP cache ages one per second.
+                pc(devID).PCtimer.Interval = 1000
+                pc(devID).PCtimer.Enabled = True
+        End Select
         Return True
     End Function
+
+    ''' <summary>
+    ''' Drops the virtual device of the icon in the given slot.
+    ''' </summary>
+    Private Sub DelVirtualDevice(ByVal iconinMap As Integer)
+        Select Case devinmap(iconinMap).Type
+            Case 0 ' router
+                router(devinmap(iconinMap).VnetdevID) = Nothing
+            Case 1 ' switch
+                switch(devinmap(iconinMap).VnetdevID) = Nothing
+            Case 2 ' pc
+                pc(devinmap(iconinMap).VnetdevID) = Nothing
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' A PC is connected while a connection row touches its icon.
+    ''' </summary>
+    Private Sub CheckPCsConnected()
+        For i As Integer = 0 To 31
+            If devinmap(i).ID <> -1 And devinmap(i).Type = 2 Then
+                pc(devinmap(i).VnetdevID).connected = connDS.Connections.Select("iconIDa = '" & i & "' OR iconIDb = '" & i & "'").Length > 0
+            End If
+        Next
+    End Sub
 
     Private Sub pbMap_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pbMap.Paint
 
@@ -429,7 +482,15 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' One simulated second for every router and switch: uptime, table ageing and the periodic
+    ''' CDP, RIP, DTP and VTP sends all run in their upsecs setters.
+    ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        For i As Integer = 0 To 31
+            If router(i) IsNot Nothing Then router(i).upsecs += 1
+            If switch(i) IsNot Nothing Then switch(i).upsecs += 1
+        Next
     End Sub
 
     Private Sub Form1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
@@ -503,6 +564,8 @@ Partial Public Class Form1
 
         arrowdown = My.Resources.arrow
 
+        Timer1.Enabled = True
+
 
     End Sub
 
@@ -574,12 +637,6 @@ Partial Public Class Form1
         If selDevInMap > -1 Then    'If a device is in focus at 
             ' the current map
 
-            Select Case devinmap(selDevInMap).Type
-                Case 0 ' router
-                Case 1 ' switch
-                Case 2 ' pc
-            End Select
-
             'Handle connections by deleting those attached to sel dev
             If connDS.Connections.Rows.Count > 0 Then
                 ' Iterate backwards because DelConn removes rows by index, so a forward loop would
@@ -599,6 +656,7 @@ Partial Public Class Form1
             connDS.AcceptChanges()
 
 
+            DelVirtualDevice(selDevInMap)
             ' Setting ID to -1 frees the slot, so AddIcon can reuse it.
             devinmap(selDevInMap).ID = -1
             devinmap(selDevInMap).Image = Nothing
@@ -626,6 +684,7 @@ Partial Public Class Form1
                 xRow.Table.Rows.Remove(xRow)
             End If
             connDS.AcceptChanges()
+            CheckPCsConnected()
             ' Row positions shift after a removal, so any stored selection index would now point
             ' at a different connection.
             selectConn = -1

@@ -86,6 +86,7 @@ Partial Public Class Form1
         connDS.Connections.AddConnectionsRow(newRow)
         ' AcceptChanges marks every row in the set as unchanged, not only the new one.
         connDS.AcceptChanges()
+        CheckPCsConnected()
         br_Drawing = False
         pbMap.Invalidate()
     End Sub
@@ -262,6 +263,9 @@ Partial Public Class Form1
                 If devinmap(j).ID <> -1 And devinmap(j).Type <> 18 And devinmap(selDevInMap).Type <> 18 Then
                     If e.X > devinmap(j).Pos.X And e.X < devinmap(j).Pos.X + devinmap(j).Size.Width Then
                         If e.Y > devinmap(j).Pos.Y And e.Y < devinmap(j).Pos.Y + devinmap(j).Size.Height Then
+                            ' Releasing a right-click on the same PC without dragging to another
+                            ' device opens its menu (Edit = PC configuration).
+                            If j = selDevInMap And devinmap(j).Type = 2 Then ContextMenuDevice.Show(pbMap, e.Location)
                             If j <> selDevInMap Then
                                 connectionMade = True
                                 ' The limit is checked before the dialog opens, so no dialog is
@@ -309,7 +313,7 @@ Partial Public Class Form1
     Private Sub pbMap_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbMap.MouseDoubleClick
         If e.Button = MouseButtons.Left Then EditSelection()
     End Sub
-    Private Sub tsmiDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
+    Private Sub tsmiDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click, ToolStripMenuItem7.Click
         If selDevInMap > -1 Then
             DelDevice()
         ElseIf selectConn > -1 Then
@@ -347,9 +351,13 @@ Partial Public Class Form1
             If selDevInMap > -1 Then
                 ' A right-click on a palette icon retypes the selected device. The palette icon's
                 ' Tag indexes arrDevsInLib and also becomes the new Type.
+                ' The icon's virtual device is replaced by one of the new type.
+                DelVirtualDevice(selDevInMap)
                 devinmap(selDevInMap).Image = arrDevsInLib(sender.tag)
                 devinmap(selDevInMap).Size = arrDevsInLib(sender.tag).Size
                 devinmap(selDevInMap).Type = sender.tag
+                AddVirtualDevice(sender.tag, selDevInMap, , devinmap(selDevInMap).Name)
+                CheckPCsConnected()
                 pbMap.Invalidate()
             End If
         Else
@@ -460,7 +468,7 @@ Partial Public Class Form1
 
 
     End Sub
-    Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
+    Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click, ToolStripMenuItem6.Click
         Process.Start("www.diagramhelp.example")
     End Sub
     Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -482,8 +490,75 @@ Partial Public Class Form1
         If e.KeyCode = Keys.Return Or e.KeyCode = Keys.Enter Then EditSelection()
     End Sub
 
-    Private Sub ToolStripMenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem16.Click
+    Private Sub ToolStripMenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem16.Click, tsmiEdit.Click
+        EditSelection()
+    End Sub
 
+    Private Sub tsbEditIconProps_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbEditIconProps.Click
+        If selDevInMap > -1 Then DevProps.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Opens the selection: a router or switch its Terminal, a PC its console, any other icon the
+    ''' icon properties; a connection the connection dialog filled from its row, whose OK writes the
+    ''' row back.
+    ''' </summary>
+    Public Sub EditSelection()
+        If selDevInMap > -1 Then
+            Dim devID As Integer = devinmap(selDevInMap).VnetdevID
+            Select Case devinmap(selDevInMap).Type
+                Case 0, 1
+                    ' Each Terminal takes the first free of the ten terminal slots.
+                    Dim termID As Integer = Array.FindIndex(terminal, Function(t) t Is Nothing OrElse t.IsDisposed)
+                    If termID = -1 Then
+                        MsgBox("All " & terminal.Length & " terminals are in use.", MsgBoxStyle.Information, "Zenvitra")
+                        Exit Sub
+                    End If
+                    terminal(termID) = New Zenvitra.Terminal(devinmap(selDevInMap).Type, devID, termID)
+                    terminal(termID).Show()
+                Case 2
+                    ' One console per PC, in the PC's slot.
+                    If pcConsole(devID) Is Nothing OrElse pcConsole(devID).IsDisposed Then
+                        pcConsole(devID) = New Zenvitra.pcConsole(devID, devID)
+                        pcConsole(devID).lblTitle.Text &= pc(devID).hostname
+                    End If
+                    pcConsole(devID).Show()
+                    pcConsole(devID).BringToFront()
+                Case Else
+                    DevProps.ShowDialog()
+                    ChangeSaveState(False)
+            End Select
+        ElseIf selectConn > -1 Then
+            Dim cRow As MapFile.ConnectionsRow = connDS.Connections(selectConn)
+            DialogNewConn.pbNewConnA.Image = devinmap(cRow.iconIDa).Image
+            DialogNewConn.pbNewConnB.Image = devinmap(cRow.iconIDb).Image
+            DialogNewConn.lbSourceName.Text = devinmap(cRow.iconIDa).Name
+            DialogNewConn.lbTargetName.Text = devinmap(cRow.iconIDb).Name
+            ' The same fields AddConn stores, the line width as (index + 1) * 2.
+            DialogNewConn.cbConnType.Text = cRow.Name
+            DialogNewConn.cbPortA.Text = cRow.porta
+            DialogNewConn.cbPortB.Text = cRow.portb
+            DialogNewConn.tbPortALabel.Text = cRow.portaLabel
+            DialogNewConn.tbPortBLabel.Text = cRow.portbLabel
+            DialogNewConn.pbConnColor.BackColor = Color.FromArgb(cRow.ConnColorR, cRow.ConnColorG, cRow.ConnColorB)
+            DialogNewConn.cbStyle.SelectedIndex = cRow.ConnStyle
+            DialogNewConn.cbLineWidth.SelectedIndex = cRow.ConnWidth / 2 - 1
+            If DialogNewConn.ShowDialog = DialogResult.OK Then
+                cRow.Name = DialogNewConn.cbConnType.Text
+                cRow.porta = DialogNewConn.cbPortA.Text
+                cRow.portb = DialogNewConn.cbPortB.Text
+                cRow.portaLabel = DialogNewConn.tbPortALabel.Text
+                cRow.portbLabel = DialogNewConn.tbPortBLabel.Text
+                cRow.ConnColorR = DialogNewConn.pbConnColor.BackColor.R
+                cRow.ConnColorG = DialogNewConn.pbConnColor.BackColor.G
+                cRow.ConnColorB = DialogNewConn.pbConnColor.BackColor.B
+                cRow.ConnStyle = DialogNewConn.cbStyle.SelectedIndex
+                cRow.ConnWidth = (DialogNewConn.cbLineWidth.SelectedIndex + 1) * 2
+                connDS.AcceptChanges()
+                ChangeSaveState(False)
+            End If
+        End If
+        pbMap.Invalidate()
     End Sub
 
 End Class

@@ -12,9 +12,11 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private ZenvitraVersion As Short = 1
-    Public terminal(1) As Terminal
-    Public pcConsole(1) As pcConsole
+    Public terminal(9) As Terminal
+    Public pcConsole(24) As pcConsole
     Public pc(24) As PC
+    Public router(31) As Router
+    Public switch(31) As Switch
 
     Public CtrlKeyDown As Boolean = False
 
@@ -139,10 +141,13 @@ Partial Public Class Form1
                " - Right click icons in the library to replace the selected icon")
     End Sub
 
+    ''' <summary>
+    ''' Device IDs count per type (PCs 0-24), so the icon is matched on type and ID among used slots.
+    ''' </summary>
     Function getIconinMapID(ByVal ID As Integer, ByVal type As Integer) As Integer
         Dim i As Integer = 0
         Do
-            If devinmap(i).VnetdevID = ID Then
+            If devinmap(i).ID <> -1 And devinmap(i).Type = type And devinmap(i).VnetdevID = ID Then
                 Exit Do
             End If
             i = i + 1
@@ -153,7 +158,7 @@ Partial Public Class Form1
     Function getIconinMapName(ByVal ID As Integer, ByVal type As Integer) As String
         Dim i As Integer = 0
         Do
-            If devinmap(i).VnetdevID = ID Then
+            If devinmap(i).ID <> -1 And devinmap(i).Type = type And devinmap(i).VnetdevID = ID Then
                 Return devinmap(i).Name
             End If
             i = i + 1

@@ -130,6 +130,8 @@ Partial Public Class Form1
                         intSpaceDelimiter = eachicon.Attributes.Item("Center").InnerText.IndexOf(",")
                         devinmap(i).PosCenter = New Point(eachicon.Attributes.Item("Center").InnerText.Substring(0, intSpaceDelimiter), _
                                                        eachicon.Attributes.Item("Center").InnerText.Substring(intSpaceDelimiter + 1))
+                        ' Routers and switches are made again with their saved ID; PCs below.
+                        If devinmap(i).Type < 2 Then AddVirtualDevice(devinmap(i).Type, i, devinmap(i).VnetdevID, devinmap(i).Name)
                     End If
                     i += 1
                 Next
@@ -202,9 +204,9 @@ Partial Public Class Form1
 
         Try
 
-            ' Only the ID attribute of each PC is read. The icon ID and hostname come from the
-            ' icons loaded in the previous step, so icons must be loaded before PCs. The hostname
-            ' attribute only feeds the error text.
+            ' The icon ID and hostname come from the icons loaded in the previous step, so icons
+            ' must be loaded before PCs. The hostname attribute only feeds the error text; the IP
+            ' settings are read back.
             Dim xpath As String = "//Map/Devices/PCs/PC"
 
             Dim pctags As XmlNodeList = xmlMapDoc.SelectNodes(xpath)
@@ -221,6 +223,9 @@ Partial Public Class Form1
                     ' Success falls through. Failure throws into the catch below, which aborts the
                     ' whole load.
                     If AddVirtualDevice(devtype, iconid, ID, hostname) Then
+                        pc(ID).ip = eachpc.Attributes.Item("ipaddress").InnerText
+                        pc(ID).ipmask = eachpc.Attributes.Item("ipmask").InnerText
+                        pc(ID).ipgateway = eachpc.Attributes.Item("ipgateway").InnerText
                     Else
                         Dim exx As New Exception("Failed adding virtual device for PC" & eachpc.Attributes.Item("ID").InnerText & " - " & eachpc.Attributes.Item("hostname").InnerText)
                         Throw exx
@@ -235,6 +240,7 @@ Partial Public Class Form1
 
         End Try
 
+        CheckPCsConnected()
         WaitingDialog.progress = 9
 
         WaitingDialog.progress = 10
@@ -586,6 +592,8 @@ Partial Public Class Form1
                 pc(intPC) = Nothing
             End If
         Next
+        Array.Clear(router, 0, router.Length)
+        Array.Clear(switch, 0, switch.Length)
 
         connDS.Clear()
         ' AcceptChanges leaves no pending deletions from the clear.
@@ -642,6 +650,49 @@ Partial Public Class Form1
             End Select
         End If
     End Sub
+
+    ''' <summary>
+    ''' Device types in the order of the icon library, the devinmap Type codes.
+    ''' </summary>
+    Public Enum devType
+        Router
+        Switch
+        PC
+        Server
+        Firewall
+        Laptop
+        Cloud
+        Hub
+        L3Switch
+        Wireless
+        IPPhone
+        Unknown
+        CableModem
+        Lock
+        Key
+        Alice
+        Bob
+        Linker
+        Zone
+    End Enum
+
+    ''' <summary>
+    ''' A device's queue of received frames: Add appends, the traffic timer takes Item(0) and then
+    ''' RemoveAt(0).
+    ''' </summary>
+    Public Class FrameBucketCollection
+        Inherits List(Of FramePacket)
+    End Class
+
+    ''' <summary>
+    ''' The far end of a port, as GetNeighbor returns it. All fields start at -1, "no neighbour".
+    ''' </summary>
+    Public Class NeigborInfo
+        Public iconID As Integer = -1
+        Public portID As String = "-1"
+        Public devtype As Integer = -1
+        Public devID As Integer = -1
+    End Class
 
     Function GetNeighbor(Optional ByVal iconID As Integer = -1, Optional ByVal portName As String = "-1", _
                          Optional ByVal devType As Integer = -1, Optional ByVal thisDevID As Integer = -1) As NeigborInfo

@@ -201,4 +201,170 @@ Partial Public Class Form1
     Private mapFolder As String
 #End Region
 
+#Region "Discovery"
+
+    Private Sub Traceroute_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem14.Click, ToolStripButton3.Click
+        DialogDiscover.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Traceroute to DialogDiscover's target with rising TTL. Each hop becomes a discovered icon,
+    ''' which AddIcon links to the one before: a router per answering hop, "?" for a silent one and
+    ''' a PC for the target. No pump runs meanwhile, so the bar and map are repainted per hop.
+    ''' </summary>
+    Public Sub TraceScan()
+        Dim pinger As New System.Net.NetworkInformation.Ping
+        Dim reply As System.Net.NetworkInformation.PingReply = Nothing
+        Dim pos As Point
+        Dim reached As Boolean = False
+        Dim trMessage As String = ""
+
+        trTarget = DialogDiscover.tbTarget.Text
+        trTimeout = Val(DialogDiscover.tbTimeout.Text)
+        trTTL = Val(DialogDiscover.tbStartHop.Text)
+        trFragment = DialogDiscover.cbFragment.Checked
+        trAddressNearestIntf = DialogDiscover.cbAddressInterfaces.Checked
+        trScanTarget = DialogDiscover.cbScanTarget.Checked
+
+        Cursor.Current = Cursors.WaitCursor
+        ' Hop n is probed with TTL n+1, so the bar's 48 steps are hops 0 to 47.
+        For hop As Integer = trTTL To DialogDiscover.ProgressBar1.Maximum - 1
+            Try
+                reply = pinger.Send(trTarget, trTimeout, New Byte(31) {}, New System.Net.NetworkInformation.PingOptions(hop + 1, trFragment))
+            Catch ex As Exception
+                ' An unknown host or a bad timeout/hop fails here (PingException wraps the cause).
+                trMessage = "Cannot trace " & trTarget & ": " & If(ex.InnerException, ex).Message
+                Exit For
+            End Try
+
+            pos = NextDiscoverPos()
+            Select Case reply.Status
+                Case System.Net.NetworkInformation.IPStatus.Success
+                    AddIcon(2, pos.X, pos.Y, reply.Address.ToString, True, CInt(reply.RoundtripTime))
+                    reached = True
+                Case System.Net.NetworkInformation.IPStatus.TtlExpired
+                    AddIcon(0, pos.X, pos.Y, reply.Address.ToString, True, CInt(reply.RoundtripTime))
+                Case System.Net.NetworkInformation.IPStatus.TimedOut
+                    AddIcon(11, pos.X, pos.Y, "", True)
+                Case Else
+                    ' No icon: the cell taken for this hop is given back.
+                    discoverCount -= 1
+                    trMessage = trTarget & " is unreachable (" & reply.Status.ToString & ")."
+                    Exit For
+            End Select
+
+            DialogDiscover.ProgressBar1.Value = hop + 1
+            DialogDiscover.ProgressBar1.Refresh()
+            pbMap.Update()
+            If reached Then Exit For
+            If Array.TrueForAll(devinmap, Function(d) d.ID <> -1) Then
+                trMessage = "The map holds no more devices (32); the trace stopped at hop " & hop & "."
+                Exit For
+            End If
+        Next
+
+        If Not reached And trMessage = "" Then
+            trMessage = trTarget & " did not answer within hop " & DialogDiscover.ProgressBar1.Maximum - 1 & "."
+        End If
+        If reached And trScanTarget Then
+            ' The target icon is still the selected one; the myScanner handlers label it.
+            devinmap(selDevInMap).SubLabel = ""
+            myScanner = New clsScanner
+            myScanner.Scan(reply.Address.ToString, Enumerable.Range(1, 1024).ToArray, trTimeout)
+        End If
+
+        Cursor.Current = Cursors.Default
+        ChangeSaveState(False)
+        pbMap.Invalidate()
+        If trMessage <> "" Then MsgBox(trMessage, MsgBoxStyle.Exclamation, "Traceroute Scan")
+    End Sub
+
+    Private Sub myScanner_PortFound(ByVal port As Integer) Handles myScanner.PortFound
+        If devinmap(selDevInMap).SubLabel = "" Then
+            devinmap(selDevInMap).SubLabel = "open: " & port
+        Else
+            devinmap(selDevInMap).SubLabel &= "," & port
+        End If
+    End Sub
+
+    Private Sub myScanner_ScanCompleted() Handles myScanner.ScanCompleted
+        If devinmap(selDevInMap).SubLabel = "" Then devinmap(selDevInMap).SubLabel = "no open ports"
+        pbMap.Invalidate()
+    End Sub
+
+    Private Sub PingScan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpertTSMI.Click, ToolStripMenuItem8.Click
+        Dim subnet As String = InputBox("Subnet to ping, as address/prefix (e.g. 10.0.0.0/24):", "Ping Subnet Scan")
+        ' Cancel gives an empty string.
+        If subnet <> "" Then PingScan(subnet)
+    End Sub
+
+    ''' <summary>
+    ''' Pings every host of subnet ("a.b.c.d/nn", prefix 2 to 30) and adds an unlinked PC icon,
+    ''' named by its address, for each one that answers.
+    ''' </summary>
+    Public Sub PingScan(ByVal subnet As String)
+        Dim pinger As New System.Net.NetworkInformation.Ping
+        Dim reply As System.Net.NetworkInformation.PingReply
+        Dim pos As Point
+        Dim host As String
+        Dim parts() As String = subnet.Split("/"c)
+        Dim prefix As Integer = 0
+
+        If parts.Length = 2 Then Integer.TryParse(parts(1), prefix)
+        ' GetMask gives "error" for a bad prefix, which GetNetworkAddress then turns into "-1".
+        Dim mask As String = IPaddy.GetMask(prefix)
+        Dim netAddr As String = IPaddy.GetNetworkAddress(parts(0), mask)
+        If netAddr = "-1" Then
+            MsgBox("""" & subnet & """ is not a subnet. Enter address/prefix with a prefix of 2 to 30, e.g. 10.0.0.0/24.", MsgBoxStyle.Exclamation, "Ping Subnet Scan")
+            Exit Sub
+        End If
+        Dim bcastAddr As String = IPaddy.GetBroadcastAddress(parts(0), mask)
+        Dim lo() As String = netAddr.Split("."c)
+        Dim hi() As String = bcastAddr.Split("."c)
+
+        pingScanning = True
+        Cursor.Current = Cursors.WaitCursor
+        Try
+            ' A mask fixes whole leading bits, so the subnet is every octet combination between the
+            ' network and broadcast addresses; those two are not hosts.
+            For octet1 = CInt(lo(0)) To CInt(hi(0))
+                For octet2 = CInt(lo(1)) To CInt(hi(1))
+                    For octet3 = CInt(lo(2)) To CInt(hi(2))
+                        For octet4 = CInt(lo(3)) To CInt(hi(3))
+                            host = octet1 & "." & octet2 & "." & octet3 & "." & octet4
+                            If host = netAddr Or host = bcastAddr Then Continue For
+                            reply = pinger.Send(host, 1000)
+                            If reply.Status = System.Net.NetworkInformation.IPStatus.Success Then
+                                pos = NextDiscoverPos()
+                                AddIcon(2, pos.X, pos.Y, host, True, CInt(reply.RoundtripTime))
+                                pbMap.Update()
+                                If Array.TrueForAll(devinmap, Function(d) d.ID <> -1) Then
+                                    MsgBox("The map holds no more devices (32); the scan stopped at " & host & ".", MsgBoxStyle.Exclamation, "Ping Subnet Scan")
+                                    Exit Sub
+                                End If
+                            End If
+                        Next
+                    Next
+                Next
+            Next
+        Finally
+            pingScanning = False
+            Cursor.Current = Cursors.Default
+            ChangeSaveState(False)
+            pbMap.Invalidate()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Discovered icons fill the map in rows of W cells, 80 px apart, in the order they are found;
+    ''' past the last row they start again at the top.
+    ''' </summary>
+    Private Function NextDiscoverPos() As Point
+        W = Math.Max(1, (pbMap.Width - 40) \ 80)
+        NextDiscoverPos = New Point(40 + (discoverCount Mod W) * 80, 60 + ((discoverCount \ W) Mod Math.Max(1, (pbMap.Height - 80) \ 80)) * 80)
+        discoverCount += 1
+    End Function
+
+#End Region
+
 End Class

@@ -109,6 +109,7 @@ Public Class LoopbackIF
             Return Me._linkUD
         End Get
         Set(ByVal value As LinkUD_enum)
+            Me._linkUD = value
         End Set
     End Property
     Public Property line() As LineUD_enum

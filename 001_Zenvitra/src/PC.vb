@@ -89,6 +89,7 @@ Public Class PC
         Me.inmap = inmap
         Me.portID = -1
         Me.portname = "Eth. NIC"
+        _dtARP = New dsTables.dtArpDataTable
         booted = True
 
     End Sub
@@ -590,7 +591,9 @@ Public Class PC
                     ' SendICMP can therefore fill the cache first.
                     Form1.pc(Form1.devinmap(iconB).VnetdevID).ReceiveFPacket(fp)
                 ElseIf Form1.devinmap(iconB).Type = 0 Then
+                    Form1.router(Form1.devinmap(iconB).VnetdevID).ReceiveFrame(fp)
                 ElseIf Form1.devinmap(iconB).Type = 1 Then
+                    Form1.switch(Form1.devinmap(iconB).VnetdevID).ReceiveFrame(fp)
                 End If
 
             End If

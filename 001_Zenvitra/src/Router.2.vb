@@ -50,20 +50,20 @@ Partial Public Class Router
 
         'FastEthernetInts and SerPorts
         For X As Int32 = 0 To 1
-            StartupConfig.FastEthernet(X).shutdown = Me.FastEthernet(X).shutdown
+            StartupConfig.port(X).shutdown = Me.port(X).shutdown
             ' The speed and duplex enums are converted by their numeric value, so FastEthernetInt
             ' and rtStartupConfig.FAPortConfig must keep the same numbers for the same members.
-            StartupConfig.FastEthernet(X).speed = CType(Me.FastEthernet(X).speed, rtStartupConfig.FAPortConfig.Speed_enum)
-            StartupConfig.FastEthernet(X).duplex = CType(Me.FastEthernet(X).duplex, rtStartupConfig.FAPortConfig.Duplex_enum)
-            StartupConfig.FastEthernet(X).type = Me.FastEthernet(X).type
+            StartupConfig.port(X).speed = CType(Me.port(X).speed, rtStartupConfig.FAPortConfig.Speed_enum)
+            StartupConfig.port(X).duplex = CType(Me.port(X).duplex, rtStartupConfig.FAPortConfig.Duplex_enum)
+            StartupConfig.port(X).type = Me.port(X).type
             ' An empty running description leaves the previously saved description in place.
-            If Me.FastEthernet(X).description <> CStr(Nothing) Then StartupConfig.FastEthernet(X).description = Me.FastEthernet(X).description
-            StartupConfig.FastEthernet(X).cdpenable = Me.FastEthernet(X).cdpenable
-            StartupConfig.FastEthernet(X).bandwidth = Me.FastEthernet(X).bandwidth
-            StartupConfig.FastEthernet(X).keepalive = Me.FastEthernet(X).keepalive
-            StartupConfig.FastEthernet(X).keepaliveperiod = Me.FastEthernet(X).keepaliveperiod
-            StartupConfig.FastEthernet(X).keepaliveretries = Me.FastEthernet(X).keepaliveretries
-            StartupConfig.FastEthernet(X).name = Me.FastEthernet(X).name
+            If Me.port(X).description <> CStr(Nothing) Then StartupConfig.port(X).description = Me.port(X).description
+            StartupConfig.port(X).cdpenable = Me.port(X).cdpenable
+            StartupConfig.port(X).bandwidth = Me.port(X).bandwidth
+            StartupConfig.port(X).keepalive = Me.port(X).keepalive
+            StartupConfig.port(X).keepaliveperiod = Me.port(X).keepaliveperiod
+            StartupConfig.port(X).keepaliveretries = Me.port(X).keepaliveretries
+            StartupConfig.port(X).name = Me.port(X).name
 
         Next
 
@@ -98,17 +98,17 @@ Partial Public Class Router
         For X As Int32 = 0 To 1
             ' This is the reverse enum conversion by numeric value, so both enum types must stay
             ' aligned.
-            FastEthernet(X).speed = CType(StartupConfig.FastEthernet(X).speed, FastEthernetInt.Speed_enum)
-            FastEthernet(X).duplex = CType(StartupConfig.FastEthernet(X).duplex, FastEthernetInt.Duplex_enum)
-            If StartupConfig.FastEthernet(X).description <> CStr(Nothing) Then FastEthernet(X).description = StartupConfig.FastEthernet(X).description
-            FastEthernet(X).name = StartupConfig.FastEthernet(X).name
-            FastEthernet(X).cdpenable = StartupConfig.FastEthernet(X).cdpenable
-            FastEthernet(X).bandwidth = StartupConfig.FastEthernet(X).bandwidth
-            FastEthernet(X).keepalive = StartupConfig.FastEthernet(X).keepalive
-            FastEthernet(X).keepaliveperiod = StartupConfig.FastEthernet(X).keepaliveperiod
-            FastEthernet(X).keepaliveretries = StartupConfig.FastEthernet(X).keepaliveretries
-            FastEthernet(X).type = StartupConfig.FastEthernet(X).type
-            FastEthernet(X).shutdown = StartupConfig.FastEthernet(X).shutdown
+            port(X).speed = CType(StartupConfig.port(X).speed, FastEthernetInt.Speed_enum)
+            port(X).duplex = CType(StartupConfig.port(X).duplex, FastEthernetInt.Duplex_enum)
+            If StartupConfig.port(X).description <> CStr(Nothing) Then port(X).description = StartupConfig.port(X).description
+            port(X).name = StartupConfig.port(X).name
+            port(X).cdpenable = StartupConfig.port(X).cdpenable
+            port(X).bandwidth = StartupConfig.port(X).bandwidth
+            port(X).keepalive = StartupConfig.port(X).keepalive
+            port(X).keepaliveperiod = StartupConfig.port(X).keepaliveperiod
+            port(X).keepaliveretries = StartupConfig.port(X).keepaliveretries
+            port(X).type = StartupConfig.port(X).type
+            port(X).shutdown = StartupConfig.port(X).shutdown
 
         Next
 
@@ -174,15 +174,15 @@ Partial Public Class Router
         ' Two FastEthernet ports and four serial ports are listed. This matches the interface
         ' counts printed by ShowVersion.
         For X As Int32 = 0 To 1
-            str = str & FastEthernet(X).name & vbCrLf
-            If StartupConfig.FastEthernet(X).description <> CStr(Nothing) Then str = str & " description " & StartupConfig.FastEthernet(X).description & vbCrLf
+            str = str & port(X).name & vbCrLf
+            If StartupConfig.port(X).description <> CStr(Nothing) Then str = str & " description " & StartupConfig.port(X).description & vbCrLf
             ' "default" is the marker for an unset shutdown state. Any other stored text, such as
             ' "shutdown", is printed as the command.
-            If StartupConfig.FastEthernet(X).shutdown <> "default" Then str = str & " " & StartupConfig.FastEthernet(X).shutdown & vbCrLf
+            If StartupConfig.port(X).shutdown <> "default" Then str = str & " " & StartupConfig.port(X).shutdown & vbCrLf
             ' An enum value of 0 means unset and is left out. Otherwise the underlying number is
             ' printed, not the enum name.
-            If StartupConfig.FastEthernet(X).speed <> CDbl("0") Then str = str & " speed " & CType(StartupConfig.FastEthernet(X).speed, Int32).ToString & vbCrLf
-            If StartupConfig.FastEthernet(X).duplex <> CDbl("0") Then str = str & " duplex " & CType(StartupConfig.FastEthernet(X).duplex, Int32).ToString & vbCrLf
+            If StartupConfig.port(X).speed <> CDbl("0") Then str = str & " speed " & CType(StartupConfig.port(X).speed, Int32).ToString & vbCrLf
+            If StartupConfig.port(X).duplex <> CDbl("0") Then str = str & " duplex " & CType(StartupConfig.port(X).duplex, Int32).ToString & vbCrLf
             str = str & "!" & vbCrLf
         Next
 
@@ -330,20 +330,20 @@ Partial Public Class Router
 
 
         For X As Int32 = 0 To 1
-            str = str & FastEthernet(X).name & vbCrLf
-            If FastEthernet(X).description <> CStr(Nothing) Then str = str & " description " & FastEthernet(X).description & vbCrLf
-            If FastEthernet(X).ip = CStr(Nothing) Then str = str & " no ip address" & vbCrLf Else str = str & " ip address " & FastEthernet(X).ip & " " & FastEthernet(X).ipmask & vbCrLf
-            If FastEthernet(X).shutdown = "shutdown" Then str = str & " " & FastEthernet(X).shutdown & vbCrLf
+            str = str & port(X).name & vbCrLf
+            If port(X).description <> CStr(Nothing) Then str = str & " description " & port(X).description & vbCrLf
+            If port(X).ip = CStr(Nothing) Then str = str & " no ip address" & vbCrLf Else str = str & " ip address " & port(X).ip & " " & port(X).ipmask & vbCrLf
+            If port(X).shutdown = "shutdown" Then str = str & " " & port(X).shutdown & vbCrLf
             ' Each speed member is mapped to IOS text. A member other than default, auto, ten or
             ' hundred prints nothing.
-            If FastEthernet(X).speed <> FastEthernetInt.Speed_enum.[default] Then
-                If FastEthernet(X).speed = FastEthernetInt.Speed_enum.auto Then
+            If port(X).speed <> FastEthernetInt.Speed_enum.[default] Then
+                If port(X).speed = FastEthernetInt.Speed_enum.auto Then
                     str = str & " speed auto" & vbCrLf
                 Else
-                    If FastEthernet(X).speed = FastEthernetInt.Speed_enum.ten Then
+                    If port(X).speed = FastEthernetInt.Speed_enum.ten Then
                         str = str & " speed 10" & vbCrLf
                     Else
-                        If FastEthernet(X).speed = FastEthernetInt.Speed_enum.hundred Then str = str & " speed 100" & vbCrLf
+                        If port(X).speed = FastEthernetInt.Speed_enum.hundred Then str = str & " speed 100" & vbCrLf
                     End If
 
                 End If
@@ -352,8 +352,8 @@ Partial Public Class Router
 
             ' Duplex prints the enum member name, for example " duplex full" for a member named
             ' full.
-            If FastEthernet(X).duplex <> FastEthernetInt.Duplex_enum.[default] Then str = str & " duplex " & CType(FastEthernet(X).duplex, FastEthernetInt.Duplex_enum).ToString & vbCrLf
-            If FastEthernet(X).cdpenable = False Then str = str & " no cdp enable" & vbCrLf
+            If port(X).duplex <> FastEthernetInt.Duplex_enum.[default] Then str = str & " duplex " & CType(port(X).duplex, FastEthernetInt.Duplex_enum).ToString & vbCrLf
+            If port(X).cdpenable = False Then str = str & " no cdp enable" & vbCrLf
             str = str & "!" & vbCrLf
         Next
 

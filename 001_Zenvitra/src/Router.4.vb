@@ -46,16 +46,16 @@ Partial Public Class Router
         If type = "fa" Or type = "" Then
             For j = 0 To 1
                 If intID > -1 Then j = intID
-                If fastport(j).link = FastEthernetInt.LinkUD_enum.up Then
-                    If fastport(j).ip <> Nothing Then
-                        If Not Route4LocalIntExists(j, "fa", IPaddy.GetNetworkAddress(fastport(j).ip, fastport(j).ipmask)) Then
-                            AddRoute("C", IPaddy.GetNetworkAddress(fastport(j).ip, fastport(j).ipmask), IPaddy.GetPrefix(fastport(j).ipmask), 0, fastport(j).name, "")
+                If Me(j).link = FastEthernetInt.LinkUD_enum.up Then
+                    If Me(j).ip <> Nothing Then
+                        If Not Route4LocalIntExists(j, "fa", IPaddy.GetNetworkAddress(Me(j).ip, Me(j).ipmask)) Then
+                            AddRoute("C", IPaddy.GetNetworkAddress(Me(j).ip, Me(j).ipmask), IPaddy.GetPrefix(Me(j).ipmask), 0, Me(j).name, "")
                         Else
-                            AddRoute("C", IPaddy.GetNetworkAddress(fastport(j).ip, fastport(j).ipmask), IPaddy.GetPrefix(fastport(j).ipmask), 0, fastport(j).name, "")
+                            AddRoute("C", IPaddy.GetNetworkAddress(Me(j).ip, Me(j).ipmask), IPaddy.GetPrefix(Me(j).ipmask), 0, Me(j).name, "")
                         End If
                     Else 'remove connected route by intf
                         For Each row As DataRow In _dtRoute
-                            If row("Type") = "C" And row("OutgoingIntf") = fastport(j).name Then
+                            If row("Type") = "C" And row("OutgoingIntf") = Me(j).name Then
                                 row.Delete()
                             End If
                         Next
@@ -63,7 +63,7 @@ Partial Public Class Router
                     End If
                 Else 'remove connected route by intf
                     For Each row As DataRow In _dtRoute
-                        If row("Type") = "C" And row("OutgoingIntf") = fastport(j).name Then
+                        If row("Type") = "C" And row("OutgoingIntf") = Me(j).name Then
                             row.Delete()
                         End If
                     Next
@@ -153,10 +153,10 @@ Partial Public Class Router
                 Next : Return False
             Case "fa"
                 For Each row As DataRow In _dtRoute
-                    If row("Type") = "C" And row("OutgoingIntf") = fastport(intID).name Then
+                    If row("Type") = "C" And row("OutgoingIntf") = Me(intID).name Then
                         If Not remove Then
                             'change route
-                            If Not address = row("Network") Then row("Network") = address : row("Mask") = IPaddy.GetPrefix(fastport(intID).ipmask)
+                            If Not address = row("Network") Then row("Network") = address : row("Mask") = IPaddy.GetPrefix(Me(intID).ipmask)
                         Else 'remove route
                             row.Delete() : _dtRoute.AcceptChanges()
                         End If
@@ -284,7 +284,7 @@ Partial Public Class Router
                         'that means the variablesubnet is not expanded thu this packet doesnt display the mask length of the route
                         subnetmask = r.Mask
                     Else
-                        If r.Mask = "255.255.255.255" Then subnetmask = "32" Else Continue For
+                        If r.Mask = 32 Then subnetmask = "32" Else Continue For
                     End If
                 Else
                     ' Routes from another major net are sent as their major net with the class
@@ -342,21 +342,21 @@ Partial Public Class Router
         Next
 
         For j As Integer = 0 To 1
-            If fastport(j).line <> FastEthernetInt.LineUD_enum.down Then
+            If Me(j).line <> FastEthernetInt.LineUD_enum.down Then
 
                 contain = False ' meaning that FastEthernet interface j is not attached to a major network in which rip is advertising
                 For Each natw As String In _ripnetworks 'only advertise intfs if its subnet/majornet is being advertised
                     subnetmask = IPaddy.GetClass(natw).Replace("A", "255.0.0.0").Replace("B", "255.255.0.0").Replace("C", "255.255.255.0")
                     ' determines the classful major net for that network statement [192.168.1.0|255.255.255.0] as well as its subnet mask
                     ' used to compare if the ip address of the interface is within the stated network
-                    If IPaddy.InSameSubnet(fastport(j).ip, subnetmask, natw) Then contain = True
+                    If IPaddy.InSameSubnet(Me(j).ip, subnetmask, natw) Then contain = True
                 Next
                 If contain Then 'if this interface is to be advertised
-                    If Not _ripPassiveIFs.Contains(fastport(j).name) Then 'if advertisements to be sent out
-                        fp = CreateRIPupdate(fastport(j).name, fastport(j).ip, fastport(j).ipmask, fastport(j).ipSplitHorizon)
-                        fp._SourceIP = fastport(j).ip
-                        br = IPaddy.GetBroadcastAddress(fastport(j).ip, fastport(j).ipmask)
-                        SendPacket(br, fp, fastport(j).name) 'send it to new major network.
+                    If Not _ripPassiveIFs.Contains(Me(j).name) Then 'if advertisements to be sent out
+                        fp = CreateRIPupdate(Me(j).name, Me(j).ip, Me(j).ipmask, Me(j).ipSplitHorizon)
+                        fp._SourceIP = Me(j).ip
+                        br = IPaddy.GetBroadcastAddress(Me(j).ip, Me(j).ipmask)
+                        SendPacket(br, fp, Me(j).name) 'send it to new major network.
                     End If
                 End If
             End If
@@ -374,7 +374,7 @@ Partial Public Class Router
         Dim intIP As String = "", intIPmask As String = ""
 
         ' The port comes from the name: "Serial0/1" gives serport(1) through Substring(8), and
-        ' "Fa0/1" gives fastport(0) through Substring(4) minus one.
+        ' "Fa0/1" gives port Me(0) through Substring(4) minus one.
         If fp._DestinationInterface.StartsWith("Ser") Then
             ' process packet for serial interface
             Dim intID As Integer = fp._DestinationInterface.Substring(8)
@@ -391,13 +391,13 @@ Partial Public Class Router
         ElseIf fp._DestinationInterface.StartsWith("Fa") Then
             ' process packet for FastEthernet interface
             Dim intID As Integer = fp._DestinationInterface.Substring(4) - 1
-            If fastport(intID).line = FastEthernetInt.LineUD_enum.up Then
+            If Me(intID).line = FastEthernetInt.LineUD_enum.up Then
                 For Each n As String In _ripnetworks
                     Dim temp As String = IPaddy.GetClass(n).Replace("A", "255.0.0.0").Replace("B", "255.255.0.0").Replace("C", "255.255.255.0")
-                    If IPaddy.InSameSubnet(fastport(intID).ip, temp, n) Then intInLocalRipNetwork = True
+                    If IPaddy.InSameSubnet(Me(intID).ip, temp, n) Then intInLocalRipNetwork = True
                 Next
                 If intInLocalRipNetwork Then
-                    intIP = fastport(intID).ip : intIPmask = fastport(intID).ipmask
+                    intIP = Me(intID).ip : intIPmask = Me(intID).ipmask
                 End If
             Else ' cleared by whoever disabled intf only
             End If

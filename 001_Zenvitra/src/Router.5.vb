@@ -222,7 +222,7 @@ Partial Public Class Router
     Public Sub reload2(ByVal PSign As String, ByVal termID As Integer)
         ReloadTermID = termID
         ReloadPSign = PSign
-        Form1.terminal(PingingTermID).busy = True
+        Form1.terminal(ReloadTermID).busy = True
         TermOutput(vbCrLf & vbCrLf, termID, False)
         ReloadTimer.Enabled = True
     End Sub
@@ -294,7 +294,7 @@ Partial Public Class Router
                 ReloadTimer.Enabled = False
                 ReloadTimer.Interval = 1000
                 ReloadTimer.Tag = 0
-                Form1.terminal(PingingTermID).busy = False
+                Form1.terminal(ReloadTermID).busy = False
                 Form1.terminal(ReloadTermID).SessionStart = True
                 ReloadPSign = ""
                 ' This must run before ReloadTermID is set to -1, because it still writes to the
@@ -305,30 +305,149 @@ Partial Public Class Router
                 NotifyTerms("%SNMP-5-COLDSTART: SNMP agent on host Router is undergoing a cold start")
         End Select
     End Sub
+    ''' <summary>
+    ''' Leaving a mode forgets the interface, line or routing protocol chosen for it.
+    ''' </summary>
     Public Sub ExitConfigMode(ByVal prompt As String)
         Select Case prompt
             Case hostname & "(config)#"
             Case hostname & "(config-if)#"
+                intFA = -1
+                intSER = -1
+                intLoop = -1
             Case hostname & "(config-subif)#"
+                intSubFA = -1
             Case hostname & "(config-router)#"
+                routerType = ""
             Case hostname & "(config-line)#"
+                lineType = ""
             Case hostname & "(config-vlan)#"
         End Select
     End Sub
 
+    ''' <summary>
+    ''' Sets the prompt sign of terminal ID for mode. The VLAN modes are the switch's, so the
+    ''' router refuses them and returns False.
+    ''' </summary>
     Public Function ChangeCLIMode(ByVal mode As CLImodeEnum, Optional ByVal ID As Integer = -1) As Boolean
+        Dim sign As String
         Select Case mode
             Case CLImodeEnum.user
+                sign = ">"
             Case CLImodeEnum.privileged
+                sign = "#"
             Case CLImodeEnum.globalconfig
+                sign = "(config)#"
             Case CLImodeEnum.interfaceconfig
+                sign = "(config-if)#"
             Case CLImodeEnum.subinterfaceconfig
+                sign = "(config-subif)#"
             Case CLImodeEnum.lineconfig
-            Case CLImodeEnum.vlanconfig
-            Case CLImodeEnum.vlandatabase
+                sign = "(config-line)#"
+            Case Else
+                Return False
         End Select
-        Return False
+        Form1.terminal(ID).promptsign = sign
+        Return True
     End Function
+
+    '-----------ICMP----------------------------------
+    Private _pingIF As String 'outgoing interface of the running ping
+
+    ''' <summary>
+    ''' Pings target out of the interface that the routing table gives for it; the source address
+    ''' is that interface's. Without a route the echoes are not sent and all five time out.
+    ''' </summary>
+    Private Sub PingSub(ByVal target As String, ByVal termID As Integer)
+        Dim rmatch As RouteMatch
+        Dim sourceIP As String = ""
+        If target <> IPaddy.parse(target) Then
+            TermOutput(vbCrLf & "% Unrecognized host or address, or protocol not running." & vbCrLf, termID, False)
+            Exit Sub
+        End If
+        _pingIF = ""
+        rmatch = GetRouteMatch(target)
+        If rmatch.success Then
+            _pingIF = rmatch.outgoingIF
+            sourceIP = getLocalPortIP(_pingIF.Replace("FastEthernet", "Fa"))
+        End If
+        TermOutput(vbCrLf & "Type escape sequence to abort." & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & target & ", timeout is 2 seconds:" & vbCrLf, termID, False)
+        ' The router's own addresses and 127.x answer at once, without frames.
+        If target = sourceIP Or target.StartsWith("127.") Then
+            For x As Integer = 0 To 4
+                TermOutput("!", termID, False)
+            Next
+            TermOutput(vbCrLf & "Success rate is 100 percent (5/5), round-trip min/avg/max = 1/1/1 ms", termID, False)
+            Exit Sub
+        End If
+        SendICMP(target, sourceIP, termID)
+    End Sub
+    ''' <summary>
+    ''' As on the switch: each tick reports the echo sent on the previous tick and sends the next
+    ''' one, a copy of _SentICMPecho, through SendPacket; after the fifth the results follow.
+    ''' </summary>
+    Private Sub _icmpTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _icmpTimer.Tick
+        _icmpTimer.Enabled = False
+        If _icmpTimer.Tag > 0 Then
+            If receivedIcmpReply Is Nothing Then
+                TermOutput(".", PingingTermID, False)
+            Else
+                TermOutput("!", PingingTermID, False)
+                _EchoTime.Add(receivedIcmpReply.Age)
+                receivedIcmpReply = Nothing
+                _nrOfcEchosRCV += 1
+            End If
+        Else
+            _icmpTimer.Interval = 1500
+        End If
+
+        If _icmpTimer.Tag < _nrOfEchos Then
+            SendPacket(_SentICMPecho._DestinationIP, _SentICMPecho.Clone(FramePacket.fpTypeEnum.ICMP), _pingIF)
+            _icmpTimer.Tag += 1
+            _icmpTimer.Enabled = True
+        Else
+            _icmpTimer.Tag = 0
+            ShowPingResults(_SentICMPecho._DestinationIP, _nrOfEchos, _nrOfcEchosRCV, _EchoTime, PingingTermID)
+            Form1.terminal(PingingTermID).busy = False
+            Form1.terminal(PingingTermID).Newline()
+            _nrOfEchos = 5
+            _nrOfcEchosRCV = 0
+            PingingTermID = -1
+        End If
+    End Sub
+    Private Sub ShowPingResults(ByVal target As String, ByVal nrOfEchosSND As Integer, ByVal nrOfEchosRCV As Integer, ByVal echoTimes As Collection, ByVal termid As Integer)
+        If echoTimes.Count > 0 Then
+            TermOutput(vbCrLf & "Success rate is " & CInt(nrOfEchosRCV / nrOfEchosSND * 100) & " percent (" & nrOfEchosRCV & "/" & nrOfEchosSND & "), round-trip min/avg/max = ", termid, False)
+            Dim total As Integer
+            Dim minimum As Integer = 1500
+            Dim maximum As Integer = 0
+            Dim age As Integer
+            For x As Integer = 1 To echoTimes.Count
+                ' An age of 0 stands for "<1 ms" and counts as 2, as on the switch.
+                If echoTimes(x) = 0 Then age = 2 Else age = CInt(echoTimes(x))
+                total += age
+                If age < minimum Then minimum = age
+                If age > maximum Then maximum = age
+            Next
+            TermOutput(minimum & "/" & CInt(total / echoTimes.Count) & "/" & maximum & " ms", termid, False)
+        Else
+            TermOutput(vbCrLf & "Success rate is 0 percent (0/" & nrOfEchosSND & ")", termid, False)
+        End If
+        echoTimes.Clear()
+    End Sub
+    Private Sub SendICMP(ByVal targetIP As String, ByVal sourceIP As String, ByVal termID As Integer)
+        Dim icmpPacket As New FramePacket(FramePacket.fpTypeEnum.ICMP)
+        icmpPacket._ICMPtype = 0 'Echo request
+        icmpPacket._SourceIP = sourceIP
+        icmpPacket._DestinationIP = targetIP
+        _SentICMPecho = icmpPacket
+        receivedIcmpReply = Nothing
+        PingingTermID = termID
+        Form1.terminal(termID).busy = True
+        ' Tag starts at 0 so the first tick sends the first echo without reporting a result.
+        _icmpTimer.Tag = 0
+        _icmpTimer.Enabled = True
+    End Sub
 
     Public Sub Delete()
         Finalize()

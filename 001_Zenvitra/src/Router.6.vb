@@ -410,11 +410,13 @@ Partial Public Class Router
             fp._sourceInterface = destportvar
             fp._DestinationInterface = connPort
             fp.Sframe = False
-            ' Only devices of type 2 receive the frame. For types 0 and 1 it goes no further.
+            ' A PC (type 2), router (0) or switch (1) at the far end receives the frame.
             If form1.devinmap(nid).Type = 2 Then
                 form1.pc(form1.devinmap(nid).VnetdevID).ReceiveFPacket(fp)
             ElseIf form1.devinmap(nid).Type = 0 Then
+                form1.router(form1.devinmap(nid).VnetdevID).ReceiveFrame(fp)
             ElseIf form1.devinmap(nid).Type = 1 Then
+                form1.switch(form1.devinmap(nid).VnetdevID).ReceiveFrame(fp)
             End If
             ' The frame goes out on one link at most. Later matching rows are never used.
             Exit Sub

@@ -18,7 +18,8 @@ Partial Public Class Router
 
         Dim pint As Integer
         pint = CInt(port.Substring(8))
-        ' The frame is stamped with this router's addressing only when the line is not down.
+        ' The frame is stamped and handed to the router at the other end only when the line is
+        ' not down.
         If serport(pint).line <> SerialInt.LineUD_enum.down Then
             fp._deviceID = ID
             fp._deviceType = ZenviTraDeviceType.Router
@@ -27,6 +28,7 @@ Partial Public Class Router
             fp.Sframe = True
             fp.Encapsulation = CType(serport(pint).encapsulation, FramePacket.Encaps_enum)
             fp.EncapsulationFR = CType(serport(pint).encapsulationfr, FramePacket.FRencaps_enum)
+            Form1.router(serport(pint).OtherEnd.RouterID).ReceiveSFrame(fp)
         End If
     End Sub
 

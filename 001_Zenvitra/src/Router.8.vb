@@ -15,34 +15,34 @@ Partial Public Class Router
                     Dim i As Integer
                     For i = 0 To 1
                         ' A given intID replaces the loop counter and is used directly as the
-                        ' index into e, so only that port is printed. The block then exits, so a
+                        ' port index into Me(i), so only that port is printed. The block then exits, so a
                         ' call with type "" and intID set never reaches the serial or loopback
                         ' sections.
                         If intID > -1 Then
                             i = intID
                         End If
-                        If e(i).shutdown = "shutdown" Then
-                            shintinfo = shintinfo & e(i).name & " is administratively " & e(i).link.ToString
+                        If Me(i).shutdown = "shutdown" Then
+                            shintinfo = shintinfo & Me(i).name & " is administratively " & Me(i).link.ToString
                         Else
-                            shintinfo = shintinfo & e(i).name & " is " & e(i).link.ToString
+                            shintinfo = shintinfo & Me(i).name & " is " & Me(i).link.ToString
                         End If
-                        shintinfo = shintinfo & ", line protocol is " & e(i).line.ToString & vbCrLf
-                        shintinfo = shintinfo & "  Hardware is Fast Ethernet, address is " & e(i).mac & " (bia " & e(i).mac & ")" & vbCrLf
+                        shintinfo = shintinfo & ", line protocol is " & Me(i).line.ToString & vbCrLf
+                        shintinfo = shintinfo & "  Hardware is Fast Ethernet, address is " & Me(i).mac & " (bia " & Me(i).mac & ")" & vbCrLf
                         ' Comparing with vbNullString treats Nothing and "" alike in Visual Basic,
                         ' so an unset or empty description prints no line.
-                        If e(i).description <> vbNullString Then
-                            shintinfo = shintinfo & "  Description " & e(i).description & vbCrLf
+                        If Me(i).description <> vbNullString Then
+                            shintinfo = shintinfo & "  Description " & Me(i).description & vbCrLf
                         End If
                         ' Same rule for the address: no address line when ip is Nothing or empty.
-                        If e(i).ip <> vbNullString Then
-                            shintinfo = shintinfo & "  Internet address is " & e(i).ip & "/" & IPaddy.GetPrefix(e(i).ipmask) & vbCrLf
+                        If Me(i).ip <> vbNullString Then
+                            shintinfo = shintinfo & "  Internet address is " & Me(i).ip & "/" & IPaddy.GetPrefix(Me(i).ipmask) & vbCrLf
                         End If
                         shintinfo = shintinfo & "  MTU 1500 bytes, BW 10000 Kbit, DLY 1000 usec," & vbCrLf
                         shintinfo = shintinfo & "    reliability 255/255, txload 1/255, rxload 1/255" & vbCrLf
 
                         ' The default and auto settings print the same text. A value outside these
                         ' four cases adds nothing to the line.
-                        Select Case e(i).duplex
+                        Select Case Me(i).duplex
                             Case FastEthernetInt.Duplex_enum.[default]
                                 shintinfo = shintinfo & "  Auto-duplex, "
                             Case FastEthernetInt.Duplex_enum.auto
@@ -52,7 +52,7 @@ Partial Public Class Router
                             Case FastEthernetInt.Duplex_enum.full
                                 shintinfo = shintinfo & "  Full-duplex, "
                         End Select
-                        Select Case e(i).speed
+                        Select Case Me(i).speed
                             Case FastEthernetInt.Speed_enum.[default]
                                 shintinfo = shintinfo & "Auto-speed"
                             Case FastEthernetInt.Speed_enum.auto
@@ -286,7 +286,7 @@ Partial Public Class Router
                         shintinfo = shintinfo & " CSR0  =0x00000004, CSR3  =0x00001044, CSR4  =0x00004915, CSR15 =0x00000000" & vbCrLf
                         shintinfo = shintinfo & " CSR80 =0x0000D900, CSR114=0x00000000, CRDA  =0x03D175A0, CXDA  =0x03D17AE0" & vbCrLf
                         shintinfo = shintinfo & " BCR9 =0x00000000 ("
-                        Select Case e(i).duplex
+                        Select Case Me(i).duplex
                             Case FastEthernetInt.Duplex_enum.[default]
                                 shintinfo = shintinfo & "Auto-duplex"
                             Case FastEthernetInt.Duplex_enum.auto
@@ -300,7 +300,7 @@ Partial Public Class Router
                         shintinfo = shintinfo & " HW filtering information:" & vbCrLf
                         shintinfo = shintinfo & "  Promiscuous Mode Disabled, PHY Addr Enabled, Broadcast Addr Enabled" & vbCrLf
                         ' The MAC is upper-cased here only; ShowInterfaces prints it as stored.
-                        shintinfo = shintinfo & "  PHY Addr=" & e(i).mac.ToUpper & ", Multicast Filter=0x0000 0x0100 0x0000 0x0000" & vbCrLf
+                        shintinfo = shintinfo & "  PHY Addr=" & Me(i).mac.ToUpper & ", Multicast Filter=0x0000 0x0100 0x0000 0x0000" & vbCrLf
                         shintinfo = shintinfo & " amdp2_instance=0x82BFBE38, registers=0x40000000, ib=0x3D17540" & vbCrLf
                         shintinfo = shintinfo & " rx ring entries=32, tx ring entries=64" & vbCrLf
                         shintinfo = shintinfo & " rxring=0x3D175A0, rxr shadow=0x82BFC0AC, rx_head=0, rx_tail=0" & vbCrLf
@@ -403,8 +403,8 @@ Partial Public Class Router
         Dim i As Integer = 0
         For i = 0 To 1
             ' Only the two Fast Ethernet MACs are checked, using the = string comparison, so the
-            ' text must match exactly what e(i).mac holds.
-            If e(i).mac = macaddy Then Return True
+            ' text must match exactly what Me(i).mac holds.
+            If Me(i).mac = macaddy Then Return True
         Next
 
         For i = 0 To 3

@@ -122,9 +122,9 @@ Partial Public Class Router
             ' Serial ports 0 to 3 and FastEthernet ports 0 to 1 are the only physical candidates;
             ' ports that are down or have no IP are skipped.
             For serportnr = 0 To 3
-                If get_serport(serportnr).line = SerialInt.LineUD_enum.up Then
-                    If Not get_serport(serportnr).ip = Nothing Then
-                        IPadd.Add(get_serport(serportnr).ip)
+                If serport(serportnr).line = SerialInt.LineUD_enum.up Then
+                    If Not serport(serportnr).ip = Nothing Then
+                        IPadd.Add(serport(serportnr).ip)
                     End If
                 End If
             Next
@@ -346,7 +346,7 @@ REM Otherwise use the given one.
 
     Public Sub BindACL(ByVal aclNR As Integer, ByVal portType As String, ByVal portID As Integer, ByVal direction As ipACLinout)
         If portType = "serial" Then
-            For Each thisACL As SerialInt.AccessGroup In Me.get_serport(portID).ipAccessGroups
+            For Each thisACL As SerialInt.AccessGroup In Me.serport(portID).ipAccessGroups
                 ' Binding the same number in the same direction twice is ignored; one number may
                 ' still be bound once in each direction.
                 If thisACL.Number = aclNR And CType(thisACL.direction, ipACLinout) = direction Then Exit Sub
@@ -354,7 +354,7 @@ REM Otherwise use the given one.
             Dim newaccessgroup As New SerialInt.AccessGroup
             newaccessgroup.direction = CType(direction, SerialInt.ipACLinout)
             newaccessgroup.Number = aclNR
-            Me.get_serport(portID).ipAccessGroups.Add(newaccessgroup)
+            Me.serport(portID).ipAccessGroups.Add(newaccessgroup)
             Exit Sub
 
         ElseIf portType = "fa" Then
@@ -376,12 +376,12 @@ REM Otherwise use the given one.
 
     Public Sub UnBindACL(ByVal aclNR As Integer, ByVal portType As String, ByVal portID As Integer, ByVal direction As ipACLinout)
         If portType = "serial" Then
-            For Each thisACL As SerialInt.AccessGroup In Me.get_serport(portID).ipAccessGroups
+            For Each thisACL As SerialInt.AccessGroup In Me.serport(portID).ipAccessGroups
                 ' The removal is followed at once by Exit Sub, so the enumeration never continues
                 ' over the changed list.
                 If thisACL.Number = aclNR And CType(thisACL.direction, ipACLinout) = direction Then
-                    Me.get_serport(portID).ipAccessGroups.Remove(thisACL)
-                    Me.get_serport(portID).ipAccessGroups.TrimExcess()
+                    Me.serport(portID).ipAccessGroups.Remove(thisACL)
+                    Me.serport(portID).ipAccessGroups.TrimExcess()
                     Exit Sub
                 End If
             Next

@@ -177,6 +177,12 @@ Partial Public Class Router
 
         'startup-config, running-config are initialized with defaults when new router is created
         _startupconfig = New rtStartupConfig(Me.ID)
+        'Dtables
+        _dtCDP = New dsTables.dtCDPDataTable
+        _dtARP = New dsTables.dtArpDataTable
+        _dtMAC = New dsTables.dtMACDataTable
+        _dtRoute = New dsTables.dtRoutingDataTable
+        _dtOSPFneighbors = New dsTables.dtOSPFneighborsDataTable
         ' Only from here on does the upsecs setter start ageing tables and sending updates.
         _booted = True
 
@@ -808,15 +814,535 @@ Partial Public Class Router
     End Sub
     Public Sub Shutdown()
     End Sub
-    Public Sub CompleteCommand(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
-    End Sub
-    Public Function FinalCommand(ByVal command As String) As String
-        Return command
+#Region "Command line"
+    ' Command lists of the console, one per prompt sign; the word notation is described in
+    ' CLIcommands.vb. FastEthernet ports are named 0/1 and 0/2, serial ports 1/0 to 1/3.
+    Private Shared ReadOnly cliShow() As String = {
+        "show version", "show clock", "show sessions", "show users",
+        "show interfaces", "show interfaces FastEthernet 0/<1-2>", "show interfaces Serial 1/<0-3>", "show interfaces Loopback <0-2147483647>",
+        "show cdp", "show cdp neighbors", "show cdp neighbors detail", "show cdp entry WORD", "show cdp entry WORD protocols|version",
+        "show cdp traffic", "show cdp interface",
+        "show ip route", "show ip route rip|ospf|eigrp|static|connected|summary", "show ip protocols", "show ip arp", "show arp"}
+    Private Shared ReadOnly cliUser() As String = cliShow.Concat(New String() {
+        "enable", "exit", "logout", "ping WORD", "telnet WORD", "traceroute WORD", "help"}).ToArray
+    Private Shared ReadOnly cliPriv() As String = cliUser.Concat(New String() {
+        "disable", "configure terminal",
+        "copy running-config startup-config", "copy startup-config running-config", "write", "write memory", "write erase",
+        "erase startup-config", "reload", "clock set LINE", "dir", "dir flash:|nvram:",
+        "debug cdp packets", "debug arp", "undebug cdp packets", "undebug arp", "undebug all",
+        "clear cdp counters", "clear cdp table", "clear arp-cache", "clear ip route *|rip|ospf|eigrp|static", "clear ip route A.B.C.D",
+        "clear mac-address-table", "clear mac-address-table dynamic",
+        "show running-config", "show startup-config", "show flash", "show debugging",
+        "show controllers", "show controllers FastEthernet 0/<1-2>", "show controllers Serial 1/<0-3>",
+        "show access-lists", "show access-lists <1-2699>", "show ip access-lists", "show ip access-lists <1-2699>",
+        "show mac-address-table", "show mac-address-table aging-time|count|dynamic|static|address|interface|vlan",
+        "show ip ospf", "show ip ospf neighbor|database|interface|border-routers|virtual-links"}).ToArray
+    Private Shared ReadOnly cliConfig() As String = {
+        "hostname WORD", "enable secret WORD", "enable password WORD", "no enable secret", "no enable password",
+        "service password-encryption", "no service password-encryption", "username WORD password WORD", "no username WORD",
+        "line console 0", "line vty 0 4",
+        "cdp run", "no cdp run", "cdp timer <5-254>", "cdp holdtime <10-255>",
+        "interface FastEthernet 0/<1-2>", "interface Serial 1/<0-3>", "interface Loopback <0-2147483647>", "no interface Loopback <0-2147483647>",
+        "ip routing", "no ip routing", "ip route A.B.C.D A.B.C.D A.B.C.D",
+        "router rip", "router ospf <1-65535>", "router eigrp <1-65535>", "no router rip", "no router ospf <1-65535>", "no router eigrp <1-65535>",
+        "access-list <1-99>|<1300-1999> permit|deny A.B.C.D", "access-list <1-99>|<1300-1999> permit|deny A.B.C.D A.B.C.D",
+        "access-list <1-99>|<1300-1999> permit|deny host A.B.C.D", "access-list <1-99>|<1300-1999> permit|deny any",
+        "access-list <100-199>|<2000-2699> permit|deny LINE", "no access-list <1-2699>",
+        "ip http server", "no ip http server", "ip http port <0-65535>", "ip default-gateway A.B.C.D", "no ip default-gateway",
+        "config-register WORD", "exit", "end"}
+    Private Shared ReadOnly cliIf() As String = {
+        "ip address A.B.C.D A.B.C.D", "no ip address", "shutdown", "no shutdown", "description LINE", "no description",
+        "bandwidth <1-10000000>", "cdp enable", "no cdp enable", "exit", "end"}
+    ' FastEthernet and serial ports only.
+    Private Shared ReadOnly cliIfPort() As String = {
+        "keepalive", "keepalive <0-32767>", "no keepalive", "ip split-horizon", "no ip split-horizon",
+        "ip access-group <1-2699> in|out", "no ip access-group <1-2699> in|out"}
+    Private Shared ReadOnly cliIfFa() As String = {"speed 10|100|auto", "duplex auto|full|half"}
+    Private Shared ReadOnly cliIfSerial() As String = {"clock rate <300-8000000>", "encapsulation hdlc|ppp|frame-relay"}
+    Private Shared ReadOnly cliLine() As String = {"password WORD", "no password", "login", "no login", "exit", "end"}
+    Private Shared ReadOnly cliPassive() As String = {
+        "passive-interface FastEthernet 0/<1-2>", "passive-interface Serial 1/<0-3>", "passive-interface Loopback <0-2147483647>",
+        "no passive-interface FastEthernet 0/<1-2>", "no passive-interface Serial 1/<0-3>", "no passive-interface Loopback <0-2147483647>"}
+    Private Shared ReadOnly cliRip() As String = cliPassive.Concat(New String() {
+        "network A.B.C.D", "no network A.B.C.D", "version 1|2", "no version", "timers basic <0-2147483647> <1-2147483647> <0-2147483647> <1-2147483647>",
+        "exit", "end"}).ToArray
+    Private Shared ReadOnly cliOspf() As String = cliPassive.Concat(New String() {
+        "network A.B.C.D A.B.C.D area <0-2147483647>", "router-id A.B.C.D", "exit", "end"}).ToArray
+    Private Shared ReadOnly cliEigrp() As String = {"network A.B.C.D", "exit", "end"}
+    Private lineType As String = "" 'con or vty, for (config-line)#
+    Private routerType As String = "" 'rip, ospf or eigrp, for (config-router)#
+    Private enableTermID As Integer = -1 'terminal whose next line is the enable password
+    Private loginDone As New List(Of Terminal) 'consoles that passed the line password
+    Private lastPSign As String = ">" 'mode of the last line parsed, for FinalCommand
+
+    Private Function CLIcommandList(ByVal PSign As String) As String()
+        Select Case PSign
+            Case ">"
+                Return cliUser
+            Case "#"
+                Return cliPriv
+            Case "(config)#"
+                Return cliConfig
+            Case "(config-if)#"
+                If intFA > -1 Then Return cliIf.Concat(cliIfPort).Concat(cliIfFa).ToArray
+                If intSER > -1 Then Return cliIf.Concat(cliIfPort).Concat(cliIfSerial).ToArray
+                Return cliIf
+            Case "(config-line)#"
+                Return cliLine
+            Case "(config-router)#"
+                If routerType = "rip" Then Return cliRip
+                If routerType = "ospf" Then Return cliOspf
+                Return cliEigrp
+        End Select
+        Return New String() {}
     End Function
+
+    ' The FastEthernet, serial or loopback interface chosen in (config-if)#.
+    Private Function CLIinterface() As Object
+        If intFA > -1 Then Return Me(intFA)
+        If intSER > -1 Then Return serport(intSER)
+        For Each lb As LoopbackIF In loopbackInt
+            If lb.ID = intLoop Then Return lb
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub CLIupdateRoutes()
+        If Not iprouting Then Exit Sub
+        If intFA > -1 Then
+            UpdateRoutes4LocalInts(intFA, "fa")
+        ElseIf intSER > -1 Then
+            UpdateRoutes4LocalInts(intSER, "serial")
+        Else
+            UpdateRoutes4LocalInts(intLoop, "loopback")
+        End If
+    End Sub
+
+    Public Sub CompleteCommand(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+        Dim completed As String = CLIcommands.Complete(command, CLIcommandList(PSign))
+        If completed <> command Then Form1.terminal(termID).ReplaceLine(completed)
+    End Sub
+    ''' <summary>
+    ''' The command with its abbreviated words written out, in the mode of the last parsed line.
+    ''' </summary>
+    Public Function FinalCommand(ByVal command As String) As String
+        Return CLIcommands.Expand(command, CLIcommandList(lastPSign))
+    End Function
+    ''' <summary>
+    ''' Runs one console line. Output begins with CrLf; the Terminal prints the prompt afterwards,
+    ''' and a mode change sets the terminal's promptsign.
+    ''' </summary>
     Public Sub ParseCommand(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+        Dim w() As String = Nothing
+        Dim message As String = ""
+        Dim cmd As String
+        Dim intf As Object
+        Dim n As Integer
+        Dim priv As ipACLdenypermit
+        Dim rmatch As RouteMatch
+        lastPSign = PSign
+        ' The console asks for the line password once per session when login is set.
+        If conlogin = "login" And consolepassword <> Nothing And Not loginDone.Contains(Form1.terminal(termID)) Then
+            If command = consolepassword Then
+                loginDone.Add(Form1.terminal(termID))
+            Else
+                TermOutput(vbCrLf & vbCrLf & "User Access Verification" & vbCrLf & vbCrLf & "Password:", termID, False)
+            End If
+            Exit Sub
+        End If
+        ' The line after "enable" is the password; the secret wins over the password.
+        If enableTermID = termID Then
+            enableTermID = -1
+            If (secret <> Nothing And command = secret) Or (secret = Nothing And command = password) Then
+                ChangeCLIMode(CLImodeEnum.privileged, termID)
+            Else
+                TermOutput(vbCrLf & "% Bad secrets", termID, False)
+            End If
+            Exit Sub
+        End If
+        cmd = CLIcommands.Match(command, CLIcommandList(PSign), hostname & PSign, w, message)
+        If cmd = "" Then
+            ' The sub-modes also take the global commands, which leave them for (config)#.
+            If PSign.StartsWith("(config-") AndAlso CLIcommands.Match(command, cliConfig, "", w, "") <> "" Then
+                ExitConfigMode(hostname & PSign)
+                ChangeCLIMode(CLImodeEnum.globalconfig, termID)
+                ParseCommand(command, "(config)#", termID)
+                Exit Sub
+            End If
+            TermOutput(message, termID, False)
+            Exit Sub
+        End If
+
+        Select Case cmd
+            ' user and privileged mode
+            Case "enable"
+                If PSign = ">" And (secret <> Nothing Or password <> Nothing) Then
+                    enableTermID = termID
+                    TermOutput(vbCrLf & "Password:", termID, False)
+                Else
+                    ChangeCLIMode(CLImodeEnum.privileged, termID)
+                End If
+            Case "disable"
+                ChangeCLIMode(CLImodeEnum.user, termID)
+            Case "exit", "end"
+                If PSign = ">" Or PSign = "#" Then
+                    ' Leaving the console ends the session.
+                    loginDone.Remove(Form1.terminal(termID))
+                    ChangeCLIMode(CLImodeEnum.user, termID)
+                    NewTermSession(termID, 0)
+                ElseIf PSign = "(config)#" Or cmd = "end" Then
+                    ExitConfigMode(hostname & PSign)
+                    If PSign <> "(config)#" Then ExitConfigMode(hostname & "(config)#")
+                    ChangeCLIMode(CLImodeEnum.privileged, termID)
+                Else
+                    ExitConfigMode(hostname & PSign)
+                    ChangeCLIMode(CLImodeEnum.globalconfig, termID)
+                End If
+            Case "logout"
+                loginDone.Remove(Form1.terminal(termID))
+                ChangeCLIMode(CLImodeEnum.user, termID)
+                NewTermSession(termID, 0)
+            Case "help"
+                showHelp(termID)
+            Case "ping WORD"
+                PingSub(w(1), termID)
+            Case "telnet WORD"
+                Telnet_cmd(termID, w(1), PSign)
+            Case "traceroute WORD"
+                TraceRoute_cmd(termID, w(1))
+            Case "configure terminal"
+                ChangeCLIMode(CLImodeEnum.globalconfig, termID)
+            Case "copy running-config startup-config", "write", "write memory"
+                CopyRunStart(termID)
+            Case "copy startup-config running-config"
+                CopyStartRun()
+            Case "write erase", "erase startup-config"
+                EraseStartup()
+                TermOutput(vbCrLf & "[OK]" & vbCrLf & "Erase of nvram: complete", termID, False)
+            Case "reload"
+                ' A new config-register value applies from here on.
+                If _configregchanged Then configreg = _configregnew : _configregchanged = False
+                reload()
+                loginDone.Clear()
+                ChangeCLIMode(CLImodeEnum.user, termID)
+                reload2(PSign, termID)
+            Case "clock set LINE"
+                ClockCommand(termID, True, w(2))
+            Case "dir"
+                Dir(termID)
+            Case "dir flash:|nvram:"
+                Dir(termID, w(1))
+            Case "debug cdp packets", "debug arp"
+                Debugcmd(cmd.Substring(6), True)
+            Case "undebug cdp packets", "undebug arp"
+                Debugcmd(cmd.Substring(8), False)
+            Case "undebug all"
+                Debugcmd("cdp packets", False)
+                Debugcmd("arp", False)
+            Case "clear cdp counters"
+                ClearCDPcounters(termID)
+            Case "clear cdp table"
+                ClearCDPtable(termID)
+            Case "clear arp-cache"
+                ClearARP()
+            Case "clear ip route *|rip|ospf|eigrp|static"
+                If w(3) = "*" Then ClearIProute(termID) Else ClearIProute(termID, w(3))
+            Case "clear ip route A.B.C.D"
+                ClearIProute(termID, "", w(3))
+            Case "clear mac-address-table", "clear mac-address-table dynamic"
+                FlushCAM()
+            ' show
+            Case "show version"
+                ShowVersion(termID)
+            Case "show clock"
+                ClockCommand(termID, False)
+            Case "show sessions"
+                ShowSessions(termID)
+            Case "show users"
+                ShowUsers(termID)
+            Case "show running-config"
+                ShowRunning(termID)
+            Case "show startup-config"
+                ShowStartup(termID)
+            Case "show flash"
+                ShowFlash(termID)
+            Case "show debugging"
+                ShowDebugging(termID)
+            Case "show interfaces"
+                ShowInterfaces("", termID)
+            Case "show interfaces FastEthernet 0/<1-2>"
+                ShowInterfaces("", termID, CInt(w(3).Substring(2)) - 1, "", "fa")
+            Case "show interfaces Serial 1/<0-3>"
+                ShowInterfaces("", termID, CInt(w(3).Substring(2)), "", "serial")
+            Case "show interfaces Loopback <0-2147483647>"
+                ShowInterfaces("", termID, CInt(w(3)), "", "loopback")
+            Case "show controllers"
+                ShowControllers("", termID)
+            Case "show controllers FastEthernet 0/<1-2>"
+                ShowControllers("", termID, CInt(w(3).Substring(2)) - 1, "", "fa")
+            Case "show controllers Serial 1/<0-3>"
+                ShowControllers("", termID, CInt(w(3).Substring(2)), "", "serial")
+            Case "show cdp"
+                ShowCDP(termID)
+            Case "show cdp neighbors", "show cdp traffic", "show cdp interface"
+                ShowCDP(termID, w(2))
+            Case "show cdp neighbors detail"
+                ShowCDP(termID, "neighbors detail")
+            Case "show cdp entry WORD"
+                ShowCDP(termID, "entry", w(3))
+            Case "show cdp entry WORD protocols|version"
+                ShowCDP(termID, "entry", w(3), w(4))
+            Case "show ip route"
+                ShowIProute(termID)
+            Case "show ip route rip|ospf|eigrp|static|connected|summary"
+                ShowIProute(termID, "", "", w(3))
+            Case "show ip protocols"
+                ShowIPprotocols(termID)
+            Case "show ip arp", "show arp"
+                ShowArp(termID)
+            Case "show access-lists", "show ip access-lists"
+                showIPaccesslists(termID)
+            Case "show access-lists <1-2699>"
+                showIPaccesslists(termID, CInt(w(2)))
+            Case "show ip access-lists <1-2699>"
+                showIPaccesslists(termID, CInt(w(3)))
+            Case "show mac-address-table"
+                ShowMACtable(termID)
+            Case "show mac-address-table aging-time|count|dynamic|static|address|interface|vlan"
+                ShowMACtable(termID, w(2))
+            Case "show ip ospf"
+                ShowIPOSPF(termID)
+            Case "show ip ospf neighbor|database|interface|border-routers|virtual-links"
+                Select Case w(3)
+                    Case "neighbor"
+                        ShowOSPFNeighbors(termID)
+                    Case "database"
+                        ShowOSPFDatabase(termID)
+                    Case "interface"
+                        ShowOSPFInterface(termID)
+                    Case "border-routers"
+                        ShowOSPFBorderRouters(termID)
+                    Case "virtual-links"
+                        ShowOSPFVirtualLinks(termID)
+                End Select
+
+            ' (config)#
+            Case "hostname WORD"
+                ChangeHostname(FinalCommand(command), PSign, termID)
+            Case "enable secret WORD"
+                secret = w(2)
+            Case "enable password WORD"
+                password = w(2)
+            Case "no enable secret"
+                secret = Nothing
+            Case "no enable password"
+                password = Nothing
+            Case "service password-encryption", "no service password-encryption"
+                servPWencrypt = cmd
+            Case "username WORD password WORD"
+                AddUser(w(1), w(3))
+            Case "no username WORD"
+                DelUser(w(2))
+            Case "line console 0", "line vty 0 4"
+                lineType = w(1).Substring(0, 3)
+                ChangeCLIMode(CLImodeEnum.lineconfig, termID)
+            Case "cdp run"
+                cdprun = True
+            Case "no cdp run"
+                cdprun = False
+            Case "cdp timer <5-254>"
+                cdptimer = CInt(w(2))
+            Case "cdp holdtime <10-255>"
+                cdpholdtime = CInt(w(2))
+            Case "interface FastEthernet 0/<1-2>", "interface Serial 1/<0-3>", "interface Loopback <0-2147483647>"
+                ' The interface chosen before is forgotten first.
+                ExitConfigMode(hostname & "(config-if)#")
+                If w(1) = "FastEthernet" Then
+                    intFA = CInt(w(2).Substring(2)) - 1
+                ElseIf w(1) = "Serial" Then
+                    intSER = CInt(w(2).Substring(2))
+                Else
+                    intLoop = CInt(w(2))
+                    If CLIinterface() Is Nothing Then AddLoopBackIF(intLoop)
+                End If
+                ChangeCLIMode(CLImodeEnum.interfaceconfig, termID)
+            Case "no interface Loopback <0-2147483647>"
+                DelLoopBackIF(CInt(w(3)))
+            Case "ip routing"
+                iprouting = True
+            Case "no ip routing"
+                iprouting = False
+            Case "ip route A.B.C.D A.B.C.D A.B.C.D"
+                ' The route leaves through the interface that reaches the next hop, if any does.
+                rmatch = GetRouteMatch(w(4))
+                AddRoute("S", IPaddy.GetNetworkAddress(w(2), w(3)), IPaddy.GetPrefix(w(3)), 0, If(rmatch.success, rmatch.outgoingIF, ""), w(4))
+            Case "router rip"
+                routerrip = True
+                routerType = "rip"
+                Form1.terminal(termID).promptsign = "(config-router)#"
+            Case "router ospf <1-65535>"
+                routerOSPF = True
+                _OSPFprocessID = CInt(w(2))
+                routerType = "ospf"
+                Form1.terminal(termID).promptsign = "(config-router)#"
+            Case "router eigrp <1-65535>"
+                routereigrp = True
+                _routerEIGRP_AS = CInt(w(2))
+                routerType = "eigrp"
+                Form1.terminal(termID).promptsign = "(config-router)#"
+            Case "no router rip"
+                routerrip = False
+            Case "no router ospf <1-65535>"
+                routerOSPF = False
+            Case "no router eigrp <1-65535>"
+                routereigrp = False
+            Case "access-list <1-99>|<1300-1999> permit|deny A.B.C.D", "access-list <1-99>|<1300-1999> permit|deny A.B.C.D A.B.C.D",
+                 "access-list <1-99>|<1300-1999> permit|deny host A.B.C.D", "access-list <1-99>|<1300-1999> permit|deny any"
+                If w(2) = "permit" Then priv = ipACLdenypermit.permit Else priv = ipACLdenypermit.deny
+                If w(3) = "host" Then
+                    AddACLEntry(True, CInt(w(1)), priv, w(4), "0.0.0.0", True, -1, "", "", "", -1, termID)
+                ElseIf w(3) = "any" Then
+                    AddACLEntry(True, CInt(w(1)), priv, "0.0.0.0", "255.255.255.255", False, -1, "", "", "", -1, termID)
+                ElseIf w.Length = 5 Then
+                    AddACLEntry(True, CInt(w(1)), priv, w(3), w(4), False, -1, "", "", "", -1, termID)
+                Else
+                    AddACLEntry(True, CInt(w(1)), priv, w(3), "0.0.0.0", False, -1, "", "", "", -1, termID)
+                End If
+            Case "access-list <100-199>|<2000-2699> permit|deny LINE"
+                ' AddACLEntry builds standard lists only.
+                If w(2) = "permit" Then priv = ipACLdenypermit.permit Else priv = ipACLdenypermit.deny
+                AddACLEntry(False, CInt(w(1)), priv, "", "", False, -1, "", "", "", -1, termID)
+            Case "no access-list <1-2699>"
+                n = CInt(w(2))
+                DelACL(n < 100 Or (n > 1299 And n < 2000), n)
+            Case "ip http server", "no ip http server"
+                httpserver = cmd
+            Case "ip http port <0-65535>"
+                httpport = CInt(w(3))
+            Case "ip default-gateway A.B.C.D"
+                defaultgateway = w(2)
+            Case "no ip default-gateway"
+                defaultgateway = Nothing
+            Case "config-register WORD"
+                ' Shown by show version and taken over at the next reload.
+                _configregnew = w(1)
+                _configregchanged = (w(1) <> configreg)
+
+            ' (config-if)#
+            Case "ip address A.B.C.D A.B.C.D"
+                intf = CLIinterface()
+                intf.ip = w(2)
+                intf.ipmask = w(3)
+                CLIupdateRoutes()
+            Case "no ip address"
+                intf = CLIinterface()
+                intf.ip = Nothing
+                intf.ipmask = Nothing
+                CLIupdateRoutes()
+            Case "shutdown", "no shutdown"
+                CLIinterface().shutdown = cmd
+                CLIupdateRoutes()
+            Case "description LINE"
+                CLIinterface().description = w(1)
+            Case "no description"
+                CLIinterface().description = Nothing
+            Case "bandwidth <1-10000000>"
+                CLIinterface().bandwidth = CInt(w(1))
+            Case "cdp enable", "no cdp enable"
+                CLIinterface().cdpenable = (cmd = "cdp enable")
+            Case "keepalive"
+                CLIinterface().keepalive = True
+            Case "keepalive <0-32767>"
+                intf = CLIinterface()
+                intf.keepalive = True
+                intf.keepaliveperiod = CInt(w(1))
+            Case "no keepalive"
+                CLIinterface().keepalive = False
+            Case "ip split-horizon", "no ip split-horizon"
+                CLIinterface().ipSplitHorizon = (cmd = "ip split-horizon")
+            Case "ip access-group <1-2699> in|out"
+                If intFA > -1 Then
+                    BindACL(CInt(w(2)), "fa", intFA, If(w(3) = "in", ipACLinout.in, ipACLinout.out))
+                Else
+                    BindACL(CInt(w(2)), "serial", intSER, If(w(3) = "in", ipACLinout.in, ipACLinout.out))
+                End If
+            Case "no ip access-group <1-2699> in|out"
+                If intFA > -1 Then
+                    UnBindACL(CInt(w(3)), "fa", intFA, If(w(4) = "in", ipACLinout.in, ipACLinout.out))
+                Else
+                    UnBindACL(CInt(w(3)), "serial", intSER, If(w(4) = "in", ipACLinout.in, ipACLinout.out))
+                End If
+            Case "speed 10|100|auto"
+                Select Case w(1)
+                    Case "10"
+                        Me(intFA).speed = FastEthernetInt.Speed_enum.ten
+                    Case "100"
+                        Me(intFA).speed = FastEthernetInt.Speed_enum.hundred
+                    Case "auto"
+                        Me(intFA).speed = FastEthernetInt.Speed_enum.auto
+                End Select
+            Case "duplex auto|full|half"
+                Me(intFA).duplex = [Enum].Parse(GetType(FastEthernetInt.Duplex_enum), w(1))
+            Case "clock rate <300-8000000>"
+                serport(intSER).clockrate = CInt(w(2))
+            Case "encapsulation hdlc|ppp|frame-relay"
+                Select Case w(1)
+                    Case "hdlc"
+                        serport(intSER).encapsulation = SerialInt.Encaps_enum.HDLC
+                    Case "ppp"
+                        serport(intSER).encapsulation = SerialInt.Encaps_enum.PPP
+                    Case "frame-relay"
+                        serport(intSER).encapsulation = SerialInt.Encaps_enum.FrameRelay
+                End Select
+
+            ' (config-line)#
+            Case "password WORD", "no password"
+                If cmd = "password WORD" Then bla = w(1) Else bla = Nothing
+                If lineType = "con" Then consolepassword = bla Else vtypassword = bla
+                ' The session that sets the password is already logged in.
+                If Not loginDone.Contains(Form1.terminal(termID)) Then loginDone.Add(Form1.terminal(termID))
+            Case "login", "no login"
+                If cmd = "login" Then bla = "login" Else bla = Nothing
+                If lineType = "con" Then conlogin = bla Else vtylogin = bla
+                If Not loginDone.Contains(Form1.terminal(termID)) Then loginDone.Add(Form1.terminal(termID))
+
+            ' (config-router)#
+            Case "network A.B.C.D"
+                If routerType = "rip" Then
+                    AddNetwork(0, w(1))
+                ElseIf Not _eigrpnetworks.Contains(w(1)) Then
+                    _eigrpnetworks.Add(w(1))
+                End If
+            Case "no network A.B.C.D"
+                DelNetwork(0, w(2))
+            Case "version 1|2"
+                ripversion = CInt(w(1))
+            Case "no version"
+                ripversion = 0
+            Case "timers basic <0-2147483647> <1-2147483647> <0-2147483647> <1-2147483647>"
+                riptimer_update = CInt(w(2))
+                riptimer_invalid = CInt(w(3))
+                riptimer_holddown = CInt(w(4))
+                riptimer_flush = CInt(w(5))
+            Case "passive-interface FastEthernet 0/<1-2>", "passive-interface Serial 1/<0-3>", "passive-interface Loopback <0-2147483647>"
+                AddPassiveInterface(w(1) & w(2), routerType)
+            Case "no passive-interface FastEthernet 0/<1-2>", "no passive-interface Serial 1/<0-3>", "no passive-interface Loopback <0-2147483647>"
+                DelPassiveInterface(w(2) & w(3), routerType)
+            Case "network A.B.C.D A.B.C.D area <0-2147483647>"
+                Dim netw As New ospfNetwork
+                netw.network = w(1)
+                netw.wildcard = w(2)
+                netw.area = CInt(w(4))
+                _ospfnetworks.Add(netw)
+            Case "router-id A.B.C.D"
+                OSPFrouterID = w(1)
+                OSPFrouterIDconfigured = True
+        End Select
     End Sub
     Public Sub HelpQ(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+        TermOutput(CLIcommands.Help(command, CLIcommandList(PSign)), termID, False)
     End Sub
+#End Region
     Public Sub ClockCommand(ByVal termID As Integer, ByVal setclock As Boolean, Optional ByVal timedate As String = "")
         ' The milliseconds shown are random (0 to 998) and are not kept in Clock.
         Dim r As New Random

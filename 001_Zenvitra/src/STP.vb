@@ -447,6 +447,8 @@ skip:
             Me.Running = False
             Me.Finalize()
         End Try
+        ' The switch sends the TCN out of the root port.
+        Form1.switch(switchID).SendSTPads(tcnPacket)
 
 
 
@@ -863,6 +865,7 @@ skip:
         Catch ex As Exception
 
         End Try
+        Form1.switch(switchID).SendSTPads(configPacket)
 
 
     End Sub

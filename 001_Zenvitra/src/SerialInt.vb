@@ -134,11 +134,12 @@ Public Class SerialInt
         End Get
         Set(ByVal value As String)
             ' Only the two moves between "shutdown" and "no shutdown" change anything. Repeating
-            ' the current state, or any other string, is ignored. Turning up raises no signal;
-            ' DoCTSRTScheck does that.
+            ' the current state, or any other string, is ignored. Turning up runs DoCTSRTScheck,
+            ' which finds the far end and raises this end's signal.
             If _serialintShutdown = "shutdown" And value = "no shutdown" Then
                 'Turn up
                 _serialintShutdown = "no shutdown"
+                Me.DoCTSRTScheck()
             ElseIf _serialintShutdown = "no shutdown" And value = "shutdown" Then
                 'Turn down
                 _serialintShutdown = "shutdown"
@@ -157,12 +158,13 @@ Public Class SerialInt
     End Property
 
     ''' <summary>
-    ''' Raises this end's own handshake signal when the port is not shut, and drops it otherwise.
-    ''' Call it after changing shutdown to bring the link up.
+    ''' Finds the far end on the map, then raises this end's own handshake signal when the port is
+    ''' not shut, and drops it otherwise.
     ''' </summary>
     Public Sub DoCTSRTScheck()
         'possible clickface
         'Preference : set shut first then no shut
+        Me.FindOtherEnd()
         If shutdown = "no shutdown" Then
             If Me.DCE Then
                 Me.CTS = True
@@ -174,6 +176,47 @@ Public Class SerialInt
         End If
     End Sub
 
+    ''' <summary>
+    ''' Looks up the map connection on this port (the map names it "Serial 1/0", this port is
+    ''' "Serial1/0"). When its far end is a serial port of a router, both ends are marked
+    ''' connected to each other; the end on side a of the connection is the DCE. Otherwise this
+    ''' end is disconnected.
+    ''' </summary>
+    Private Sub FindOtherEnd()
+        Dim iconid As Integer = Form1.getIconinMapID(Me.routerID, 0)
+        Dim otherIcon As Integer = -1
+        Dim otherPort As String = ""
+        Dim sideA As Boolean
+        For Each dr As DataRow In Form1.connDS.Connections
+            If dr("iconIDa") = iconid And dr("porta").ToString.Replace(" ", "") = Me.name Then
+                otherIcon = dr("iconIDb") : otherPort = dr("portb") : sideA = True
+                Exit For
+            ElseIf dr("iconIDb") = iconid And dr("portb").ToString.Replace(" ", "") = Me.name Then
+                otherIcon = dr("iconIDa") : otherPort = dr("porta") : sideA = False
+                Exit For
+            End If
+        Next
+        If otherIcon = -1 OrElse Form1.devinmap(otherIcon).Type <> 0 OrElse Not otherPort.StartsWith("Serial") OrElse Form1.router(Form1.devinmap(otherIcon).VnetdevID) Is Nothing Then
+            If connected Then connected = False
+            Exit Sub
+        End If
+        Me.OtherEnd = New OtherEndStruct(Form1.devinmap(otherIcon).VnetdevID, CInt(otherPort.Substring(otherPort.IndexOf("/") + 1)))
+        Me.DCE = sideA
+        Me.connected = True
+        With Me.OtherEndPort()
+            .OtherEnd = New OtherEndStruct(Me.routerID, Me.ID)
+            .DCE = Not sideA
+            .connected = True
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The serial port at the far end, as OtherEnd gives it.
+    ''' </summary>
+    Private Function OtherEndPort() As SerialInt
+        Return Form1.router(Me.OtherEnd.RouterID).serport(Me.OtherEnd.SerPortID)
+    End Function
+
     Public Property CTS() As Boolean
         Get
             Return _serialintCTS
@@ -181,7 +224,7 @@ Public Class SerialInt
         Set(ByVal value As Boolean)
             ' Only a real change is handled, so repeated writes do not rerun DoLinkCheck. A shut
             ' DCE end cannot hold CTS high: the write is undone below, but the link is still
-            ' rechecked.
+            ' rechecked. The far end sees the same signal on the cable.
             If Not _serialintCTS = value Then
                 _serialintCTS = value
                 'Correction 1 : DCE must not modify CTS if int is shutdown
@@ -191,6 +234,7 @@ Public Class SerialInt
                     End If
                 End If
                 Me.DoLinkCheck()
+                If connected Then Me.OtherEndPort().CTS = _serialintCTS
             End If
         End Set
     End Property
@@ -210,6 +254,7 @@ Public Class SerialInt
                     End If
                 End If
                 Me.DoLinkCheck()
+                If connected Then Me.OtherEndPort().RTS = _serialintRTS
             End If
         End Set
     End Property
@@ -250,6 +295,9 @@ Public Class SerialInt
             Return _linkUD
         End Get
         Set(ByVal value As LinkUD_enum)
+            ' Line follows link.
+            _linkUD = value
+            Me.DoLineCheck()
         End Set
     End Property
 
@@ -260,6 +308,8 @@ Public Class SerialInt
         Set(ByVal value As Integer)
             _serialintClockrate = value
             Me.DoLineCheck()
+            ' The far end's line runs on this clock too.
+            If connected Then Me.OtherEndPort().DoLineCheck()
         End Set
     End Property
 
@@ -288,6 +338,7 @@ Public Class SerialInt
     Public Function CheckLine() As Boolean
         If link = LinkUD_enum.down Then Return False
         If CheckDCEclock() Then
+            Return True
         Else
             'Clockrate error : Down
             Return False
@@ -295,8 +346,13 @@ Public Class SerialInt
         Return False
     End Function
 
+    ''' <summary>
+    ''' The DCE end gives the clock: this end's clock rate on a DCE, the far end's on a DTE.
+    ''' </summary>
     Public Function CheckDCEclock() As Boolean
-        Return False
+        If Me.DCE Then Return Me.clockrate > 0
+        If Not connected Then Return False
+        Return Me.OtherEndPort().clockrate > 0
     End Function
 
     Public Property line() As LineUD_enum
@@ -312,16 +368,17 @@ Public Class SerialInt
 
             Finally
                 ' The connection row is matched on either side, a or b, by this router's map icon
-                ' and this port's name. Only the first match is updated.
+                ' and this port's name (the map writes it with a space, "Serial 1/0"). Only the
+                ' first match is updated.
                 Dim iconid As Integer = Form1.getIconinMapID(Me.routerID, 0)
                 For Each dr As DataRow In Form1.connDS.Connections
-                    If dr("iconIDa") = iconid And dr("porta") = Me.name Then
+                    If dr("iconIDa") = iconid And dr("porta").ToString.Replace(" ", "") = Me.name Then
                         ' Status gets the enum name as text, "up" or "down".
                         dr("Status") = value.ToString
                         Form1.pbMap.Invalidate() 'lourdeur selon protocole 
                         Exit For
                     End If
-                    If dr("iconIDb") = iconid And dr("portb") = Me.name Then
+                    If dr("iconIDb") = iconid And dr("portb").ToString.Replace(" ", "") = Me.name Then
                         dr("Status") = value.ToString
                         Form1.pbMap.Invalidate() 'lourdeur selon protocole
                         Exit For

@@ -80,7 +80,7 @@ Partial Public Class Switch
                 If fp.fpType = FramePacket.fpTypeEnum.ARP And Me.vsi(Me.activeVSI).ip = fp._ARPtargetIP Then
                     Me.ReceiveArp(fp)
                     Exit Sub
-                ElseIf Me.vsi(Me.activeVSI).ip = fp._DestinationIP And _baseMac = fp._DestinationMAC And Me.vsi(Me.activeVSI).line = VSI.LineUD_enum.up Then
+                ElseIf Me.vsi(Me.activeVSI).ip = fp._DestinationIP And _baseMac = fp._DestinationMAC And Me.vsi(Me.activeVSI).line = Zenvitra.VSI.LineUD_enum.up Then
 
                     Select Case fp.fpType
                         Case FramePacket.fpTypeEnum.ICMP

@@ -48,7 +48,7 @@ Partial Public Class Switch
     Public Sub reload2(ByVal PSign As String, ByVal termID As Integer) 'Sub used to simulate a 'reload' of the switch. In reality the switch is not rebooted
         ReloadTermID = termID
         ReloadPSign = PSign
-        Form1.terminal(PingingTermID).busy = True
+        Form1.terminal(ReloadTermID).busy = True
         TermOutput(vbCrLf & vbCrLf, termID)
         ' The first tick fires after whatever Interval the timer holds now, which is 500 ms after
         ' a completed reload.
@@ -183,7 +183,7 @@ Partial Public Class Switch
                 ReloadTimer.Enabled = False
                 ReloadTimer.Interval = 500
                 ReloadTimer.Tag = 0
-                Form1.terminal(PingingTermID).busy = False
+                Form1.terminal(ReloadTermID).busy = False
                 Form1.terminal(ReloadTermID).SessionStart = True
                 ReloadPSign = ""
                 ' -1 marks that no reload is in progress.
@@ -269,35 +269,500 @@ Partial Public Class Switch
         End Select
     End Sub
 
+    ''' <summary>
+    ''' Sets the prompt sign of terminal ID for mode.
+    ''' </summary>
     Public Function ChangeCLIMode(ByVal mode As CLImodeEnum, Optional ByVal ID As Integer = -1) As Boolean
+        Dim sign As String
         Select Case mode
             Case CLImodeEnum.user
+                sign = ">"
             Case CLImodeEnum.privileged
+                sign = "#"
             Case CLImodeEnum.globalconfig
+                sign = "(config)#"
             Case CLImodeEnum.interfaceconfig
+                sign = "(config-if)#"
             Case CLImodeEnum.subinterfaceconfig
+                sign = "(config-subif)#"
             Case CLImodeEnum.lineconfig
+                sign = "(config-line)#"
             Case CLImodeEnum.vlanconfig
+                sign = "(config-vlan)#"
             Case CLImodeEnum.vlandatabase
+                sign = "(vlan)#"
+            Case Else
+                Return False
         End Select
-        Return False
+        Form1.terminal(ID).promptsign = sign
+        Return True
     End Function
 
     Public Sub Delete()
         Finalize()
     End Sub
 
-    Public Sub CompleteCommand(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
-    End Sub
+#Region "Command line"
+    ' Command lists of the console, one per prompt sign; the word notation is described in
+    ' CLIcommands.vb. The ports are FastEthernet 0/1 to 0/12.
+    Private Shared ReadOnly cliShow() As String = {
+        "show version", "show clock", "show sessions", "show users",
+        "show interfaces", "show interfaces status|trunk", "show interfaces FastEthernet 0/<1-12>",
+        "show interfaces FastEthernet 0/<1-12> status|trunk|switchport", "show interfaces Vlan <1-4094>",
+        "show cdp", "show cdp neighbors", "show cdp neighbors detail", "show cdp entry WORD", "show cdp entry WORD protocols|version",
+        "show cdp traffic", "show cdp interface", "show ip arp", "show arp",
+        "show vlan", "show vlan brief|summary", "show vlan id <1-4094>", "show vlan name WORD",
+        "show vtp status|counters|password", "show dtp",
+        "show spanning-tree", "show spanning-tree root", "show spanning-tree vlan <1-4094>"}
+    Private Shared ReadOnly cliUser() As String = cliShow.Concat(New String() {
+        "enable", "exit", "logout", "ping WORD", "telnet WORD", "traceroute WORD", "help"}).ToArray
+    Private Shared ReadOnly cliPriv() As String = cliUser.Concat(New String() {
+        "disable", "configure terminal", "vlan database",
+        "copy running-config startup-config", "copy startup-config running-config", "write", "write memory", "write erase",
+        "erase startup-config", "reload", "delete flash:vlan.dat", "clock set LINE", "dir", "dir flash:|nvram:",
+        "debug cdp packets", "debug arp", "undebug cdp packets", "undebug arp", "undebug all",
+        "clear cdp counters", "clear cdp table", "clear arp-cache", "clear mac-address-table", "clear mac-address-table dynamic",
+        "show running-config", "show startup-config", "show flash", "show debugging",
+        "show mac-address-table", "show mac-address-table aging-time|count|dynamic|static", "show mac-address-table address WORD",
+        "show mac-address-table interface FastEthernet 0/<1-12>", "show mac-address-table vlan <1-4094>"}).ToArray
+    Private Shared ReadOnly cliConfig() As String = {
+        "hostname WORD", "enable secret WORD", "enable password WORD", "no enable secret", "no enable password",
+        "service password-encryption", "no service password-encryption", "line console 0", "line vty 0 4|15",
+        "cdp run", "no cdp run", "cdp timer <5-254>", "cdp holdtime <10-255>",
+        "interface FastEthernet 0/<1-12>", "interface Vlan <1-4094>",
+        "ip http server", "no ip http server", "ip http port <0-65535>", "ip default-gateway A.B.C.D", "no ip default-gateway",
+        "vtp domain WORD", "vtp mode server|client|transparent", "vtp password WORD", "vtp version 1|2",
+        "vlan <1-4094>", "no vlan <1-4094>", "spanning-tree vlan <1-4094> priority <0-61440>", "exit", "end"}
+    Private Shared ReadOnly cliIf() As String = {"shutdown", "no shutdown", "description LINE", "no description", "exit", "end"}
+    Private Shared ReadOnly cliIfFa() As String = {
+        "speed 10|100|auto", "duplex auto|full|half", "cdp enable", "no cdp enable",
+        "switchport mode access|trunk", "switchport mode dynamic auto|desirable", "switchport nonegotiate", "no switchport nonegotiate",
+        "switchport access vlan <1-4094>", "no switchport access vlan",
+        "spanning-tree port-priority <0-240>", "spanning-tree cost <1-200000000>"}
+    Private Shared ReadOnly cliIfVlan() As String = {"ip address A.B.C.D A.B.C.D", "no ip address"}
+    Private Shared ReadOnly cliLine() As String = {"password WORD", "no password", "login", "no login", "exit", "end"}
+    Private Shared ReadOnly cliVlanConfig() As String = {"name WORD", "state active|suspend", "shutdown", "exit", "end"}
+    Private Shared ReadOnly cliVlanDatabase() As String = {
+        "vlan <1-1005>", "vlan <1-1005> name WORD", "vlan <1-1005> state active|suspend", "no vlan <1-1005>",
+        "apply", "abort", "reset", "show", "show changes|current|proposed", "exit"}
+    Private lineType As String = "" 'con or vty, for (config-line)#
+    Private enableTermID As Integer = -1 'terminal whose next line is the enable password
+    Private loginDone As New List(Of Terminal) 'consoles that passed the line password
+    Private lastPSign As String = ">" 'mode of the last line parsed, for FinalCommand
 
-    Public Function FinalCommand(ByVal command As String) As String
+    Private Function CLIcommandList(ByVal PSign As String) As String()
+        Select Case PSign
+            Case ">"
+                Return cliUser
+            Case "#"
+                Return cliPriv
+            Case "(config)#"
+                Return cliConfig
+            Case "(config-if)#"
+                If intFA > -1 Then Return cliIf.Concat(cliIfFa).ToArray
+                Return cliIf.Concat(cliIfVlan).ToArray
+            Case "(config-line)#"
+                Return cliLine
+            Case "(config-vlan)#"
+                Return cliVlanConfig
+            Case "(vlan)#"
+                Return cliVlanDatabase
+        End Select
+        Return New String() {}
     End Function
 
+    ' The VSI slot of interface Vlan vlanID (-1 for none); with create a free slot is taken for it.
+    Private Function CLIvsiSlot(ByVal vlanID As Integer, ByVal create As Boolean) As Integer
+        Dim i As Integer
+        For i = 0 To 14
+            If vsi(i).ID = vlanID Then Return i
+        Next
+        If create Then
+            For i = 1 To 14
+                If vsi(i).ID = 0 Then
+                    vsi(i).ID = vlanID
+                    Return i
+                End If
+            Next
+        End If
+        Return -1
+    End Function
+
+    Public Sub CompleteCommand(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+        Dim completed As String = CLIcommands.Complete(command, CLIcommandList(PSign))
+        If completed <> command Then Form1.terminal(termID).ReplaceLine(completed)
+    End Sub
+
+    ''' <summary>
+    ''' The command with its abbreviated words written out, in the mode of the last parsed line.
+    ''' </summary>
+    Public Function FinalCommand(ByVal command As String) As String
+        Return CLIcommands.Expand(command, CLIcommandList(lastPSign))
+    End Function
+
+    ''' <summary>
+    ''' Runs one console line. Output begins with CrLf; the Terminal prints the prompt afterwards,
+    ''' and a mode change sets the terminal's promptsign.
+    ''' </summary>
     Public Sub ParseCommand(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+        Dim w() As String = Nothing
+        Dim message As String = ""
+        Dim cmd As String
+        Dim i As Integer
+        lastPSign = PSign
+        ' The console asks for the line password once per session when login is set.
+        If conlogin = "login" And consolepassword <> Nothing And Not loginDone.Contains(Form1.terminal(termID)) Then
+            If command = consolepassword Then
+                loginDone.Add(Form1.terminal(termID))
+            Else
+                TermOutput(vbCrLf & vbCrLf & "User Access Verification" & vbCrLf & vbCrLf & "Password:", termID, False)
+            End If
+            Exit Sub
+        End If
+        ' The line after "enable" is the password; the secret wins over the password.
+        If enableTermID = termID Then
+            enableTermID = -1
+            If (secret <> Nothing And command = secret) Or (secret = Nothing And command = password) Then
+                ChangeCLIMode(CLImodeEnum.privileged, termID)
+            Else
+                TermOutput(vbCrLf & "% Bad secrets" & vbCrLf, termID, False)
+            End If
+            Exit Sub
+        End If
+        cmd = CLIcommands.Match(command, CLIcommandList(PSign), hostname & PSign, w, message)
+        If cmd = "" Then
+            ' The sub-modes also take the global commands, which leave them for (config)#.
+            If PSign.StartsWith("(config-") AndAlso CLIcommands.Match(command, cliConfig, "", w, "") <> "" Then
+                ExitConfigMode(termID, hostname & PSign)
+                ChangeCLIMode(CLImodeEnum.globalconfig, termID)
+                ParseCommand(command, "(config)#", termID)
+                Exit Sub
+            End If
+            TermOutput(message, termID, False)
+            Exit Sub
+        End If
+
+        Select Case cmd
+            ' user and privileged mode
+            Case "enable"
+                If PSign = ">" And (secret <> Nothing Or password <> Nothing) Then
+                    enableTermID = termID
+                    TermOutput(vbCrLf & "Password:", termID, False)
+                Else
+                    ChangeCLIMode(CLImodeEnum.privileged, termID)
+                End If
+            Case "disable"
+                ChangeCLIMode(CLImodeEnum.user, termID)
+            Case "exit", "end"
+                If PSign = ">" Or PSign = "#" Then
+                    ' Leaving the console ends the session.
+                    loginDone.Remove(Form1.terminal(termID))
+                    ChangeCLIMode(CLImodeEnum.user, termID)
+                    NewTermSession(termID, 0)
+                ElseIf PSign = "(vlan)#" Then
+                    ' Leaving the VLAN database applies its changes first.
+                    VLAN_apply(termID)
+                    TermOutput(vbCrLf & "Exiting....", termID, False)
+                    ExitConfigMode(termID, hostname & PSign)
+                    ChangeCLIMode(CLImodeEnum.privileged, termID)
+                ElseIf PSign = "(config)#" Or cmd = "end" Then
+                    ExitConfigMode(termID, hostname & PSign)
+                    If PSign <> "(config)#" Then ExitConfigMode(termID, hostname & "(config)#")
+                    ChangeCLIMode(CLImodeEnum.privileged, termID)
+                Else
+                    ExitConfigMode(termID, hostname & PSign)
+                    ChangeCLIMode(CLImodeEnum.globalconfig, termID)
+                End If
+            Case "logout"
+                loginDone.Remove(Form1.terminal(termID))
+                ChangeCLIMode(CLImodeEnum.user, termID)
+                NewTermSession(termID, 0)
+            Case "help"
+                showHelp(termID)
+            Case "ping WORD"
+                ' Five echoes, as the ping timer counts them.
+                _nrOfEchos = 5
+                PingSub(ID, w(1), termID)
+            Case "telnet WORD"
+                Telnet_cmd(termID, w(1), PSign)
+            Case "traceroute WORD"
+                TraceRoute_cmd(termID, w(1))
+            Case "configure terminal"
+                ChangeCLIMode(CLImodeEnum.globalconfig, termID)
+            Case "vlan database"
+                VLAN_cmd("database", PSign, termID)
+            Case "copy running-config startup-config", "write", "write memory"
+                CopyRunStart(termID)
+            Case "copy startup-config running-config"
+                CopyStartRun()
+            Case "write erase", "erase startup-config"
+                EraseStartup()
+                TermOutput(vbCrLf & "[OK]" & vbCrLf & "Erase of nvram: complete", termID, False)
+            Case "reload"
+                reload()
+                loginDone.Clear()
+                ChangeCLIMode(CLImodeEnum.user, termID)
+                reload2(PSign, termID)
+            Case "delete flash:vlan.dat"
+                If vlan_datExists Then
+                    delVLAN_DAT()
+                Else
+                    TermOutput(vbCrLf & "%Error deleting flash:vlan.dat (No such file or directory)", termID, False)
+                End If
+            Case "clock set LINE"
+                ClockCommand(termID, True, w(2))
+            Case "dir"
+                Dir(termID)
+            Case "dir flash:|nvram:"
+                Dir(termID, w(1))
+            Case "debug cdp packets", "debug arp"
+                Debugcmd(cmd.Substring(6), True)
+            Case "undebug cdp packets", "undebug arp"
+                Debugcmd(cmd.Substring(8), False)
+            Case "undebug all"
+                Debugcmd("cdp packets", False)
+                Debugcmd("arp", False)
+            Case "clear cdp counters"
+                ClearCDPcounters(termID)
+            Case "clear cdp table"
+                ClearCDPtable(termID)
+            Case "clear arp-cache"
+                ClearARP()
+            Case "clear mac-address-table", "clear mac-address-table dynamic"
+                FlushCAM()
+            ' show
+            Case "show version"
+                ShowVersion(termID)
+            Case "show clock"
+                ClockCommand(termID, False)
+            Case "show sessions"
+                ShowSessions(termID)
+            Case "show users"
+                ShowUsers(termID)
+            Case "show running-config"
+                ShowRunning(termID)
+            Case "show startup-config"
+                ShowStartup(termID)
+            Case "show flash"
+                ShowFlash(termID)
+            Case "show debugging"
+                ShowDebugging(termID)
+            Case "show interfaces"
+                ShowInt(termID)
+            Case "show interfaces status|trunk"
+                ' ShowInterfaces shows switchport for one port only.
+                If w(2) = "status" Then ShowIntStatus(termID) Else ShowIntTrunkMod(termID)
+            Case "show interfaces FastEthernet 0/<1-12>"
+                ShowInterfaces("", termID, CInt(w(3).Substring(2)) - 1)
+            Case "show interfaces FastEthernet 0/<1-12> status|trunk|switchport"
+                i = CInt(w(3).Substring(2)) - 1
+                If w(4) = "status" Then
+                    ShowIntStatus(termID, i)
+                ElseIf w(4) = "trunk" Then
+                    ShowIntTrunkMod(termID, i)
+                Else
+                    ShowInterfaces("", termID, i, "switchport")
+                End If
+            Case "show interfaces Vlan <1-4094>"
+                i = CLIvsiSlot(CInt(w(3)), False)
+                If i > -1 Then ShowInt(termID, i)
+            Case "show cdp"
+                ShowCDP(termID)
+            Case "show cdp neighbors", "show cdp traffic", "show cdp interface"
+                ShowCDP(termID, w(2))
+            Case "show cdp neighbors detail"
+                ShowCDP(termID, "neighbors detail")
+            Case "show cdp entry WORD"
+                ShowCDP(termID, "entry", w(3))
+            Case "show cdp entry WORD protocols|version"
+                ShowCDP(termID, "entry", w(3), w(4))
+            Case "show ip arp", "show arp"
+                ShowArp(termID)
+            Case "show mac-address-table"
+                ShowMACtable(termID)
+            Case "show mac-address-table aging-time|count|dynamic|static", "show mac-address-table address WORD",
+                 "show mac-address-table interface FastEthernet 0/<1-12>", "show mac-address-table vlan <1-4094>"
+                ShowMACtable(termID, w(2))
+            Case "show vlan"
+                ShowVlan(termID)
+            Case "show vlan brief|summary"
+                If w(2) = "brief" Then ShowVlanBrief(termID) Else ShowVlanSummary(termID)
+            Case "show vlan id <1-4094>"
+                ShowVlan(termID, CInt(w(3)))
+            Case "show vlan name WORD"
+                ShowVlan(termID, 0, w(3))
+            Case "show vtp status|counters|password"
+                If w(2) = "status" Then ShowVTPstatus(termID, PSign) Else ShowVTP(termID, w(2))
+            Case "show dtp"
+                ShowDTP(termID, PSign)
+            Case "show spanning-tree"
+                ShowSpanningTree(termID)
+            Case "show spanning-tree root"
+                ShowSpanningTree(termID, -1, "root")
+            Case "show spanning-tree vlan <1-4094>"
+                ShowSpanningTree(termID, CInt(w(3)))
+
+            ' (config)#
+            Case "hostname WORD"
+                ChangeHostname(FinalCommand(command), PSign, termID)
+            Case "enable secret WORD"
+                secret = w(2)
+            Case "enable password WORD"
+                password = w(2)
+            Case "no enable secret"
+                secret = Nothing
+            Case "no enable password"
+                password = Nothing
+            Case "service password-encryption", "no service password-encryption"
+                servPWencrypt = cmd
+            Case "line console 0", "line vty 0 4|15"
+                lineType = w(1).Substring(0, 3)
+                ChangeCLIMode(CLImodeEnum.lineconfig, termID)
+            Case "cdp run"
+                cdprun = True
+            Case "no cdp run"
+                cdprun = False
+            Case "cdp timer <5-254>"
+                cdptimer = CInt(w(2))
+            Case "cdp holdtime <10-255>"
+                cdpholdtime = CInt(w(2))
+            Case "interface FastEthernet 0/<1-12>"
+                intFA = CInt(w(2).Substring(2)) - 1
+                intVSI = -1
+                ChangeCLIMode(CLImodeEnum.interfaceconfig, termID)
+            Case "interface Vlan <1-4094>"
+                i = CLIvsiSlot(CInt(w(2)), True)
+                If i > -1 Then
+                    intVSI = i
+                    intFA = -1
+                    ChangeCLIMode(CLImodeEnum.interfaceconfig, termID)
+                End If
+            Case "ip http server", "no ip http server"
+                httpserver = cmd
+            Case "ip http port <0-65535>"
+                httpport = CInt(w(3))
+            Case "ip default-gateway A.B.C.D"
+                defaultgateway = w(2)
+            Case "no ip default-gateway"
+                defaultgateway = Nothing
+            Case "vtp domain WORD"
+                ChangeVTPdomain(FinalCommand(command), PSign, termID)
+            Case "vtp mode server|client|transparent"
+                ' The modes are kept capitalised ("Server").
+                ChangeVTPmode(StrConv(w(2), VbStrConv.ProperCase), PSign, termID)
+            Case "vtp password WORD"
+                ChangeVTPpassword(FinalCommand(command), PSign, termID)
+            Case "vtp version 1|2"
+                ChangeVTPversion(termID, CInt(w(2)))
+            Case "vlan <1-4094>"
+                VlanConfigModeCmd(w(1), termID)
+            Case "no vlan <1-4094>"
+                VlanConfigModeCmd(w(2), termID, True)
+            Case "spanning-tree vlan <1-4094> priority <0-61440>"
+                For i = 0 To 63
+                    If _stps(i).vlanID = CInt(w(2)) Then
+                        _stps(i).ChangeBridgePriority(CInt(w(4)))
+                        Exit For
+                    End If
+                Next
+
+            ' (config-if)#, (config-vlan)#
+            Case "shutdown", "no shutdown"
+                If PSign = "(config-vlan)#" Then
+                    ConfigVlanCmd(termID, "shutdown")
+                ElseIf intFA > -1 Then
+                    Me(intFA).shutdown = cmd
+                Else
+                    vsi(intVSI).shutdown = (cmd = "shutdown")
+                End If
+            Case "description LINE"
+                If intFA > -1 Then Me(intFA).description = w(1) Else vsi(intVSI).description = w(1)
+            Case "no description"
+                If intFA > -1 Then Me(intFA).description = Nothing Else vsi(intVSI).description = Nothing
+            Case "speed 10|100|auto"
+                Select Case w(1)
+                    Case "10"
+                        Me(intFA).speed = SwitchPort.Speed_enum.ten
+                    Case "100"
+                        Me(intFA).speed = SwitchPort.Speed_enum.hundred
+                    Case "auto"
+                        Me(intFA).speed = SwitchPort.Speed_enum.auto
+                End Select
+            Case "duplex auto|full|half"
+                Me(intFA).duplex = [Enum].Parse(GetType(SwitchPort.Duplex_enum), w(1))
+            Case "cdp enable", "no cdp enable"
+                Me(intFA).cdpenable = (cmd = "cdp enable")
+            Case "switchport mode access|trunk"
+                Me(intFA).mode = [Enum].Parse(GetType(SwitchPort.TrunkMode_enum), w(2))
+            Case "switchport mode dynamic auto|desirable"
+                Me(intFA).mode = [Enum].Parse(GetType(SwitchPort.TrunkMode_enum), "dynamic" & w(3))
+            Case "switchport nonegotiate", "no switchport nonegotiate"
+                Me(intFA).trunknonegotiate = (cmd = "switchport nonegotiate")
+            Case "switchport access vlan <1-4094>"
+                Me(intFA).vlan = CInt(w(3))
+            Case "no switchport access vlan"
+                Me(intFA).vlan = 1
+            Case "spanning-tree port-priority <0-240>", "spanning-tree cost <1-200000000>"
+                ' The instance of the port's VLAN.
+                For i = 0 To 63
+                    If _stps(i).vlanID = Me(intFA).vlan Then
+                        If w(1) = "cost" Then _stps(i).ChangePortCost(intFA, CInt(w(2))) Else _stps(i).ChangePortPriority(intFA, CInt(w(2)))
+                        Exit For
+                    End If
+                Next
+            Case "ip address A.B.C.D A.B.C.D"
+                vsi(intVSI).ip = w(2)
+                vsi(intVSI).ipmask = w(3)
+                ' An interface that is up gets its ARP entry again with the new address.
+                If vsi(intVSI).line = Zenvitra.VSI.LineUD_enum.up Then vsiChanged(vsi(intVSI).ID, SwitchPort.LineUD_enum.up)
+            Case "no ip address"
+                vsi(intVSI).ip = Nothing
+                vsi(intVSI).ipmask = Nothing
+
+            ' (config-line)#
+            Case "password WORD", "no password"
+                If cmd = "password WORD" Then bla = w(1) Else bla = Nothing
+                If lineType = "con" Then consolepassword = bla Else vtypassword = bla
+                ' The session that sets the password is already logged in.
+                If Not loginDone.Contains(Form1.terminal(termID)) Then loginDone.Add(Form1.terminal(termID))
+            Case "login", "no login"
+                If cmd = "login" Then bla = "login" Else bla = Nothing
+                If lineType = "con" Then conlogin = bla Else vtylogin = bla
+                If Not loginDone.Contains(Form1.terminal(termID)) Then loginDone.Add(Form1.terminal(termID))
+
+            ' (config-vlan)#
+            Case "name WORD"
+                ConfigVlanCmd(termID, "name", False, w(1))
+            Case "state active|suspend"
+                ConfigVlanCmd(termID, "state " & w(1))
+
+            ' (vlan)#
+            Case "vlan <1-1005>"
+                VLAN_cmd(w(1), PSign, termID)
+            Case "vlan <1-1005> name WORD", "vlan <1-1005> state active|suspend"
+                VLAN_cmd(w(1) & " " & w(2) & " " & w(3), PSign, termID)
+            Case "no vlan <1-1005>"
+                DeleteVlan(termID, CShort(w(2)))
+            Case "apply"
+                VLAN_apply(termID)
+            Case "abort"
+                ' Leaving through ExitConfigMode discards the changes.
+                TermOutput(vbCrLf & "Aborting....", termID, False)
+                ExitConfigMode(termID, hostname & PSign)
+                ChangeCLIMode(CLImodeEnum.privileged, termID)
+            Case "reset"
+                VLAN_reset(termID)
+            Case "show"
+                VLAN_show(termID)
+            Case "show changes|current|proposed"
+                VLAN_show(termID, w(1))
+        End Select
     End Sub
 
     Public Sub HelpQ(ByVal command As String, ByVal PSign As String, ByVal termID As Integer)
+        TermOutput(CLIcommands.Help(command, CLIcommandList(PSign)), termID, False)
     End Sub
+#End Region
 
     Public Sub showHelp(ByVal termID As String)
         Dim helpstr As String = vbCrLf & "Help may be requested at any point in a command by entering" & vbCrLf & _

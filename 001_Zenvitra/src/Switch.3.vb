@@ -15,7 +15,7 @@ Partial Public Class Switch
                 ' The address line appears only when the line protocol is up and this interface
                 ' has the same ID as the active VSI. The address and prefix are read from the
                 ' active VSI.
-                If vsi(i).line = VSI.LineUD_enum.up And vsi(activeVSI).ID = vsi(i).ID Then
+                If vsi(i).line = Zenvitra.VSI.LineUD_enum.up And vsi(activeVSI).ID = vsi(i).ID Then
                     If Not vsi(i).ip = "" And Not vsi(i).ip = Nothing Then
                         sMessage &= "  Internet address is " & vsi(activeVSI).ip & "/" & IPaddy.GetPrefix(vsi(activeVSI).ipmask) & vbCrLf
                     End If
@@ -48,7 +48,7 @@ Partial Public Class Switch
             Exit Sub
         End If
 
-        ShowInterfaces(sMessage, termID & vbCrLf, -1, "")
+        ShowInterfaces(sMessage & vbCrLf, termID, -1, "")
     End Sub
 
     Public Sub ShowIntStatus(ByVal termID As Integer, Optional ByVal intID As Integer = -1)
@@ -62,18 +62,18 @@ Partial Public Class Switch
             ' Port indexes 0–11 are shown as Fa0/1 to Fa0/12. Pad widths 8, 19, 15 and 11 line up
             ' with the header columns.
             sOutput &= ("Fa0/" & iCount + 1).ToString.PadRight(8, " ")
-            sOutput &= switchport(iCount).name.ToString.PadRight(19, " ")
-            sOutput &= switchport(iCount).connected.ToString.Replace("True", "connected").Replace("False", "notconnect").PadRight(15, " ")
+            sOutput &= Me.port(iCount).name.ToString.PadRight(19, " ")
+            sOutput &= Me.port(iCount).connected.ToString.Replace("True", "connected").Replace("False", "notconnect").PadRight(15, " ")
             ' A VLAN value of 0 is displayed as 1.
-            If switchport(iCount).vlan = 0 Then
-                sOutput &= (switchport(iCount).vlan + 1).ToString.PadRight(11, " ")
+            If Me.port(iCount).vlan = 0 Then
+                sOutput &= (Me.port(iCount).vlan + 1).ToString.PadRight(11, " ")
             Else
-                sOutput &= switchport(iCount).vlan.ToString.PadRight(11, " ")
+                sOutput &= Me.port(iCount).vlan.ToString.PadRight(11, " ")
             End If
             ' When duplex is auto or default, the negotiated duplexActual is shown with an "a-"
             ' prefix (a-full, a-half). A fixed setting is printed without a prefix.
-            If switchport(iCount).duplex = SwitchPort.Duplex_enum.auto Or switchport(iCount).duplex = SwitchPort.Duplex_enum.default Then
-                Select Case switchport(iCount).duplexActual
+            If Me.port(iCount).duplex = SwitchPort.Duplex_enum.auto Or Me.port(iCount).duplex = SwitchPort.Duplex_enum.default Then
+                Select Case Me.port(iCount).duplexActual
                     Case SwitchPort.Duplex_enum.auto
                         sOutput &= "auto    "
                     Case SwitchPort.Duplex_enum.full
@@ -84,18 +84,18 @@ Partial Public Class Switch
                         sOutput &= "auto    "
                 End Select
             Else
-                If switchport(iCount).duplex = SwitchPort.Duplex_enum.full Then
+                If Me.port(iCount).duplex = SwitchPort.Duplex_enum.full Then
                     sOutput &= "full    "
-                ElseIf switchport(iCount).duplex = SwitchPort.Duplex_enum.half Then
+                ElseIf Me.port(iCount).duplex = SwitchPort.Duplex_enum.half Then
                     sOutput &= "half    "
                 Else
-                    sOutput &= switchport(iCount).duplex.ToString & "    "
+                    sOutput &= Me.port(iCount).duplex.ToString & "    "
                 End If
             End If
             ' Speed follows the same rule as duplex. A fixed speed other than ten or hundred adds
             ' nothing to the column.
-            If (switchport(iCount).speed = SwitchPort.Speed_enum.auto Or switchport(iCount).speed = SwitchPort.Speed_enum.default) Then
-                Select Case switchport(iCount).speedActual
+            If (Me.port(iCount).speed = SwitchPort.Speed_enum.auto Or Me.port(iCount).speed = SwitchPort.Speed_enum.default) Then
+                Select Case Me.port(iCount).speedActual
                     Case SwitchPort.Speed_enum.auto
                         sOutput &= "auto    "
                     Case SwitchPort.Speed_enum.ten
@@ -106,18 +106,18 @@ Partial Public Class Switch
                         sOutput &= "auto   "
                 End Select
             Else
-                If switchport(iCount).speed = SwitchPort.Speed_enum.ten Then
+                If Me.port(iCount).speed = SwitchPort.Speed_enum.ten Then
                     sOutput &= "10     "
-                ElseIf switchport(iCount).speed = SwitchPort.Speed_enum.hundred Then
+                ElseIf Me.port(iCount).speed = SwitchPort.Speed_enum.hundred Then
                     sOutput &= "100    "
                 End If
             End If
             ' The type "default" is shown as 10/100BaseTX; any other value is printed as it is
             ' stored.
-            If switchport(iCount).type = "default" Then
+            If Me.port(iCount).type = "default" Then
                 sOutput &= "10/100BaseTX  "
             Else
-                sOutput &= switchport(iCount).type & "  "
+                sOutput &= Me.port(iCount).type & "  "
             End If
             sOutput &= vbCrLf
             If intID > -1 Then
@@ -157,29 +157,29 @@ Partial Public Class Switch
 
         Dim i As Integer
         For i = 0 To 11
-            StartupConfig.port(i).shutdown = switchport(i).shutdown
+            StartupConfig.port(i).shutdown = Me.port(i).shutdown
             ' This tests the _swpSpeed backing field rather than the speed property. An
             ' unconfigured port is stored as the startup enum's own default member, because the
             ' two enums are separate types.
-            If switchport(i)._swpSpeed = SwitchPort.Speed_enum.default Then
+            If Me.port(i)._swpSpeed = SwitchPort.Speed_enum.default Then
                 StartupConfig.port(i).speed = swStartupConfig.SwitchPortConfig.Speed_enum.default
             Else
-                StartupConfig.port(i).speed = switchport(i).speed
+                StartupConfig.port(i).speed = Me.port(i).speed
             End If
-            StartupConfig.port(i).vlan = switchport(i).vlan
-            If switchport(i)._swpDuplex = SwitchPort.Duplex_enum.default Then
+            StartupConfig.port(i).vlan = Me.port(i).vlan
+            If Me.port(i)._swpDuplex = SwitchPort.Duplex_enum.default Then
                 StartupConfig.port(i).duplex = swStartupConfig.SwitchPortConfig.Duplex_enum.default
             Else
-                StartupConfig.port(i).duplex = switchport(i).duplex
+                StartupConfig.port(i).duplex = Me.port(i).duplex
             End If
             ' A port with no description keeps whatever description the startup copy already
             ' holds.
-            If Not switchport(i).description = Nothing Then StartupConfig.port(i).description = switchport(i).description
-            StartupConfig.port(i).cdpenable = switchport(i).cdpenable
-            StartupConfig.port(i).bandwidth = switchport(i).bandwidth
-            StartupConfig.port(i).mode = switchport(i).mode
-            StartupConfig.port(i).trunknonegotiate = switchport(i).trunknonegotiate
-            StartupConfig.port(i).name = switchport(i).name
+            If Not Me.port(i).description = Nothing Then StartupConfig.port(i).description = Me.port(i).description
+            StartupConfig.port(i).cdpenable = Me.port(i).cdpenable
+            StartupConfig.port(i).bandwidth = Me.port(i).bandwidth
+            StartupConfig.port(i).mode = Me.port(i).mode
+            StartupConfig.port(i).trunknonegotiate = Me.port(i).trunknonegotiate
+            StartupConfig.port(i).name = Me.port(i).name
         Next i
         'parse vsi's
         For i = 0 To 14
@@ -221,26 +221,26 @@ Partial Public Class Switch
         Dim i As Integer
         For i = 0 To 11
             If Not StartupConfig.port(i).speed = swStartupConfig.SwitchPortConfig.Speed_enum.default Then
-                switchport(i).speed = StartupConfig.port(i).speed
+                Me.port(i).speed = StartupConfig.port(i).speed
             End If
             If Not StartupConfig.port(i).duplex = swStartupConfig.SwitchPortConfig.Duplex_enum.default Then
-                switchport(i).duplex = StartupConfig.port(i).duplex
+                Me.port(i).duplex = StartupConfig.port(i).duplex
             End If
             If Not StartupConfig.port(i).description = Nothing Then
-                switchport(i).description = StartupConfig.port(i).description
+                Me.port(i).description = StartupConfig.port(i).description
             End If
             If Not StartupConfig.port(i).name = Nothing Then
-                switchport(i).name = StartupConfig.port(i).name
+                Me.port(i).name = StartupConfig.port(i).name
             End If
             ' Only a saved True is applied, so a False in the startup configuration leaves the
             ' running value unchanged.
-            If StartupConfig.port(i).cdpenable = True Then switchport(i).cdpenable = StartupConfig.port(i).cdpenable
-            If Not StartupConfig.port(i).bandwidth = Nothing Then switchport(i).bandwidth = StartupConfig.port(i).bandwidth
-            If Not StartupConfig.port(i).mode = Nothing Then switchport(i).mode = StartupConfig.port(i).mode
-            If StartupConfig.port(i).trunknonegotiate = True Then switchport(i).trunknonegotiate = StartupConfig.port(i).trunknonegotiate
-            If Not StartupConfig.port(i).type = Nothing Then switchport(i).type = StartupConfig.port(i).type
-            If Not StartupConfig.port(i).vlan = Nothing Then switchport(i).vlan = StartupConfig.port(i).vlan
-            If Not StartupConfig.port(i).shutdown = Nothing Then switchport(i).shutdown = StartupConfig.port(i).shutdown
+            If StartupConfig.port(i).cdpenable = True Then Me.port(i).cdpenable = StartupConfig.port(i).cdpenable
+            If Not StartupConfig.port(i).bandwidth = Nothing Then Me.port(i).bandwidth = StartupConfig.port(i).bandwidth
+            If Not StartupConfig.port(i).mode = Nothing Then Me.port(i).mode = StartupConfig.port(i).mode
+            If StartupConfig.port(i).trunknonegotiate = True Then Me.port(i).trunknonegotiate = StartupConfig.port(i).trunknonegotiate
+            If Not StartupConfig.port(i).type = Nothing Then Me.port(i).type = StartupConfig.port(i).type
+            If Not StartupConfig.port(i).vlan = Nothing Then Me.port(i).vlan = StartupConfig.port(i).vlan
+            If Not StartupConfig.port(i).shutdown = Nothing Then Me.port(i).shutdown = StartupConfig.port(i).shutdown
 
         Next i
     End Sub
@@ -271,14 +271,14 @@ Partial Public Class Switch
         'reset switchports
         Dim i As Integer
         For i = 0 To 11
-            switchport(i).description = Nothing
-            switchport(i).duplex = SwitchPort.Duplex_enum.default
-            switchport(i).type = Nothing
-            switchport(i).speed = SwitchPort.Speed_enum.default
-            switchport(i).link = SwitchPort.LinkUD_enum.down
+            Me.port(i).description = Nothing
+            Me.port(i).duplex = SwitchPort.Duplex_enum.default
+            Me.port(i).type = Nothing
+            Me.port(i).speed = SwitchPort.Speed_enum.default
+            Me.port(i).link = SwitchPort.LinkUD_enum.down
             ' Every port returns to VLAN 1 with CDP enabled and link down.
-            switchport(i).vlan = 1
-            switchport(i).cdpenable = True
+            Me.port(i).vlan = 1
+            Me.port(i).cdpenable = True
         Next
         intFA = -1 : intVSI = -1 : intVLAN = -1
     End Sub
@@ -333,29 +333,29 @@ Partial Public Class Switch
         Dim iswitchport As Integer
         For iswitchport = 0 To 11
             ' The port name is printed as the interface header line.
-            sMessage &= switchport(iswitchport).name & vbCrLf
-            If Not switchport(iswitchport).description = Nothing Then sMessage &= " description " & switchport(iswitchport).description & vbCrLf
+            sMessage &= Me.port(iswitchport).name & vbCrLf
+            If Not Me.port(iswitchport).description = Nothing Then sMessage &= " description " & Me.port(iswitchport).description & vbCrLf
             ' A shutdown value of "default" writes no line; any other value is printed as the
             ' command.
-            If Not switchport(iswitchport).shutdown = "default" Then sMessage &= " " & switchport(iswitchport).shutdown & vbCrLf
-            If Not switchport(iswitchport)._swpSpeed = SwitchPort.Speed_enum.default Then
-                If switchport(iswitchport).speed = SwitchPort.Speed_enum.auto Then
+            If Not Me.port(iswitchport).shutdown = "default" Then sMessage &= " " & Me.port(iswitchport).shutdown & vbCrLf
+            If Not Me.port(iswitchport)._swpSpeed = SwitchPort.Speed_enum.default Then
+                If Me.port(iswitchport).speed = SwitchPort.Speed_enum.auto Then
                     sMessage &= " speed auto" & vbCrLf
-                ElseIf switchport(iswitchport).speed = SwitchPort.Speed_enum.ten Then
+                ElseIf Me.port(iswitchport).speed = SwitchPort.Speed_enum.ten Then
                     sMessage &= " speed 10" & vbCrLf
-                ElseIf switchport(iswitchport).speed = SwitchPort.Speed_enum.hundred Then
+                ElseIf Me.port(iswitchport).speed = SwitchPort.Speed_enum.hundred Then
                     sMessage &= " speed 100" & vbCrLf
                 End If
             End If
-            If Not switchport(iswitchport)._swpDuplex = SwitchPort.Duplex_enum.default Then sMessage &= " duplex " & (switchport(iswitchport).duplex).ToString & vbCrLf
-            If Not switchport(iswitchport).vlan = 1 Then sMessage &= " switchport access vlan " & switchport(iswitchport).vlan & vbCrLf
+            If Not Me.port(iswitchport)._swpDuplex = SwitchPort.Duplex_enum.default Then sMessage &= " duplex " & (Me.port(iswitchport).duplex).ToString & vbCrLf
+            If Not Me.port(iswitchport).vlan = 1 Then sMessage &= " switchport access vlan " & Me.port(iswitchport).vlan & vbCrLf
             ' Dynamic desirable mode is omitted. For other modes a space is inserted after
             ' "dynamic", so a mode name such as dynamicauto is printed as "dynamic auto".
-            If Not switchport(iswitchport)._swpTrunkMode = SwitchPort.TrunkMode_enum.dynamicdesirable Then
-                sMessage &= " switchport mode " & (switchport(iswitchport).mode).ToString.Replace("dynamic", "dynamic ") & vbCrLf
+            If Not Me.port(iswitchport)._swpTrunkMode = SwitchPort.TrunkMode_enum.dynamicdesirable Then
+                sMessage &= " switchport mode " & (Me.port(iswitchport).mode).ToString.Replace("dynamic", "dynamic ") & vbCrLf
             End If
-            If Not switchport(iswitchport).trunknonegotiate = Nothing Then If switchport(iswitchport).trunknonegotiate = True Then sMessage &= " switchport nonegotiate" & vbCrLf
-            If switchport(iswitchport).cdpenable = False Then
+            If Not Me.port(iswitchport).trunknonegotiate = Nothing Then If Me.port(iswitchport).trunknonegotiate = True Then sMessage &= " switchport nonegotiate" & vbCrLf
+            If Me.port(iswitchport).cdpenable = False Then
                 sMessage &= " no cdp enable" & vbCrLf
             End If
             sMessage &= "!" & vbCrLf

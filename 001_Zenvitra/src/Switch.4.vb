@@ -91,7 +91,7 @@ Partial Public Class Switch
 
         'generate list for configured interfaces
         For i = 0 To 11
-            config = config & Me.Item(i).name & vbCrLf
+            config = config & Me(i).name & vbCrLf
 
             If Not StartupConfig.port(i).description = Nothing Then
                 config = config & " description " & StartupConfig.port(i).description & vbCrLf

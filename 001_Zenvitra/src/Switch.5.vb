@@ -291,7 +291,7 @@ Partial Public Class Switch
             ' The prompt and intVLAN are set before the VLAN is created, so later name and state
             ' commands in config-vlan mode act on this ID. An existing VLAN is reused, not created
             ' again.
-            Form1.terminal.Item(termID).promptsign = "(config-vlan)#"
+            Form1.terminal(termID).promptsign = "(config-vlan)#"
             intVLAN = vlanID
             If Not VLANexists(vlanID, "", False) Then
                 CreateVlan(termID, vlanID, "", "", -1, True)
@@ -316,7 +316,7 @@ Partial Public Class Switch
             ' In privileged mode only "database" is recognized. It enters VLAN database mode after
             ' printing the deprecation warning.
             If keyw = "database" Then
-                Form1.terminal.Item(termID).promptsign = "(vlan)#"
+                Form1.terminal(termID).promptsign = "(vlan)#"
                 TermOutput(vbNewLine & "% Warning: It is recommended to configure VLAN from config mode," & vbNewLine & _
                                         "as VLAN database mode is being deprecated. Please consult user" & vbNewLine & _
                                         "documentation for configuring VTP/VLAN in config mode." & vbNewLine, termID, False)

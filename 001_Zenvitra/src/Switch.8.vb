@@ -195,30 +195,22 @@ Partial Public Class Switch
     End Sub
 
     REM STP
-    Public Sub SendSTPads() 'core on/off (STP sub)
-        Dim MulticastPort As String = ""
-        Dim x As Integer
-        Dim bpdu As New FramePacket(FramePacket.fpTypeEnum.STP)
-        For x = 0 To 11
-            With Me(x)
+    ''' <summary>
+    ''' Sends a BPDU built by one of this switch's STP instances out of the port named in its
+    ''' sourceInterface ("Fa0/N"). Access and trunk ports alike send it; opmode cannot tell them
+    ''' apart on a port in dynamic desirable mode, the default.
+    ''' </summary>
+    Public Sub SendSTPads(ByVal bpdu As FramePacket) 'core on/off (STP sub)
+        Dim MulticastPort As String = bpdu.sourceInterface
+        Dim x As Integer = CInt(MulticastPort.Substring(4)) - 1
+        With Me(x)
 
-                If .line = SwitchPort.LineUD_enum.up Then
-                    ' Ports still negotiating DTP get no BPDUs until negotiation ends.
-                    If .DTPnegotiating = True Then Continue For
-                    If .opmode = SwitchPort.TrunkMode_enum.access Or .opmode = SwitchPort.TrunkMode_enum.trunk Then
-                        Dim accessBpdu As New FramePacket(FramePacket.fpTypeEnum.STP)
-                        accessBpdu._DestinationMAC = "0100.0ccc.cccc"
-                        accessBpdu._SourceMAC = basemac
-                        accessBpdu._SourceHost = hostname
-                        accessBpdu.VlanTag = _nativeVlan
-                        accessBpdu.VTPdomain = vtpdomain
-                        accessBpdu.sourceInterface = "Fa0/" & x + 1
-                        SendFrame("Fa0/" & x + 1, accessBpdu, False)
-                        SendFrame(MulticastPort, bpdu, False)
-                    End If
-                End If
-            End With
-        Next
+            If .line = SwitchPort.LineUD_enum.up Then
+                ' Ports still negotiating DTP get no BPDUs until negotiation ends.
+                If .DTPnegotiating = True Then Exit Sub
+                SendFrame(MulticastPort, bpdu, False)
+            End If
+        End With
     End Sub
     Public Sub ReceiveSTPads(ByVal fp As FramePacket) 'core on/off (STP sub)
         ' This assumes _stps holds at least 64 instances.
@@ -327,11 +319,11 @@ Partial Public Class Switch
 
         ' Pings to this switch's own address, any 127.x address or "localhost" are answered
         ' locally with five "!" and no frames. If the interface has no IP, nothing is printed.
-        If target = get_vsi(activeVSI).ip Or _
+        If target = vsi(activeVSI).ip Or _
             target.StartsWith("127.") Or _
             target = "localhost" Then
-            If get_vsi(activeVSI).ip <> "" Then
-                TermOutput(vbCrLf & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & target & ", timeout is 2 seconds: Packet sent with a source address of " & get_vsi(activeVSI).ip & vbCrLf, termID, False)
+            If vsi(activeVSI).ip <> "" Then
+                TermOutput(vbCrLf & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & target & ", timeout is 2 seconds: Packet sent with a source address of " & vsi(activeVSI).ip & vbCrLf, termID, False)
                 For x As Integer = 0 To 4
                     TermOutput("!", termID, False)
                 Next
@@ -348,18 +340,18 @@ Partial Public Class Switch
         targetIP = target
         ' A target in the local subnet is reached directly (ARP for the target itself);
         ' anything else goes through the default gateway.
-        If IPaddy.InSameSubnet(get_vsi(activeVSI).ip, get_vsi(activeVSI).ipmask, targetIP, False) Then
+        If IPaddy.InSameSubnet(vsi(activeVSI).ip, vsi(activeVSI).ipmask, targetIP, False) Then
             If InArpCache(targetIP) = False Then
                 SendArpRequest(targetIP)
 
-                TermOutput(vbCrLf & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & targetIP & ", timeout is 2 seconds: Packet sent with a source address of " & get_vsi(activeVSI).ip & vbCrLf, termID, False)
+                TermOutput(vbCrLf & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & targetIP & ", timeout is 2 seconds: Packet sent with a source address of " & vsi(activeVSI).ip & vbCrLf, termID, False)
                 SendICMP(targetIP, "", termID)
             Else
-                TermOutput(vbCrLf & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & targetIP & ", timeout is 2 seconds: Packet sent with a source address of " & get_vsi(activeVSI).ip & vbCrLf, termID, False)
+                TermOutput(vbCrLf & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & targetIP & ", timeout is 2 seconds: Packet sent with a source address of " & vsi(activeVSI).ip & vbCrLf, termID, False)
                 SendICMP(targetIP, IP2MAC(targetIP, False), termID)
             End If
         Else
-            TermOutput(vbCrLf & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & targetIP & ", timeout is 2 seconds: Packet sent with a source address of " & get_vsi(activeVSI).ip & vbCrLf, termID, False)
+            TermOutput(vbCrLf & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & targetIP & ", timeout is 2 seconds: Packet sent with a source address of " & vsi(activeVSI).ip & vbCrLf, termID, False)
             If defaultgateway = Nothing Then
                 ' With no MAC given, the echo leaves with an empty destination MAC, and the
                 ' timer tick retries the lookup through IP2MAC before every send.
@@ -470,7 +462,7 @@ Partial Public Class Switch
         Dim icmpPacket As New FramePacket(FramePacket.fpTypeEnum.ICMP)
         ' In this simulator, type 0 is an echo request and 1 is an echo reply.
         icmpPacket._ICMPtype = 0 'Echo request
-        icmpPacket._SourceIP = get_vsi(activeVSI).ip
+        icmpPacket._SourceIP = vsi(activeVSI).ip
 
         icmpPacket._SourceMAC = basemac
         If termID > -1 Then PingingTermID = termID
@@ -488,13 +480,13 @@ Partial Public Class Switch
     End Sub
     Public Sub ReceiveICMP(ByVal fp As FramePacket) 'core
         If fp._ICMPtype = 0 Then 'If Echo Request
-            If fp._DestinationIP = get_vsi(activeVSI).ip And _
+            If fp._DestinationIP = vsi(activeVSI).ip And _
             fp._DestinationMAC = basemac Then
                 ' Requests are answered only when the sender is in the local subnet.
-                If IPaddy.InSameSubnet(get_vsi(activeVSI).ip, get_vsi(activeVSI).ipmask, fp._SourceIP, False) Then
+                If IPaddy.InSameSubnet(vsi(activeVSI).ip, vsi(activeVSI).ipmask, fp._SourceIP, False) Then
                     Dim icmpReply As New FramePacket(FramePacket.fpTypeEnum.ICMP)
                     icmpReply._ICMPtype = 1 'Echo Reply
-                    icmpReply._SourceIP = get_vsi(activeVSI).ip
+                    icmpReply._SourceIP = vsi(activeVSI).ip
                     icmpReply._SourceMAC = basemac
                     icmpReply._DestinationMAC = fp._SourceMAC
                     icmpReply._DestinationIP = fp._SourceIP
@@ -507,7 +499,7 @@ Partial Public Class Switch
                 End If
             End If
         ElseIf fp._ICMPtype = 1 Then 'If Echo Reply
-            If fp._DestinationIP = get_vsi(activeVSI).ip And _
+            If fp._DestinationIP = vsi(activeVSI).ip And _
             fp._DestinationMAC = basemac Then
 
                 Try

@@ -400,14 +400,15 @@ Partial Public Class Switch
                         If fp.fpType <> FramePacket.fpTypeEnum.STP Then Exit Sub
                     End If
 
-                    ' Only type 2 devices (PCs) are handed the frame here; types 0 and 1 receive
-                    ' nothing.
+                    ' A PC (type 2), router (0) or switch (1) at the far end receives the frame.
                     If Form1.devinmap(destID).Type = 2 Then
                         'new method
                         Form1.pc(Form1.devinmap(destID).VnetdevID).ReceiveFPacket(fp)
 
                     ElseIf Form1.devinmap(destID).Type = 0 Then
+                        Form1.router(Form1.devinmap(destID).VnetdevID).ReceiveFrame(fp)
                     ElseIf Form1.devinmap(destID).Type = 1 Then
+                        Form1.switch(Form1.devinmap(destID).VnetdevID).ReceiveFrame(fp)
                     End If
                     ' Only the first connection row that matches this port is used, because a port
                     ' carries a single link.
@@ -480,7 +481,11 @@ Partial Public Class Switch
                                 If Form1.devinmap(destID).Type = 2 Then
                                     Form1.pc(Form1.devinmap(destID).VnetdevID).ReceiveFPacket(fp)
                                 ElseIf Form1.devinmap(destID).Type = 0 Then
+                                    ' The router queues the frame it is given, and fp is stamped
+                                    ' again for the next port, so it gets a copy.
+                                    Form1.router(Form1.devinmap(destID).VnetdevID).ReceiveFrame(fp.Clone(fp.fpType))
                                 ElseIf Form1.devinmap(destID).Type = 1 Then
+                                    Form1.switch(Form1.devinmap(destID).VnetdevID).ReceiveFrame(fp)
                                 End If
                             End If
                         Next row

@@ -161,6 +161,34 @@ Partial Public Class Switch
 			_ports(n) = New SwitchPort(n, "FastEthernet0/" & n + 1, 0, 1, "default", newMAC(n), Me.ID)
 		Next
 
+        'Dtables
+        _dtCDP = New dsTables.dtCDPDataTable
+        _dtARP = New dsTables.dtArpDataTable
+        _dtMAC = New dsTables.dtMACDataTable
+        _dtVLANS = New dsTables.dtVLANSDataTable
+        _dtVLANConfig = New dsTables.dtVLANSDataTable
+        ' Slots as in swStartupConfig: slot 0 is VLAN 1 and interface Vlan1, the others are free.
+        _vlans(0) = New Vlan(Me.ID, 1, "default", "active")
+        For n = 1 To 63
+            _vlans(n) = New Vlan(Me.ID, 0, "", "inactive")
+        Next
+        _vsi(0) = New VSI(1, True, 0, 0, Me.ID)
+        For n = 1 To 14
+            _vsi(n) = New VSI(0, True, 0, 0, Me.ID)
+        Next
+        ' vlanID -1 marks a free STP slot; VLAN 1's instance takes slot 0, which frames check.
+        For n = 0 To 63
+            _stps(n) = New STP(Me.ID, -1)
+        Next
+        StartSTPInstance(1)
+        ' Default vlan.dat, as delVLAN_DAT rebuilds it.
+        CreateVlan(-1, 1, "default", "active", 0, False)
+        CreateVlan(-1, 1002, "fddi-default", "act/unsup", 0, False)
+        CreateVlan(-1, 1003, "token-ring-default", "act/unsup", 0, False)
+        CreateVlan(-1, 1004, "fddinet-default", "act/unsup", 0, False)
+        CreateVlan(-1, 1005, "trnet-default", "act/unsup", 0, False)
+        VLAN_apply(, "defaultAtStartup")
+
         _startupconfig = New swStartupConfig(Me.ID)			 'startup config on switch, so it is loaded
         _booted = True
 	End Sub
@@ -949,7 +977,7 @@ Partial Public Class Switch
                         outstring += ("Fa0/" & p.ID + 1).ToString.PadRight(17, " "c)
                         ' The designated check comes first, so a port flagged designated shows
                         ' "Desg" even if it is also the root port.
-                        If mySTP.Item(p.ID) = True Then
+                        If mySTP.designated_port(p.ID) = True Then
                             portrole = "Desg"
                         ElseIf p.ID = mySTP.rootPort Then
                             portrole = "Root"

@@ -89,6 +89,23 @@ Public Class SwitchPort
 
     End Structure
 
+    ''' <summary>
+    ''' As swStartupConfig.SwitchPortConfig.New. status 0 is notconnect; shut ("default",
+    ''' "shutdown" or "no shutdown") and status go into their fields.
+    ''' </summary>
+    Public Sub New(ByVal ID As Integer, ByVal name As String, ByVal status As Long, ByVal vlan As Integer, ByVal shut As String, ByVal mac As String, ByVal switchid As Integer)
+        Me.ID = ID
+        Me.switchID = switchid
+        Me.name = name
+        Me.mac = mac
+        Me.vlan = vlan
+        _swpShutdown = shut
+        _swpStatus = CType(status, Status_enum)
+        Me.type = "default"
+        Me.cdpenable = True
+        Me.OtherEnd = New OtherEndStruct(-1, -1, -1)
+    End Sub
+
     Public Property ID() As Integer
         Get
             Return _swpId
@@ -216,6 +233,7 @@ Public Class SwitchPort
             Return _linkUD
         End Get
         Set(ByVal Value As LinkUD_enum)
+            _linkUD = Value
         End Set
     End Property
     Public Property line() As LineUD_enum
@@ -232,6 +250,7 @@ Public Class SwitchPort
             Return _swpStatus
         End Get
         Set(ByVal Value As Status_enum)
+            _swpStatus = Value
             Form1.pbMap.Invalidate()
         End Set
     End Property
@@ -240,6 +259,7 @@ Public Class SwitchPort
             Return _swpShutdown
         End Get
         Set(ByVal Value As String)
+            _swpShutdown = Value
         End Set
 
 

@@ -254,6 +254,11 @@ Partial Public Class pcConsole
     End Sub
 
 
+    Private Sub Terminal_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' Dragging the window by its background works like dragging it by lblTitle.
+        lblTitle_MouseDown(sender, e)
+    End Sub
+
     Private Sub Terminal_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, lblTitle.MouseUp
         If (e.Button = Windows.Forms.MouseButtons.Left) Then
             isMouseDown = False

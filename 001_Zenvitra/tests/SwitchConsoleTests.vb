@@ -1,0 +1,206 @@
+' Switch console: the command-line parser typed through the switch's Terminal.
+Public Class SwitchConsoleTests
+
+    Private Function EmptyMap() As Zenvitra.Form1
+        Dim f = Zenvitra.My.MyProject.Forms.Form1
+        If Not f.Visible Then
+            f.Show()
+            System.Windows.Forms.Application.DoEvents()
+        End If
+        f.ClearMap()
+        Return f
+    End Function
+
+    ' Drops a switch and opens its console as a double-click does; RETURN gives "Switch>".
+    Private Function OpenSwitch(ByVal f As Zenvitra.Form1) As Zenvitra.Terminal
+        f.AddIcon(1, 100, 100)
+        f.EditSelection()
+        System.Windows.Forms.Application.DoEvents()
+        Dim t = f.terminal.Last(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed)
+        Type(t, "")
+        t.termsize = 1000
+        Return t
+    End Function
+
+    Private Sub Press(ByVal t As Zenvitra.Terminal, ByVal key As System.Windows.Forms.Keys, Optional ByVal ch As Char = Nothing)
+        Dim flags = System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance
+        If ch = Nothing Then
+            GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyDown", flags).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(key)})
+        Else
+            GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyPress", flags).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyPressEventArgs(ch)})
+        End If
+    End Sub
+
+    ' Types a line and RETURN; returns what the console printed for it, prompt included.
+    Private Function Type(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
+        Dim start As Integer = t.TextBoxConsole.Text.Length
+        t.TextBoxConsole.AppendText(line)
+        Press(t, System.Windows.Forms.Keys.Enter)
+        Return t.TextBoxConsole.Text.Substring(start)
+    End Function
+
+    ' Help on the line typed so far, as the "?" key gives it; returns the printed text.
+    Private Function Help(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
+        Dim start As Integer = t.TextBoxConsole.Text.Length
+        t.TextBoxConsole.AppendText(line)
+        Press(t, System.Windows.Forms.Keys.OemQuestion, "?"c)
+        Dim printed As String = t.TextBoxConsole.Text.Substring(start)
+        t.ReplaceLine("")
+        Return printed
+    End Function
+
+    ' The row of "show vlan brief" for one VLAN, ports included.
+    Private Function VlanRow(ByVal t As Zenvitra.Terminal, ByVal vlanID As String) As String
+        Dim rows = Type(t, "show vlan brief").Split(New String() {vbCrLf}, StringSplitOptions.None)
+        Return rows.FirstOrDefault(Function(r) r.StartsWith(vlanID.PadRight(5)))
+    End Function
+
+    <Fact>
+    Public Sub VlanDatabaseAppliesNewVlansAndAbortDropsThem()
+        Dim f = EmptyMap()
+        Dim t = OpenSwitch(f)
+        Try
+            Type(t, "en")
+            Assert.EndsWith("documentation for configuring VTP/VLAN in config mode." & vbCrLf & vbCrLf & "Switch(vlan)#", Type(t, "vlan database"))
+            Assert.Contains("VLAN 10 added:" & vbCrLf & "    Name: sales", Type(t, "vl 10 na sales"))
+            Assert.Equal("apply" & vbCrLf & "APPLY completed." & vbCrLf & "Switch(vlan)#", Type(t, "apply"))
+            Assert.EndsWith("Exiting...." & vbCrLf & "Switch#", Type(t, "exit"))
+            Assert.StartsWith("10   sales                            active", VlanRow(t, "10"))
+
+            ' abort leaves the database without the changes made since the last apply.
+            Type(t, "vlan database")
+            Type(t, "vlan 20")
+            Assert.Equal("abort" & vbCrLf & "Aborting...." & vbCrLf & "Switch#", Type(t, "abort"))
+            Assert.Null(VlanRow(t, "20"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AccessVlanMovesThePortIntoThatVlan()
+        Dim f = EmptyMap()
+        Dim t = OpenSwitch(f)
+        Try
+            Type(t, "enable")
+            Type(t, "configure terminal")
+            ' vlan N in config mode creates the VLAN when leaving (config-vlan)#.
+            Assert.EndsWith("Switch(config-vlan)#", Type(t, "vlan 10"))
+            Type(t, "name sales")
+            Assert.Equal("int fa0/2" & vbCrLf & "Switch(config-if)#", Type(t, "int fa0/2"))
+            Assert.Equal("switchport access vlan 10" & vbCrLf & "Switch(config-if)#", Type(t, "switchport access vlan 10"))
+            Type(t, "end")
+            Assert.Equal("10   sales                            active    Fa0/2", VlanRow(t, "10"))
+            Assert.DoesNotContain("Fa0/2,", VlanRow(t, "1"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InterfaceVlan1AddressAndNoShutdownShowInRunningConfig()
+        Dim f = EmptyMap()
+        Dim t = OpenSwitch(f)
+        Try
+            Type(t, "en")
+            Type(t, "conf t")
+            Type(t, "interface vlan 1")
+            Type(t, "ip address 10.0.0.5 255.0.0.0")
+            Type(t, "no shutdown")
+            Assert.EndsWith("Switch#", Type(t, "end"))
+            Assert.Contains("interface Vlan 1" & vbCrLf & " ip address 10.0.0.5 255.0.0.0" & vbCrLf & " no ip route-cache" & vbCrLf & " no shutdown", Type(t, "show running-config"))
+            Assert.Contains("Vlan1 is up, line protocol is up" & vbCrLf, Type(t, "sh int vlan 1"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VtpModeClientShowsInStatusAndRefusesVlans()
+        Dim f = EmptyMap()
+        Dim t = OpenSwitch(f)
+        Try
+            Type(t, "en")
+            Type(t, "conf t")
+            Assert.Contains("Setting device to VTP CLIENT mode", Type(t, "vtp mode client"))
+            Assert.Contains("VTP VLAN configuration not allowed when device is in CLIENT mode.", Type(t, "vlan 30"))
+            Type(t, "end")
+            Assert.Contains("VTP Operating Mode              : Client", Type(t, "show vtp status"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BadCommandsGetThePercentMessages()
+        Dim f = EmptyMap()
+        Dim t = OpenSwitch(f)
+        Try
+            Assert.Equal("shw vlan" & vbCrLf & "       ^" & vbCrLf & "% Invalid input detected at '^' marker." & vbCrLf & "Switch>", Type(t, "shw vlan"))
+            ' configure is a privileged command.
+            Assert.Contains("% Invalid input detected at '^' marker.", Type(t, "configure terminal"))
+            Type(t, "en")
+            Assert.Equal("show vlan id" & vbCrLf & "% Incomplete command." & vbCrLf & "Switch#", Type(t, "show vlan id"))
+            Assert.Contains("% Ambiguous command:  ""d""", Type(t, "d"))
+            Assert.Contains("%Error deleting flash:vlan.dat", Type(t, "delete flash:vlan.dat"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub QuestionMarkAndTabInInterfaceMode()
+        Dim f = EmptyMap()
+        Dim t = OpenSwitch(f)
+        Try
+            Type(t, "en")
+            Type(t, "conf t")
+            Type(t, "int fa0/1")
+            Dim list As String = Help(t, "")
+            Assert.Contains(vbCrLf & "  switchport" & vbCrLf, list)
+            Assert.Contains(vbCrLf & "  speed" & vbCrLf, list)
+            Assert.DoesNotContain("  ip" & vbCrLf, list)
+            Assert.Equal("switchport mode dynamic ?" & vbCrLf & "  auto" & vbCrLf & "  desirable" & vbCrLf & "Switch(config-if)#switchport mode dynamic ", Help(t, "switchport mode dynamic "))
+            t.TextBoxConsole.AppendText("sw")
+            Press(t, System.Windows.Forms.Keys.Tab)
+            Assert.EndsWith("Switch(config-if)#switchport ", t.TextBoxConsole.Text)
+            t.ReplaceLine("")
+            ' The VLAN interface takes an address but no switchport commands.
+            Type(t, "exit")
+            Type(t, "int vlan 1")
+            list = Help(t, "")
+            Assert.Contains(vbCrLf & "  ip" & vbCrLf, list)
+            Assert.DoesNotContain("switchport", list)
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ModesEnableSecretAndLeavingSubModes()
+        Dim f = EmptyMap()
+        Dim t = OpenSwitch(f)
+        Try
+            Type(t, "en")
+            Type(t, "conf t")
+            Type(t, "enable secret class")
+            Type(t, "line con 0")
+            Assert.EndsWith("Switch(config-line)#", Type(t, "password cisco"))
+            ' A global command leaves the sub-mode; exit climbs one mode, end to #.
+            Assert.EndsWith("SW1(config)#", Type(t, "hostname SW1"))
+            Type(t, "interface FastEthernet0/3")
+            Assert.EndsWith("SW1(config)#", Type(t, "exit"))
+            Type(t, "int fa0/3")
+            Assert.EndsWith("SW1#", Type(t, "end"))
+            Assert.EndsWith("SW1>", Type(t, "disable"))
+            Assert.Equal("enable" & vbCrLf & "Password:" & vbCrLf & "SW1>", Type(t, "enable"))
+            Assert.Equal("cisco" & vbCrLf & "% Bad secrets" & vbCrLf & vbCrLf & "SW1>", Type(t, "cisco"))
+            Type(t, "enable")
+            Assert.EndsWith("SW1#", Type(t, "class"))
+            Assert.Contains(vbCrLf & "line con 0" & vbCrLf & " password ", Type(t, "show running-config"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+End Class
