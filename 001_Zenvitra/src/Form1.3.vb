@@ -453,8 +453,9 @@ Partial Public Class Form1
         End If
 
         If PCconfig.ShowDialog = DialogResult.OK Then
-            ' The hostname box is written to the map device's Name.
+            ' The hostname box is written to the map device's Name and to the PC.
             devinmap(selDevInMap).Name = PCconfig.tbHostname.Text
+            pc(devinmap(selDevInMap).VnetdevID).hostname = PCconfig.tbHostname.Text
             Dim i As String = PCconfig.TextBox1.Text & "." & PCconfig.TextBox2.Text & "." & PCconfig.TextBox3.Text & "." & PCconfig.TextBox4.Text
             ' "..." means all four boxes were empty. In that case the stored value is left
             ' unchanged, so emptying the boxes cannot clear a field.

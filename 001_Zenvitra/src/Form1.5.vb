@@ -55,14 +55,14 @@ Partial Public Class Form1
             Dim headernode As XmlNode = xmlMapDoc.SelectSingleNode("//Map/Mapinfo")
 
             If Not headernode Is Nothing Then
-                strNewDocName = headernode.Attributes.Item("Title").InnerText
-                strMapTitle = headernode.Attributes.Item("Title").InnerText
-                fntfamMapTitle = headernode.Attributes.Item("TitleFont").InnerText
+                strNewDocName = headernode.Attributes("Title").InnerText
+                strMapTitle = headernode.Attributes("Title").InnerText
+                fntfamMapTitle = headernode.Attributes("TitleFont").InnerText
                 ' The string is converted implicitly to Short. A non-numeric or missing value
                 ' throws and the outer catch aborts the load.
-                fntszMapTitle = headernode.Attributes.Item("TitleFontSize").InnerText
-                strMapDescr = headernode.Attributes.Item("Description").InnerText
-                strMapVer = headernode.Attributes.Item("Version").InnerText
+                fntszMapTitle = headernode.Attributes("TitleFontSize").InnerText
+                strMapDescr = headernode.Attributes("Description").InnerText
+                strMapVer = headernode.Attributes("Version").InnerText
                 ' An empty version refuses the map. A higher or lower version only warns and
                 ' loading continues. A version that does not parse as Short is swallowed by the
                 ' inner catch with no warning.
@@ -80,12 +80,12 @@ Partial Public Class Form1
                     End If
                 Catch ex As Exception 'inconsistent version
                 End Try
-                strMapAuthor = headernode.Attributes.Item("Author").InnerText
+                strMapAuthor = headernode.Attributes("Author").InnerText
                 fntMapTitle = New Font(fntfamMapTitle, fntszMapTitle)
 
                 ' Width and Height are converted implicitly from text. Failure lands in the catch
                 ' below.
-                pbMap.Size = New Size(headernode.Attributes.Item("Width").InnerText, headernode.Attributes.Item("Height").InnerText)
+                pbMap.Size = New Size(headernode.Attributes("Width").InnerText, headernode.Attributes("Height").InnerText)
 
             End If
 
@@ -108,28 +108,28 @@ Partial Public Class Form1
                 Dim i As Integer = 0
                 For Each eachicon As XmlNode In iconnodes
                     If Not eachicon Is Nothing Then
-                        devinmap(i).ID = eachicon.Attributes.Item("ID").InnerText
-                        devinmap(i).Type = eachicon.Attributes.Item("Type").InnerText
-                        devinmap(i).VnetdevID = eachicon.Attributes.Item("VnetdevID").InnerText
+                        devinmap(i).ID = eachicon.Attributes("ID").InnerText
+                        devinmap(i).Type = eachicon.Attributes("Type").InnerText
+                        devinmap(i).VnetdevID = eachicon.Attributes("VnetdevID").InnerText
                         ' Type is used as an index into arrDevsInLib, so it must be a valid
                         ' library index.
                         devinmap(i).Image = arrDevsInLib(devinmap(i).Type)
-                        devinmap(i).Name = eachicon.Attributes.Item("Name").InnerText
-                        devinmap(i).TopLabel = eachicon.Attributes.Item("TopLabel").InnerText
-                        devinmap(i).SubLabel = eachicon.Attributes.Item("SubLabel").InnerText
+                        devinmap(i).Name = eachicon.Attributes("Name").InnerText
+                        devinmap(i).TopLabel = eachicon.Attributes("TopLabel").InnerText
+                        devinmap(i).SubLabel = eachicon.Attributes("SubLabel").InnerText
                         ' Location is split at the first comma. "120,45" has its comma at index 3,
                         ' giving X "120" and Y "45". A value with no comma gives IndexOf -1,
                         ' Substring throws, and the load is aborted.
-                        intSpaceDelimiter = eachicon.Attributes.Item("Location").InnerText.IndexOf(",")
-                        devinmap(i).Pos = New Point(eachicon.Attributes.Item("Location").InnerText.Substring(0, intSpaceDelimiter), _
-                                                       eachicon.Attributes.Item("Location").InnerText.Substring(intSpaceDelimiter + 1))
-                        devinmap(i).Size = arrDevsInLib(eachicon.Attributes.Item("Type").InnerText).Size
-                        intSpaceDelimiter = eachicon.Attributes.Item("Size").InnerText.IndexOf(",")
-                        devinmap(i).Size = New Size(eachicon.Attributes.Item("Size").InnerText.Substring(0, intSpaceDelimiter), _
-                                                       eachicon.Attributes.Item("Size").InnerText.Substring(intSpaceDelimiter + 1))
-                        intSpaceDelimiter = eachicon.Attributes.Item("Center").InnerText.IndexOf(",")
-                        devinmap(i).PosCenter = New Point(eachicon.Attributes.Item("Center").InnerText.Substring(0, intSpaceDelimiter), _
-                                                       eachicon.Attributes.Item("Center").InnerText.Substring(intSpaceDelimiter + 1))
+                        intSpaceDelimiter = eachicon.Attributes("Location").InnerText.IndexOf(",")
+                        devinmap(i).Pos = New Point(eachicon.Attributes("Location").InnerText.Substring(0, intSpaceDelimiter), _
+                                                       eachicon.Attributes("Location").InnerText.Substring(intSpaceDelimiter + 1))
+                        devinmap(i).Size = arrDevsInLib(eachicon.Attributes("Type").InnerText).Size
+                        intSpaceDelimiter = eachicon.Attributes("Size").InnerText.IndexOf(",")
+                        devinmap(i).Size = New Size(eachicon.Attributes("Size").InnerText.Substring(0, intSpaceDelimiter), _
+                                                       eachicon.Attributes("Size").InnerText.Substring(intSpaceDelimiter + 1))
+                        intSpaceDelimiter = eachicon.Attributes("Center").InnerText.IndexOf(",")
+                        devinmap(i).PosCenter = New Point(eachicon.Attributes("Center").InnerText.Substring(0, intSpaceDelimiter), _
+                                                       eachicon.Attributes("Center").InnerText.Substring(intSpaceDelimiter + 1))
                         ' Routers and switches are made again with their saved ID; PCs below.
                         If devinmap(i).Type < 2 Then AddVirtualDevice(devinmap(i).Type, i, devinmap(i).VnetdevID, devinmap(i).Name)
                     End If
@@ -157,37 +157,37 @@ Partial Public Class Form1
 
                     xRow = connDS.Connections.NewConnectionsRow
                     With xRow
-                        .connID = eachconn.Attributes.Item("ID").InnerText
-                        .ConnStyle = eachconn.Attributes.Item("ConnStyle").InnerText
+                        .connID = eachconn.Attributes("ID").InnerText
+                        .ConnStyle = eachconn.Attributes("ConnStyle").InnerText
                         ' An empty ConnWidth falls back to 2. The attribute itself must still
                         ' exist, or the lookup throws.
-                        If Not String.IsNullOrEmpty(eachconn.Attributes.Item("ConnWidth").InnerText) Then
-                            .ConnWidth = eachconn.Attributes.Item("ConnWidth").InnerText
+                        If Not String.IsNullOrEmpty(eachconn.Attributes("ConnWidth").InnerText) Then
+                            .ConnWidth = eachconn.Attributes("ConnWidth").InnerText
                         Else
                             .ConnWidth = 2
                         End If
-                        .ConnColorR = eachconn.Attributes.Item("ConnColorR").InnerText
-                        .ConnColorG = eachconn.Attributes.Item("ConnColorG").InnerText
-                        .ConnColorB = eachconn.Attributes.Item("ConnColorB").InnerText
-                        .Name = eachconn.Attributes.Item("Name").InnerText
-                        .iconIDa = eachconn.Attributes.Item("iconIDa").InnerText
-                        .connPosaX = eachconn.Attributes.Item("connPosaX").InnerText
-                        .connPosaY = eachconn.Attributes.Item("connPosaY").InnerText
-                        .iconIDb = eachconn.Attributes.Item("iconIDb").InnerText
-                        .connPosbX = eachconn.Attributes.Item("connPosbX").InnerText
-                        .connPosbY = eachconn.Attributes.Item("connPosbY").InnerText
-                        .ConnNR = eachconn.Attributes.Item("ConnNR").InnerText
-                        .Rotangle = eachconn.Attributes.Item("Rotangle").InnerText
-                        .porta = eachconn.Attributes.Item("porta").InnerText
-                        .portb = eachconn.Attributes.Item("portb").InnerText
+                        .ConnColorR = eachconn.Attributes("ConnColorR").InnerText
+                        .ConnColorG = eachconn.Attributes("ConnColorG").InnerText
+                        .ConnColorB = eachconn.Attributes("ConnColorB").InnerText
+                        .Name = eachconn.Attributes("Name").InnerText
+                        .iconIDa = eachconn.Attributes("iconIDa").InnerText
+                        .connPosaX = eachconn.Attributes("connPosaX").InnerText
+                        .connPosaY = eachconn.Attributes("connPosaY").InnerText
+                        .iconIDb = eachconn.Attributes("iconIDb").InnerText
+                        .connPosbX = eachconn.Attributes("connPosbX").InnerText
+                        .connPosbY = eachconn.Attributes("connPosbY").InnerText
+                        .ConnNR = eachconn.Attributes("ConnNR").InnerText
+                        .Rotangle = eachconn.Attributes("Rotangle").InnerText
+                        .porta = eachconn.Attributes("porta").InnerText
+                        .portb = eachconn.Attributes("portb").InnerText
                         ' XML attribute names are case-sensitive. The file uses "portalabel" and
                         ' "portblabel", which must match what SaveMapFile writes, not the column
                         ' names.
-                        .portaLabel = eachconn.Attributes.Item("portalabel").InnerText
-                        .portbLabel = eachconn.Attributes.Item("portblabel").InnerText
-                        .CenterX = eachconn.Attributes.Item("CenterX").InnerText
-                        .CenterY = eachconn.Attributes.Item("CenterY").InnerText
-                        .Status = eachconn.Attributes.Item("Status").InnerText
+                        .portaLabel = eachconn.Attributes("portalabel").InnerText
+                        .portbLabel = eachconn.Attributes("portblabel").InnerText
+                        .CenterX = eachconn.Attributes("CenterX").InnerText
+                        .CenterY = eachconn.Attributes("CenterY").InnerText
+                        .Status = eachconn.Attributes("Status").InnerText
                     End With
                     connDS.Connections.AddConnectionsRow(xRow)
                 Next
@@ -215,7 +215,7 @@ Partial Public Class Form1
                 Dim ID, iconid, devtype As Integer
                 Dim hostname As String
                 For Each eachpc As XmlNode In pctags
-                    ID = eachpc.Attributes.Item("ID").InnerText
+                    ID = eachpc.Attributes("ID").InnerText
                     ' PCs are always looked up as device type 2.
                     devtype = 2
                     iconid = getIconinMapID(ID, devtype)
@@ -223,11 +223,11 @@ Partial Public Class Form1
                     ' Success falls through. Failure throws into the catch below, which aborts the
                     ' whole load.
                     If AddVirtualDevice(devtype, iconid, ID, hostname) Then
-                        pc(ID).ip = eachpc.Attributes.Item("ipaddress").InnerText
-                        pc(ID).ipmask = eachpc.Attributes.Item("ipmask").InnerText
-                        pc(ID).ipgateway = eachpc.Attributes.Item("ipgateway").InnerText
+                        pc(ID).ip = eachpc.Attributes("ipaddress").InnerText
+                        pc(ID).ipmask = eachpc.Attributes("ipmask").InnerText
+                        pc(ID).ipgateway = eachpc.Attributes("ipgateway").InnerText
                     Else
-                        Dim exx As New Exception("Failed adding virtual device for PC" & eachpc.Attributes.Item("ID").InnerText & " - " & eachpc.Attributes.Item("hostname").InnerText)
+                        Dim exx As New Exception("Failed adding virtual device for PC" & eachpc.Attributes("ID").InnerText & " - " & eachpc.Attributes("hostname").InnerText)
                         Throw exx
                     End If
                 Next

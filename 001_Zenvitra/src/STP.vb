@@ -448,10 +448,23 @@ skip:
             Me.Finalize()
         End Try
         ' The switch sends the TCN out of the root port.
-        Form1.switch(switchID).SendSTPads(tcnPacket)
+        SendToSwitch(tcnPacket)
 
 
 
+    End Sub
+
+    ''' <summary>
+    ''' Hands a BPDU to this instance's switch, which sends it out of its port. An instance whose
+    ''' switch has left the map (its slot is empty or holds another switch) stops instead.
+    ''' </summary>
+    Private Sub SendToSwitch(ByVal bpdu As FramePacket)
+        Dim sw As Switch = Form1.switch(switchID)
+        If sw IsNot Nothing AndAlso Array.IndexOf(sw._stps, Me) > -1 Then
+            sw.SendSTPads(bpdu)
+        Else
+            Me.Running = False
+        End If
     End Sub
 
     Sub ReceiveTCN(ByVal inTCN As BPDU, ByVal PORT As Integer)
@@ -865,7 +878,7 @@ skip:
         Catch ex As Exception
 
         End Try
-        Form1.switch(switchID).SendSTPads(configPacket)
+        SendToSwitch(configPacket)
 
 
     End Sub

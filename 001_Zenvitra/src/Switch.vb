@@ -301,6 +301,10 @@ Partial Public Class Switch
         End Set
     End Property
 
+    ''' <summary>
+    ''' Runs when map connections change and when a port is shut or opened: each port's status
+    ''' follows the connection rows, then its connected flag.
+    ''' </summary>
     Sub CheckConnections()
         Dim mapiconID As Integer = Form1.getIconinMapID(Me.ID, Zenvitra.Resrc.ResrcType.Switch)
         Dim n As Integer
@@ -368,8 +372,19 @@ Partial Public Class Switch
 					End If
 				End If
             End If
+            ' After its status, the port is connected while any map connection uses it; this
+            ' brings its line up or down.
+            Me.port(n).connected = Form1.connDS.Connections.Select("(iconIDa = '" & mapiconID & "' AND porta = 'Fa0/" & (n + 1) & "') OR (iconIDb = '" & mapiconID & "' AND portb = 'Fa0/" & (n + 1) & "')").Length > 0
         Next
     End Sub
+
+    ''' <summary>
+    ''' The spanning-tree instance of a VLAN; a VLAN without one gets it from StartSTPInstance.
+    ''' </summary>
+    Public Function VlanSTP(ByVal vlan As Integer) As STP
+        If Array.FindIndex(_stps, Function(s) s.vlanID = vlan) = -1 Then StartSTPInstance(vlan)
+        Return Array.Find(_stps, Function(s) s.vlanID = vlan)
+    End Function
 
 
     Public Property upsecs() As Long

@@ -225,6 +225,11 @@ Public Class SwitchPort
             Return _swpVlan
         End Get
         Set(ByVal Value As Integer)
+            ' A port whose line is up moves from the old VLAN's spanning tree to the new one's.
+            If line = LineUD_enum.up And Value <> _swpVlan Then
+                Form1.switch(switchID).VlanSTP(_swpVlan).AddRemovePort(ID, False)
+                Form1.switch(switchID).VlanSTP(Value).AddRemovePort(ID, True)
+            End If
             _swpVlan = Value
         End Set
     End Property
@@ -243,6 +248,13 @@ Public Class SwitchPort
         Set(ByVal Value As LineUD_enum)
             If _lineUD = Value Then Exit Property 'added this check as delete all goes through here in myproject
             _lineUD = Value
+            ' A line coming up makes the port connected and starts DTP negotiation as the mode
+            ' setter does; the port joins its VLAN's spanning tree, and leaves it when going down.
+            If Value = LineUD_enum.up Then
+                status = Status_enum.connected
+                mode = mode
+            End If
+            Form1.switch(switchID).VlanSTP(vlan).AddRemovePort(ID, Value = LineUD_enum.up)
         End Set
     End Property
     Public Property status() As Status_enum ' err-disabled for now or be changed to oper-indexed state for disabled d but not err-disabled cfm
@@ -254,19 +266,29 @@ Public Class SwitchPort
             Form1.pbMap.Invalidate()
         End Set
     End Property
+    ''' <summary>
+    ''' "shutdown" takes line down and link administratively down; any other value lets a cabled
+    ''' port come up again. The switch then updates its ports from the map (CheckConnections).
+    ''' </summary>
     Public Property shutdown() As String ' maybe be a boolean set by command line at start
         Get
             Return _swpShutdown
         End Get
         Set(ByVal Value As String)
             _swpShutdown = Value
+            If Value = "shutdown" Then
+                line = LineUD_enum.down
+                link = LinkUD_enum.administrativelydown
+            End If
+            Form1.switch(switchID).CheckConnections()
         End Set
 
 
     End Property
     ''' <summary>
-    ''' Setting False forces line and link down and clears OtherEnd to (-1, -1, -1). Setting True
-    ''' changes only the flag.
+    ''' Setting False forces line and link down (a shut port's link stays administratively down)
+    ''' and clears OtherEnd to (-1, -1, -1). Setting True brings link and line up unless the port
+    ''' is shut down.
     ''' </summary>
     Public Property connected() As Boolean 'indicates that there is a link on the port
         Get
@@ -276,8 +298,11 @@ Public Class SwitchPort
             _Connected = Value
             If Value = False Then
                 line = LineUD_enum.down
-                link = LinkUD_enum.down
+                If shutdown <> "shutdown" Then link = LinkUD_enum.down
                 OtherEnd = New OtherEndStruct(-1, -1, -1)
+            ElseIf shutdown <> "shutdown" Then
+                link = LinkUD_enum.up
+                line = LineUD_enum.up
             End If
         End Set
     End Property

@@ -1,4 +1,5 @@
-' Frames travelling between devices on a map built through Form1 (issue 6).
+' Frames travelling between devices on a map built through Form1, configured through the consoles
+' (issue 6).
 Public Class SimulationTests
 
     Private Function EmptyMap() As Zenvitra.Form1
@@ -15,7 +16,7 @@ Public Class SimulationTests
         f.AddConn(a, b, "", portA, portB, "", Drawing.Color.Black, 0, 2, "", "")
     End Sub
 
-    ' Drops a PC, gives it an address and opens its console; returns the PC.
+    ' Drops a PC with an address and opens its console; returns the PC.
     Private Function AddPC(ByVal f As Zenvitra.Form1, ByVal ip As String, Optional ByVal gateway As String = Nothing) As Zenvitra.PC
         f.AddIcon(2, 100, 100)
         Dim p = f.pc(f.devinmap(f.selDevInMap).VnetdevID)
@@ -26,18 +27,52 @@ Public Class SimulationTests
         Return p
     End Function
 
-    ' Pumps the message loop until cond holds or seconds pass.
+    ' Drops a router (0) or switch (1) and opens its console as a double-click does.
+    Private Function AddDevice(ByVal f As Zenvitra.Form1, ByVal devType As Integer) As Zenvitra.Terminal
+        f.AddIcon(devType, 200, 200)
+        f.EditSelection()
+        System.Windows.Forms.Application.DoEvents()
+        Dim t = f.terminal.Last(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed)
+        t.termsize = 1000
+        Type(t, "")
+        Return t
+    End Function
+
+    ' Types a line and RETURN; returns what the console printed for it. Past 50000 characters
+    ' the console drops its first 30000 before it reads the line.
+    Private Function Type(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
+        Dim start As Integer = t.TextBoxConsole.Text.Length
+        t.TextBoxConsole.AppendText(line)
+        If t.TextBoxConsole.Text.Length > 50000 Then start -= 30000
+        GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Enter)})
+        Return t.TextBoxConsole.Text.Substring(start)
+    End Function
+
+    ' Types the lines in global configuration mode.
+    Private Sub Configure(ByVal t As Zenvitra.Terminal, ByVal ParamArray lines() As String)
+        Type(t, "enable")
+        Type(t, "configure terminal")
+        For Each l In lines
+            Type(t, l)
+        Next
+        Type(t, "end")
+    End Sub
+
+    ' Pumps the message loop until cond, tested every half second, holds or seconds pass.
     Private Function WaitFor(ByVal cond As Func(Of Boolean), ByVal seconds As Integer) As Boolean
         Dim until As Date = Now.AddSeconds(seconds)
         While Now < until
             If cond() Then Return True
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
+            Dim pause As Date = Now.AddMilliseconds(500)
+            While Now < pause
+                System.Windows.Forms.Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            End While
         End While
         Return cond()
     End Function
 
-    ' Pings from the PC's console and waits for the summary.
+    ' Pings from the PC's console and returns its output once the summary is printed.
     Private Function Ping(ByVal f As Zenvitra.Form1, ByVal p As Zenvitra.PC, ByVal target As String) As String
         Dim con = f.pcConsole(p.ID)
         Dim start As Integer = con.TextBoxConsole.Text.Length
@@ -46,56 +81,153 @@ Public Class SimulationTests
         Return con.TextBoxConsole.Text.Substring(start)
     End Function
 
+    ' Router Fa0/1 10.0.0.254/24 with a PC on it (icons 0 and 1).
+    Private Function RouterWithPC(ByVal f As Zenvitra.Form1, ByRef t As Zenvitra.Terminal) As Zenvitra.PC
+        t = AddDevice(f, 0)
+        Dim p = AddPC(f, "10.0.0.1", "10.0.0.254")
+        Link(f, 1, 0, "Eth. NIC", "Fa0/1")
+        Configure(t, "interface FastEthernet0/1", "ip address 10.0.0.254 255.255.255.0", "no shutdown")
+        Return p
+    End Function
+
     <Fact>
-    Public Sub PCPingsItsRouter()
+    Public Sub PCPingsItsRouterAndGetsNoReplyOnceTheInterfaceIsShut()
         Dim f = EmptyMap()
-        Dim a = AddPC(f, "10.0.0.1", "10.0.0.254")
-        f.AddIcon(0, 200, 200)
-        Link(f, 0, 1, "Eth. NIC", "Fa0/1")
-        Dim r = f.router(f.devinmap(1).VnetdevID)
-        r(0).ip = "10.0.0.254"
-        r(0).ipmask = "255.255.255.0"
-        r(0).shutdown = "no shutdown"
-        Console.WriteLine("r line " & r(0).line.ToString)
-        Dim out = Ping(f, a, "-n 4 10.0.0.254")
-        Console.WriteLine(out)
-        Assert.Contains("Received = 4", out)
+        Dim t As Zenvitra.Terminal = Nothing
+        Dim p = RouterWithPC(f, t)
+        Try
+            Assert.Contains("Reply from 10.0.0.254: ", Ping(f, p, "10.0.0.254"))
+
+            Configure(t, "interface FastEthernet0/1", "shutdown")
+            Dim out = Ping(f, p, "10.0.0.254")
+            Assert.DoesNotContain("Reply from", out)
+            Assert.Contains("VNT: Link status is down", out)
+        Finally
+            t.Close()
+        End Try
     End Sub
 
     <Fact>
-    Public Sub PCsOnTwoSubnetsPingThroughARouter()
+    Public Sub PCsOnTwoSubnetsPingEachOtherThroughARouter()
         Dim f = EmptyMap()
-        Dim a = AddPC(f, "10.0.1.1", "10.0.1.254")
-        Dim b = AddPC(f, "10.0.2.1", "10.0.2.254")
-        f.AddIcon(0, 200, 200)
-        Link(f, 0, 2, "Eth. NIC", "Fa0/1")
-        Link(f, 1, 2, "Eth. NIC", "Fa0/2")
-        Dim r = f.router(f.devinmap(2).VnetdevID)
-        r(0).ip = "10.0.1.254"
-        r(0).ipmask = "255.255.255.0"
-        r(0).shutdown = "no shutdown"
-        r(1).ip = "10.0.2.254"
-        r(1).ipmask = "255.255.255.0"
-        r(1).shutdown = "no shutdown"
-        r.UpdateRoutes4LocalInts()
-        Dim out = Ping(f, a, "-n 4 10.0.2.1")
-        Console.WriteLine(out)
-        Assert.Contains("Received = 4", out)
+        Dim t As Zenvitra.Terminal = Nothing
+        Dim a = RouterWithPC(f, t)
+        Try
+            Dim b = AddPC(f, "10.0.2.1", "10.0.2.254")
+            Link(f, 2, 0, "Eth. NIC", "Fa0/2")
+            Configure(t, "interface FastEthernet0/2", "ip address 10.0.2.254 255.255.255.0", "no shutdown")
+
+            ' The router asks for b's MAC on the first echo, so that one may time out.
+            Assert.Contains("Reply from 10.0.2.1: ", Ping(f, a, "10.0.2.1"))
+            Assert.Contains("Received = 4", Ping(f, b, "10.0.0.1"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TwoRoutersOnASerialLineLearnEachOthersNetworksByRip()
+        Dim f = EmptyMap()
+        Dim r1 = AddDevice(f, 0)
+        Dim r2 = AddDevice(f, 0)
+        Try
+            ' Side a of the map link is the DCE, which gives the clock.
+            Link(f, 0, 1, "Serial 1/0", "Serial 1/0")
+            Configure(r1, "interface Serial1/0", "ip address 192.168.12.1 255.255.255.0", "clock rate 64000", "no shutdown", "exit",
+                      "interface Loopback0", "ip address 172.16.1.1 255.255.255.0", "exit",
+                      "router rip", "timers basic 2 180 180 240", "network 192.168.12.0", "network 172.16.0.0")
+            Configure(r2, "interface Serial1/0", "ip address 192.168.12.2 255.255.255.0", "no shutdown", "exit",
+                      "interface Loopback0", "ip address 172.17.1.1 255.255.255.0", "exit",
+                      "router rip", "timers basic 2 180 180 240", "network 192.168.12.0", "network 172.17.0.0")
+
+            ' RIP version 1 sends the loopbacks' classful networks.
+            Assert.True(WaitFor(Function() Type(r1, "show ip route").Contains("R    172.17.0.0/16 ") And Type(r2, "show ip route").Contains("R    172.16.0.0/16 "), 15))
+            Dim routes = Type(r1, "show ip route")
+            Assert.Contains(" via 192.168.12.2, ", routes)
+            ' r1's line came up when r2's end did, which makes its connected route too.
+            Assert.Contains("C    192.168.12.0/24 is directly connected, Serial1/0", routes)
+        Finally
+            r1.Close()
+            r2.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub PCPingsPCThroughASwitch()
         Dim f = EmptyMap()
-        Dim a = AddPC(f, "10.0.0.1")
-        Dim b = AddPC(f, "10.0.0.2")
-        f.AddIcon(1, 200, 200)
-        Link(f, 0, 2, "Eth. NIC", "Fa0/1")
-        Link(f, 1, 2, "Eth. NIC", "Fa0/2")
-        Dim sw = f.switch(f.devinmap(2).VnetdevID)
-        Console.WriteLine("port0 link " & sw(0).link.ToString & " line " & sw(0).line.ToString & " stp " & sw._stps(0).stpPorts(0).Status.ToString)
-        Dim out = Ping(f, a, "-n 4 10.0.0.2")
-        Console.WriteLine(out)
-        Assert.Contains("Received = 4", out)
+        Dim t = AddDevice(f, 1)
+        Try
+            Dim a = AddPC(f, "10.0.0.1")
+            Dim b = AddPC(f, "10.0.0.2")
+            Link(f, 1, 0, "Eth. NIC", "Fa0/1")
+            Link(f, 2, 0, "Eth. NIC", "Fa0/2")
+            ' Ports listen and learn for 15 seconds each before they forward.
+            Assert.True(WaitFor(Function() Type(t, "show spanning-tree").Contains("Fa0/2            Desg FWD"), 40))
+            Assert.Contains("Received = 4", Ping(f, a, "10.0.0.2"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RouterShowsTheSwitchAsCdpNeighbor()
+        Dim f = EmptyMap()
+        Dim r = AddDevice(f, 0)
+        Dim s = AddDevice(f, 1)
+        Try
+            Link(f, 0, 1, "Fa0/1", "Fa0/3")
+            Configure(s, "hostname SW1", "cdp timer 5")
+            Configure(r, "cdp timer 5", "interface FastEthernet0/1", "no shutdown")
+            Assert.True(WaitFor(Function() Type(r, "show cdp neighbors").Contains("SW1"), 12))
+            ' Router port Fa0/1 hears the switch's Fa0/3.
+            Assert.Matches("SW1 +Fas  0/1 .* Fas  0/3", Type(r, "show cdp neighbors"))
+        Finally
+            r.Close()
+            s.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TwoCabledSwitchesAgreeOnOneRootAndBlockTheRedundantLink()
+        Dim f = EmptyMap()
+        Dim s1 = AddDevice(f, 1)
+        Dim s2 = AddDevice(f, 1)
+        Try
+            Link(f, 0, 1, "Fa0/1", "Fa0/1")
+            Link(f, 0, 1, "Fa0/2", "Fa0/2")
+            Dim root As Zenvitra.Terminal = Nothing
+            Assert.True(WaitFor(Function()
+                                    Dim one = Type(s1, "show spanning-tree").Contains("This bridge is the root")
+                                    Dim two = Type(s2, "show spanning-tree").Contains("This bridge is the root")
+                                    root = If(one, s1, s2)
+                                    Return one Xor two
+                                End Function, 10))
+            ' The other switch reaches the root through its Fa0/1 and blocks Fa0/2.
+            Dim other = Type(If(root Is s1, s2, s1), "show spanning-tree")
+            Assert.Contains("Port        1 (FastEthernet0/1)", other)
+            Assert.True(WaitFor(Function() Type(If(root Is s1, s2, s1), "show spanning-tree").Contains("Fa0/2                 BLK"), 5))
+        Finally
+            s1.Close()
+            s2.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VtpClientLearnsAVlanCreatedOnTheServer()
+        Dim f = EmptyMap()
+        Dim server = AddDevice(f, 1)
+        Dim client = AddDevice(f, 1)
+        Try
+            Link(f, 0, 1, "Fa0/1", "Fa0/1")
+            Configure(client, "vtp domain LAB", "vtp mode client")
+            ' VTP goes over trunks only; DTP makes the link one.
+            Assert.True(WaitFor(Function() Type(client, "show interfaces FastEthernet0/1 trunk").Contains(" trunking") And Type(server, "show interfaces FastEthernet0/1 trunk").Contains(" trunking"), 40))
+            Configure(server, "vtp domain LAB", "vlan 20", "name SALES")
+            Assert.True(WaitFor(Function() Type(client, "show vlan brief").Contains("20   SALES"), 5))
+        Finally
+            server.Close()
+            client.Close()
+        End Try
     End Sub
 
 End Class

@@ -49,18 +49,26 @@ Public Class TerminalTests
             Assert.EndsWith("started." & vbCrLf & "enable" & vbCrLf & "Router>", t.TextBoxConsole.Text)
             Assert.False(t.SessionStart)
 
-            ' Blank lines give only a new prompt; a device mode change shows on the next prompt.
+            ' Blank lines give only a new prompt; the router's mode change shows on the next prompt.
             Type(t, "  ")
             Assert.EndsWith("Router>  " & vbCrLf & "Router>", t.TextBoxConsole.Text)
-            t.promptsign = "#"
-            Type(t, "")
-            Assert.EndsWith(vbCrLf & "Router#", t.TextBoxConsole.Text)
+            Type(t, "enable")
+            Assert.EndsWith("Router>enable" & vbCrLf & "Router#", t.TextBoxConsole.Text)
 
             ' "?" is echoed, and the prompt and the line follow the help.
             t.TextBoxConsole.AppendText("sh")
             Press(t, System.Windows.Forms.Keys.OemQuestion, "?"c)
             Assert.Contains("Router#sh?" & vbCrLf, t.TextBoxConsole.Text)
             Assert.EndsWith(vbCrLf & "Router#sh", t.TextBoxConsole.Text)
+
+            ' Tab lets the router write the line out; "exit" starts a new session: no prompt
+            ' until RETURN.
+            t.ReplaceLine("exi")
+            Press(t, System.Windows.Forms.Keys.Tab)
+            Assert.EndsWith(vbCrLf & "Router#exit ", t.TextBoxConsole.Text)
+            Press(t, System.Windows.Forms.Keys.Enter)
+            Assert.EndsWith("Router#exit " & vbCrLf & "Router con0 is now available" & vbCrLf & vbCrLf & vbCrLf & vbCrLf & vbCrLf & "Press RETURN to get started." & vbCrLf, t.TextBoxConsole.Text)
+            Assert.True(t.SessionStart)
         Finally
             t.Close()
         End Try

@@ -1,0 +1,213 @@
+Imports System.Reflection
+Imports WinForms = System.Windows.Forms
+
+''' <summary>
+''' Devices joined to the map: created with their icons, kept in Form1's arrays, ticked by Timer1,
+''' saved and loaded with the map, and the map dialogs' OK.
+''' </summary>
+Public Class DevicesTests
+    Private ReadOnly f As Zenvitra.Form1 = Zenvitra.My.MyProject.Forms.Form1
+
+    Public Sub New()
+        If Not f.Visible Then f.Show()
+        f.ClearMap()
+    End Sub
+
+    Private Function CallPrivate(ByVal name As String, ParamArray ByVal args() As Object) As Object
+        Return GetType(Zenvitra.Form1).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+    End Function
+
+    ''' <summary>
+    ''' The dialog is modal, so act runs from a timer once it shows.
+    ''' </summary>
+    Private Sub WhenShown(ByVal dlg As WinForms.Form, ByVal act As Action)
+        Dim t As New WinForms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               If dlg.Visible Then
+                                   t.Stop()
+                                   act()
+                               End If
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Sub PumpUntil(ByVal cond As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(4)
+        Do While Not cond() And Now < until
+            WinForms.Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub DroppedRouterSwitchAndPCGetTheirDevices()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(1, 500, 300)
+        f.AddIcon(2, 600, 300)
+        Dim r = f.router(f.devinmap(0).VnetdevID), s = f.switch(f.devinmap(1).VnetdevID), p = f.pc(f.devinmap(2).VnetdevID)
+        Assert.Equal("Router", r.hostname)
+        Assert.NotNull(r.arptable)
+        Assert.NotNull(s.arptable)
+        Assert.NotNull(p.arptable)
+        ' Booted: the frame queues run; base MACs differ.
+        Assert.True(r._trafficTimer.Enabled)
+        Assert.True(s._trafficTimer.Enabled)
+        Assert.Equal(3, {r.basemac, s.basemac, p.mac}.Distinct.Count)
+    End Sub
+
+    <Fact>
+    Public Sub DeviceIDsCountPerTypeAndFindTheirIcons()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(2, 600, 300)
+        ' Router 0 in slot 0, PC 0 in slot 1: the lookups keep the types apart.
+        Assert.Equal(0, f.devinmap(1).VnetdevID)
+        Assert.Equal(1, f.getIconinMapID(0, 2))
+        Assert.Equal(0, f.getIconinMapID(0, 0))
+        ' A deleted icon drops its device, and its stale slot is not found any more.
+        f.selDevInMap = 1
+        f.DelDevice()
+        Assert.Null(f.pc(0))
+        Assert.Equal(32, f.getIconinMapID(0, 2))
+    End Sub
+
+    <Fact>
+    Public Sub RetypingAnIconReplacesItsDevice()
+        f.AddIcon(0, 400, 300)
+        f.selDevInMap = 0
+        CallPrivate("Icons_MouseDown", f.PictureBox1, New WinForms.MouseEventArgs(WinForms.MouseButtons.Right, 1, 0, 0, 0))
+        Assert.Null(f.router(0))
+        Assert.NotNull(f.pc(f.devinmap(0).VnetdevID))
+    End Sub
+
+    <Fact>
+    Public Sub PCIsConnectedWhileALinkTouchesIt()
+        f.AddIcon(2, 400, 300)
+        f.AddIcon(2, 600, 300)
+        f.AddIcon(2, 500, 400)
+        f.AddConn(0, 1, "", "Eth. NIC", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        f.AddConn(2, 1, "", "Eth. NIC", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        f.DelConn(0)
+        Assert.False(f.pc(0).connected)
+        Assert.True(f.pc(1).connected)
+        Assert.True(f.pc(2).connected)
+    End Sub
+
+    <Fact>
+    Public Sub TheClockTicksRoutersAndSwitches()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(1, 500, 300)
+        PumpUntil(Function() f.router(0).upsecs > 0 And f.switch(1).upsecs > 0)
+        Assert.True(f.router(0).upsecs > 0)
+        Assert.True(f.switch(1).upsecs > 0)
+    End Sub
+
+    <Fact>
+    Public Sub SavedMapLoadsItsDevicesBack()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(2, 600, 300)
+        f.AddConn(0, 1, "", "Fa0/1", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        f.pc(0).ip = "127.0.0.2"
+        f.pc(0).ipmask = "255.0.0.0"
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N") & ".vnm")
+        Assert.True(CallPrivate("SaveMapFile", file))
+        f.ClearMap()
+        Assert.Null(f.router(0))
+        Assert.True(CallPrivate("LoadMap", file))
+        IO.File.Delete(file)
+        Assert.Equal("Router", f.router(0).hostname)
+        Assert.Equal("127.0.0.2", f.pc(0).ip)
+        Assert.Equal("255.0.0.0", f.pc(0).ipmask)
+        Assert.True(f.pc(0).connected)
+    End Sub
+
+    <Fact>
+    Public Sub NewMapOKGivesAClearedMapOfTheChosenSize()
+        f.AddIcon(0, 400, 300)
+        f.ChangeSaveState(True)
+        Dim dlg = Zenvitra.My.MyProject.Forms.DialogNew
+        WhenShown(dlg, Sub()
+                           dlg.cbNewSize.SelectedIndex = 2
+                           dlg.tbNewTitle.Text = "Lab map"
+                           dlg.OK_Button.PerformClick()
+                       End Sub)
+        f.ToolStripButton1.PerformClick()
+        Assert.Equal(New Drawing.Size(1024, 768), f.pbMap.Size)
+        Assert.Equal("Lab map", f.strNewDocName)
+        Assert.Equal(-1, f.devinmap(0).ID)
+        Assert.Null(f.router(0))
+    End Sub
+
+    <Fact>
+    Public Sub MapPropertiesOKChangesTheTitle()
+        Dim dlg = Zenvitra.My.MyProject.Forms.DialogMapProps
+        WhenShown(dlg, Sub()
+                           dlg.tbMapTitle.Text = "Core network"
+                           dlg.OK_Button.PerformClick()
+                       End Sub)
+        f.MapProps.PerformClick()
+        Assert.Equal("Core network", f.strNewDocName)
+        Assert.Equal("Core network", f.strMapTitle)
+    End Sub
+
+    <Fact>
+    Public Sub EditOnAConnectionWritesTheDialogBack()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(1, 600, 300)
+        f.AddConn(0, 1, "UTP straight", "Fa0/1", "Fa0/1", "", Drawing.Color.Black, 0, 2, "", "")
+        f.selDevInMap = -1
+        GetType(Zenvitra.Form1).GetField("selectConn", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 0)
+        Dim dlg = Zenvitra.My.MyProject.Forms.DialogNewConn
+        Dim shownPortA As String = Nothing
+        WhenShown(dlg, Sub()
+                           shownPortA = dlg.cbPortA.Text
+                           dlg.cbPortB.Text = "Fa0/2"
+                           dlg.cbLineWidth.SelectedIndex = 1
+                           dlg.OK_Button.PerformClick()
+                       End Sub)
+        f.tsmiEdit.PerformClick()
+        Assert.Equal("Fa0/1", shownPortA)
+        Assert.Equal("Fa0/2", f.connDS.Connections(0).portb)
+        Assert.Equal(4, f.connDS.Connections(0).ConnWidth)
+    End Sub
+
+    <Fact>
+    Public Sub EditOpensTheConsolesOfARouterAndAPC()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(2, 600, 300)
+        f.selDevInMap = 0
+        f.EditSelection()
+        Dim t = f.terminal.Last(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed)
+        Assert.Equal(Zenvitra.Terminal.DevType_enum.Router, t.devicetype)
+        Assert.Contains("Press RETURN to get started.", t.TextBoxConsole.Text)
+        t.Close()
+        f.selDevInMap = 1
+        f.EditSelection()
+        Assert.True(f.pcConsole(0).Visible)
+        Assert.Equal("Command Prompt on PC", f.pcConsole(0).lblTitle.Text)
+        f.pcConsole(0).Close()
+    End Sub
+
+    <Fact>
+    Public Sub RightClickOnAPCOpensItsConfiguration()
+        f.AddIcon(2, 400, 300)
+        Dim p As Drawing.Point = f.devinmap(0).PosCenter
+        Dim click As New WinForms.MouseEventArgs(WinForms.MouseButtons.Right, 1, p.X, p.Y, 0)
+        CallPrivate("pbMap_MouseDown", f.pbMap, click)
+        CallPrivate("pbMap_MouseUp", f.pbMap, click)
+        Assert.True(f.ContextMenuDevice.Visible)
+        f.ContextMenuDevice.Close()
+        Dim dlg = Zenvitra.My.MyProject.Forms.PCconfig
+        WhenShown(dlg, Sub()
+                           dlg.tbHostname.Text = "PC-A"
+                           dlg.TextBox1.Text = "127"
+                           dlg.TextBox2.Text = "0"
+                           dlg.TextBox3.Text = "0"
+                           dlg.TextBox4.Text = "5"
+                           dlg.ButtonOK.PerformClick()
+                       End Sub)
+        f.tsmiConfigure.PerformClick()
+        Assert.Equal("PC-A", f.pc(0).hostname)
+        Assert.Equal("127.0.0.5", f.pc(0).ip)
+    End Sub
+
+End Class

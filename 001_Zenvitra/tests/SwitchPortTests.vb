@@ -1,0 +1,60 @@
+' Switch ports follow the map's cables and the port's shutdown (issue 6).
+Public Class SwitchPortTests
+
+    ' Types a line and RETURN on the console; returns what it printed.
+    Private Function Type(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
+        Dim start As Integer = t.TextBoxConsole.Text.Length
+        t.TextBoxConsole.AppendText(line)
+        GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Enter)})
+        Return t.TextBoxConsole.Text.Substring(start)
+    End Function
+
+    ' The Fa0/3 row of "show interfaces status".
+    Private Function StatusRow(ByVal t As Zenvitra.Terminal) As String
+        Return Type(t, "show interfaces status").Split(New String() {vbCrLf}, StringSplitOptions.None).First(Function(r) r.StartsWith("Fa0/3 "))
+    End Function
+
+    <Fact>
+    Public Sub ACabledPortIsUpInTheSpanningTreeUntilShutOrUncabled()
+        Dim f = Zenvitra.My.MyProject.Forms.Form1
+        If Not f.Visible Then
+            f.Show()
+            System.Windows.Forms.Application.DoEvents()
+        End If
+        f.ClearMap()
+        f.AddIcon(1, 200, 200)
+        f.EditSelection()
+        System.Windows.Forms.Application.DoEvents()
+        Dim t = f.terminal.Last(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed)
+        t.termsize = 1000
+        Try
+            Type(t, "")
+            Type(t, "enable")
+            f.AddIcon(2, 100, 100)
+            f.AddConn(1, 0, "", "Eth. NIC", "Fa0/3", "", Drawing.Color.Black, 0, 2, "", "")
+            Assert.Contains("connected ", StatusRow(t))
+            Assert.Contains("Fa0/3 ", Type(t, "show spanning-tree"))
+
+            ' A shut port goes administratively down and leaves the spanning tree until opened.
+            Type(t, "configure terminal")
+            Type(t, "interface FastEthernet0/3")
+            Type(t, "shutdown")
+            Type(t, "end")
+            Assert.Contains("FastEthernet0/3 is administratively down, line protocol is down", Type(t, "show interfaces"))
+            Assert.DoesNotContain("Fa0/3 ", Type(t, "show spanning-tree"))
+            Type(t, "configure terminal")
+            Type(t, "interface FastEthernet0/3")
+            Type(t, "no shutdown")
+            Type(t, "end")
+            Assert.Contains("FastEthernet0/3 is up, line protocol is up", Type(t, "show interfaces"))
+
+            ' Deleting the cable takes the port down and out of the spanning tree.
+            f.DelConn(0)
+            Assert.Contains("notconnect ", StatusRow(t))
+            Assert.DoesNotContain("Fa0/3 ", Type(t, "show spanning-tree"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+End Class
