@@ -288,8 +288,8 @@ Public Class FramePacket
             Case fpTypeEnum.OSPF
             Case fpTypeEnum.RIP
                 ' Me.RIProutes is only created for a RIP packet, so the source must have been
-                ' built as RIP. DataTable.Clone copies the columns, not the rows.
-                fp.RIProutes = Me.RIProutes.Clone
+                ' built as RIP. DataTable.Copy copies the columns and the rows.
+                fp.RIProutes = Me.RIProutes.Copy
             Case fpTypeEnum.STP
                 ' Frame is Object and is read late-bound, so it must hold an object with these
                 ' members. The copy gets its own new BPDU rather than sharing the source frame.
@@ -311,9 +311,9 @@ Public Class FramePacket
                 fp.VTPsubset = Me.VTPsubset
                 fp.VTPtype = Me.VTPtype
                 fp.VTPUpdaterID = Me.VTPUpdaterID
-                ' As with RIP, the source must carry a VTP subset table, and the copy receives the
-                ' table built by Clone.
-                fp.VTPsubset = Me.VTPsubset.Clone
+                ' As with RIP, the source must carry a VTP subset table, and the copy receives its
+                ' own copy of the table with its rows.
+                fp.VTPsubset = Me.VTPsubset.Copy
         End Select
         Return fp
     End Function

@@ -58,7 +58,7 @@ Public Class PC
     Friend WithEvents _icmpTimer As New Timer
     Dim receivedIcmpReply As FramePacket
     Dim _SentICMPecho As FramePacket
-    Dim _nrOfEchos As Integer
+    Dim _nrOfEchos As Integer = 4
     Dim _nrOfcEchosRCV As Integer
     Dim _EchoTime As New Collection
     Private _frameBucket As New Form1.FrameBucketCollection

@@ -363,6 +363,8 @@ Public Class SerialInt
             'Prevent segm fault at first step (when line is not yet set)
             If _lineUD = value Then Exit Property
             _lineUD = value
+            ' The line may come up from the far end's configuration, so the connected route follows it here.
+            If Form1.router(Me.routerID) IsNot Nothing Then Form1.router(Me.routerID).UpdateRoutes4LocalInts(Me.ID, "serial")
             Try
             Catch ex As Exception
 

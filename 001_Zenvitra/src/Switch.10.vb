@@ -72,6 +72,10 @@ Partial Public Class Switch
                 _dtMAC.AdddtMACRow(_dtMACrow)
                 _dtMAC.AcceptChanges()
             End If
+        Else
+            ' A port that is not learning or forwarding drops what it receives, so a redundant
+            ' link does not loop broadcasts.
+            Exit Sub
         End If
 
         ' -1 means no VSI is active; any other value indexes the VSI list.

@@ -480,8 +480,6 @@ Partial Public Class Switch
             Case "help"
                 showHelp(termID)
             Case "ping WORD"
-                ' Five echoes, as the ping timer counts them.
-                _nrOfEchos = 5
                 PingSub(ID, w(1), termID)
             Case "telnet WORD"
                 Telnet_cmd(termID, w(1), PSign)

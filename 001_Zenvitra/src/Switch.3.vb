@@ -258,6 +258,9 @@ Partial Public Class Switch
         secret = Nothing
         Password = Nothing
         hostname = "Switch"
+        cdprun = True
+        cdptimer = 60
+        cdpholdtime = 180
         conlogin = Nothing
         consolepassword = Nothing
         vtylogin = Nothing

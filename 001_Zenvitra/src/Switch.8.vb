@@ -82,12 +82,9 @@ Partial Public Class Switch
         Select Case type
             Case "summary"
                 vtpad.VTPtype = FramePacket.VTPtype_enum.summaryad
-                ' The hash is attached only when a non-empty password is set.
-                If vtppassword <> Nothing Then
-                    If vtppassword <> "" Then
-                        vtpad.VTPpassword = Form1.getMd5Hash(vtppassword, 2)
-                    End If
-                End If
+                ' The hash is always attached; with no password it is the hash the receiver
+                ' compares against too.
+                vtpad.VTPpassword = Form1.getMd5Hash(vtppassword, 2)
             Case "adrequest"
                 vtpad.VTPtype = FramePacket.VTPtype_enum.adrequest
             Case "subset"

@@ -108,7 +108,7 @@ Partial Public Class Switch
     Friend WithEvents _icmpTimer As New Timer
     Dim receivedIcmpReply As FramePacket
     Private _SentICMPecho As FramePacket
-    Private _nrOfEchos As Integer
+    Private _nrOfEchos As Integer = 5
     Private _nrOfcEchosRCV As Integer
     Private PingingTermID As Integer
     Private _EchoTime As New Collection
