@@ -35,7 +35,7 @@ Partial Public Class Switch
         ' ignore control frames, since chassis does not use them
         If fp._DestinationMAC = "0100.0ccc.cccc" Or fp._DestinationMAC = "0180.c200.0000" Or fp._DestinationMAC = "0100.0ccc.cccd" Then 'STP\VTP\CDP multicast 
 
-        ElseIf _stps(0).stpPorts(destinationInterface).Status = STP.STPStatus_enum.learning Or _stps(0).stpPorts(destinationInterface).Status = STP.STPStatus_enum.forwarding Then
+        ElseIf VlanSTP(Me(destinationInterface).vlan).stpPorts(destinationInterface).Status = STP.STPStatus_enum.learning Or VlanSTP(Me(destinationInterface).vlan).stpPorts(destinationInterface).Status = STP.STPStatus_enum.forwarding Then
             hostname = hostname
             If _dtMAC.Count > 0 Then
                 For Each dtMACrow As dsTables.dtMACRow In _dtMAC

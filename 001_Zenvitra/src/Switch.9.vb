@@ -396,7 +396,7 @@ Partial Public Class Switch
 
                     'Drop CDP,STP, if the port is not FWD
                     If fp._DestinationMAC = "0100.0ccc.cccc" Or fp._DestinationMAC = "0180.c200.0000" Or fp._DestinationMAC = "0100.0ccc.cccd" Then
-                    ElseIf _stps(0).stpPorts(port.Substring(4) - 1).Status <> STP.STPStatus_enum.forwarding Then
+                    ElseIf VlanSTP(Me(port.Substring(4) - 1).vlan).stpPorts(port.Substring(4) - 1).Status <> STP.STPStatus_enum.forwarding Then
                         If fp.fpType <> FramePacket.fpTypeEnum.STP Then Exit Sub
                     End If
 
@@ -452,7 +452,7 @@ Partial Public Class Switch
                             End If
                         End If
 
-                        If _stps(0).stpPorts(i).Status <> STP.STPStatus_enum.forwarding Then
+                        If VlanSTP(Me(i).vlan).stpPorts(i).Status <> STP.STPStatus_enum.forwarding Then
                             If fp.fpType <> FramePacket.fpTypeEnum.STP Then Continue For
                         End If
 

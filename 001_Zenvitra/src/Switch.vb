@@ -176,7 +176,7 @@ Partial Public Class Switch
         For n = 1 To 14
             _vsi(n) = New VSI(0, True, 0, 0, Me.ID)
         Next
-        ' vlanID -1 marks a free STP slot; VLAN 1's instance takes slot 0, which frames check.
+        ' vlanID -1 marks a free STP slot; VLAN 1's instance takes slot 0.
         For n = 0 To 63
             _stps(n) = New STP(Me.ID, -1)
         Next

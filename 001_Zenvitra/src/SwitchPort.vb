@@ -248,8 +248,8 @@ Public Class SwitchPort
         Set(ByVal Value As LineUD_enum)
             If _lineUD = Value Then Exit Property 'added this check as delete all goes through here in myproject
             _lineUD = Value
-            ' A line coming up makes the port connected and starts DTP negotiation as the mode
-            ' setter does; the port joins its VLAN's spanning tree, and leaves it when going down.
+            ' A line coming up sets status connected and starts DTP negotiation as the mode setter
+            ' does; the port joins its VLAN's spanning tree, and leaves it when the line goes down.
             If Value = LineUD_enum.up Then
                 status = Status_enum.connected
                 mode = mode

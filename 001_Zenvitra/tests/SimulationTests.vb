@@ -159,10 +159,13 @@ Public Class SimulationTests
         Try
             Dim a = AddPC(f, "10.0.0.1")
             Dim b = AddPC(f, "10.0.0.2")
+            ' Both ports in VLAN 10, whose own spanning tree decides what they forward.
+            Configure(t, "vlan 10", "exit", "interface FastEthernet0/1", "switchport access vlan 10", "exit",
+                      "interface FastEthernet0/2", "switchport access vlan 10")
             Link(f, 1, 0, "Eth. NIC", "Fa0/1")
             Link(f, 2, 0, "Eth. NIC", "Fa0/2")
             ' Ports listen and learn for 15 seconds each before they forward.
-            Assert.True(WaitFor(Function() Type(t, "show spanning-tree").Contains("Fa0/2            Desg FWD"), 40))
+            Assert.True(WaitFor(Function() Type(t, "show spanning-tree vlan 10").Contains("Fa0/2            Desg FWD"), 40))
             Assert.Contains("Received = 4", Ping(f, a, "10.0.0.2"))
         Finally
             t.Close()
