@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports WinForms = System.Windows.Forms
-
 ''' <summary>
 ''' Devices joined to the map: created with their icons, kept in Form1's arrays, ticked by Timer1,
 ''' saved and loaded with the map, and the map dialogs' OK.
@@ -20,8 +17,8 @@ Public Class DevicesTests
     ''' <summary>
     ''' The dialog is modal, so act runs from a timer once it shows.
     ''' </summary>
-    Private Sub WhenShown(ByVal dlg As WinForms.Form, ByVal act As Action)
-        Dim t As New WinForms.Timer With {.Interval = 50}
+    Private Sub WhenShown(ByVal dlg As System.Windows.Forms.Form, ByVal act As Action)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                If dlg.Visible Then
                                    t.Stop()
@@ -34,7 +31,7 @@ Public Class DevicesTests
     Private Sub PumpUntil(ByVal cond As Func(Of Boolean))
         Dim until As Date = Now.AddSeconds(4)
         Do While Not cond() And Now < until
-            WinForms.Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
     End Sub
@@ -74,7 +71,7 @@ Public Class DevicesTests
     Public Sub RetypingAnIconReplacesItsDevice()
         f.AddIcon(0, 400, 300)
         f.selDevInMap = 0
-        CallPrivate("Icons_MouseDown", f.PictureBox1, New WinForms.MouseEventArgs(WinForms.MouseButtons.Right, 1, 0, 0, 0))
+        CallPrivate("Icons_MouseDown", f.PictureBox1, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Right, 1, 0, 0, 0))
         Assert.Null(f.router(0))
         Assert.NotNull(f.pc(f.devinmap(0).VnetdevID))
     End Sub
@@ -191,7 +188,7 @@ Public Class DevicesTests
     Public Sub RightClickOnAPCOpensItsConfiguration()
         f.AddIcon(2, 400, 300)
         Dim p As Drawing.Point = f.devinmap(0).PosCenter
-        Dim click As New WinForms.MouseEventArgs(WinForms.MouseButtons.Right, 1, p.X, p.Y, 0)
+        Dim click As New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Right, 1, p.X, p.Y, 0)
         CallPrivate("pbMap_MouseDown", f.pbMap, click)
         CallPrivate("pbMap_MouseUp", f.pbMap, click)
         Assert.True(f.ContextMenuDevice.Visible)
