@@ -3,12 +3,7 @@
 ''' saved and loaded with the map, and the map dialogs' OK.
 ''' </summary>
 Public Class DevicesTests
-    Private ReadOnly f As Zenvitra.Form1 = Zenvitra.My.MyProject.Forms.Form1
-
-    Public Sub New()
-        If Not f.Visible Then f.Show()
-        f.ClearMap()
-    End Sub
+    Private ReadOnly f As Zenvitra.Form1 = EmptyMap()
 
     Private Function CallPrivate(ByVal name As String, ParamArray ByVal args() As Object) As Object
         Return GetType(Zenvitra.Form1).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
@@ -26,14 +21,6 @@ Public Class DevicesTests
                                End If
                            End Sub
         t.Start()
-    End Sub
-
-    Private Sub PumpUntil(ByVal cond As Func(Of Boolean))
-        Dim until As Date = Now.AddSeconds(4)
-        Do While Not cond() And Now < until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
     End Sub
 
     <Fact>
@@ -81,8 +68,8 @@ Public Class DevicesTests
         f.AddIcon(2, 400, 300)
         f.AddIcon(2, 600, 300)
         f.AddIcon(2, 500, 400)
-        f.AddConn(0, 1, "", "Eth. NIC", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
-        f.AddConn(2, 1, "", "Eth. NIC", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        Link(f, 0, 1, "Eth. NIC", "Eth. NIC")
+        Link(f, 2, 1, "Eth. NIC", "Eth. NIC")
         f.DelConn(0)
         Assert.False(f.pc(0).connected)
         Assert.True(f.pc(1).connected)
@@ -93,7 +80,7 @@ Public Class DevicesTests
     Public Sub TheClockTicksRoutersAndSwitches()
         f.AddIcon(0, 400, 300)
         f.AddIcon(1, 500, 300)
-        PumpUntil(Function() f.router(0).upsecs > 0 And f.switch(1).upsecs > 0)
+        WaitFor(Function() f.router(0).upsecs > 0 And f.switch(1).upsecs > 0, 4, 20)
         Assert.True(f.router(0).upsecs > 0)
         Assert.True(f.switch(1).upsecs > 0)
     End Sub
@@ -102,7 +89,7 @@ Public Class DevicesTests
     Public Sub SavedMapLoadsItsDevicesBack()
         f.AddIcon(0, 400, 300)
         f.AddIcon(2, 600, 300)
-        f.AddConn(0, 1, "", "Fa0/1", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        Link(f, 0, 1, "Fa0/1", "Eth. NIC")
         f.pc(0).ip = "127.0.0.2"
         f.pc(0).ipmask = "255.0.0.0"
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N") & ".vnm")

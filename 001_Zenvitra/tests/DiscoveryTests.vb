@@ -1,16 +1,6 @@
 ' Discovery menu: traceroute scan, port scanner, ping subnet scan. Loopback addresses only.
 Public Class DiscoveryTests
 
-    Private Function EmptyMap() As Zenvitra.Form1
-        Dim f = Zenvitra.My.MyProject.Forms.Form1
-        If Not f.Visible Then
-            f.Show()
-            System.Windows.Forms.Application.DoEvents()
-        End If
-        f.ClearMap()
-        Return f
-    End Function
-
     Private Function Trace(ByVal startHop As String, ByVal addressIntf As Boolean, ByVal scanPorts As Boolean) As List(Of String)
         Dim d = Zenvitra.My.MyProject.Forms.DialogDiscover
         d.tbTarget.Text = "127.0.0.1"

@@ -1,20 +1,6 @@
 ' Interface models: router FastEthernet and serial ports, switch VLAN interface.
 Public Class ModelTests
 
-    Private Function EmptyMap() As Zenvitra.Form1
-        Dim f = Zenvitra.My.MyProject.Forms.Form1
-        If Not f.Visible Then
-            f.Show()
-            System.Windows.Forms.Application.DoEvents()
-        End If
-        f.ClearMap()
-        Return f
-    End Function
-
-    Private Sub Link(ByVal f As Zenvitra.Form1, ByVal a As Integer, ByVal b As Integer, ByVal portA As String, ByVal portB As String)
-        f.AddConn(a, b, "", portA, portB, "", Drawing.Color.Black, 0, 2, "", "")
-    End Sub
-
     <Fact>
     Public Sub FastEthernetNoShutdownBringsALinkedPortUpAndShutdownMarksTheMapLinkDown()
         Dim f = EmptyMap()

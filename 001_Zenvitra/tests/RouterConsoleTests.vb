@@ -1,83 +1,22 @@
 ' Router console: the command-line parser typed through the router's Terminal.
 Public Class RouterConsoleTests
 
-    Private Function EmptyMap() As Zenvitra.Form1
-        Dim f = Zenvitra.My.MyProject.Forms.Form1
-        If Not f.Visible Then
-            f.Show()
-            System.Windows.Forms.Application.DoEvents()
-        End If
-        f.ClearMap()
-        Return f
-    End Function
-
-    ' Drops a router and opens its console as a double-click does; RETURN gives "Router>".
-    Private Function OpenRouter(ByVal f As Zenvitra.Form1) As Zenvitra.Terminal
-        f.AddIcon(0, 100, 100)
-        f.EditSelection()
-        System.Windows.Forms.Application.DoEvents()
-        Dim t = f.terminal.Last(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed)
-        Type(t, "")
-        t.termsize = 1000
-        Return t
-    End Function
-
-    Private Sub Press(ByVal t As Zenvitra.Terminal, ByVal key As System.Windows.Forms.Keys, Optional ByVal ch As Char = Nothing)
-        Dim flags = System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance
-        If ch = Nothing Then
-            GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyDown", flags).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(key)})
-        Else
-            GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyPress", flags).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyPressEventArgs(ch)})
-        End If
-    End Sub
-
-    ' Types a line and RETURN; returns what the console printed for it, prompt included.
-    Private Function Type(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
-        Dim start As Integer = t.TextBoxConsole.Text.Length
-        t.TextBoxConsole.AppendText(line)
-        Press(t, System.Windows.Forms.Keys.Enter)
-        Return t.TextBoxConsole.Text.Substring(start)
-    End Function
-
-    ' Types text and "?" (or Tab); returns what the console printed from there on.
-    Private Function Ask(ByVal t As Zenvitra.Terminal, ByVal text As String, Optional ByVal tab As Boolean = False) As String
-        Dim start As Integer = t.TextBoxConsole.Text.Length
-        t.TextBoxConsole.AppendText(text)
-        If tab Then
-            Press(t, System.Windows.Forms.Keys.Tab)
-        Else
-            Press(t, System.Windows.Forms.Keys.OemQuestion, "?"c)
-        End If
-        Return t.TextBoxConsole.Text.Substring(start)
-    End Function
-
-    ' Pumps the message loop until the console takes input again (ping, reload).
-    Private Sub WaitIdle(ByVal t As Zenvitra.Terminal, ByVal seconds As Integer)
-        Dim until As Date = Now.AddSeconds(seconds)
-        While t.busy And Now < until
-            System.Windows.Forms.Application.DoEvents()
-            System.Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
     ' Drops a PC with 10.0.0.1/24 and links it to the router's Fa0/1 (icons 0 and 1).
     Private Sub LinkPC(ByVal f As Zenvitra.Form1)
         f.AddIcon(2, 300, 300)
         Dim p = f.pc(f.devinmap(1).VnetdevID)
         p.ip = "10.0.0.1"
         p.ipmask = "255.255.255.0"
-        f.AddConn(0, 1, "", "Fa0/1", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        Link(f, 0, 1, "Fa0/1", "Eth. NIC")
     End Sub
 
     <Fact>
     Public Sub InterfaceAddressAndNoShutdownShowInRunningConfigAndInterfaces()
         Dim f = EmptyMap()
-        Dim t = OpenRouter(f)
+        Dim t = StartConsole(f, 0)
         Try
             LinkPC(f)
-            For Each l In {"enable", "configure terminal", "interface FastEthernet0/1", "ip address 10.0.0.254 255.255.255.0", "no shutdown", "end"}
-                Type(t, l)
-            Next
+            Configure(t, "interface FastEthernet0/1", "ip address 10.0.0.254 255.255.255.0", "no shutdown")
             Dim run As String = Type(t, "show running-config")
             Assert.Contains("FastEthernet0/1" & vbCrLf & " ip address 10.0.0.254 255.255.255.0" & vbCrLf & "!", run)
             Assert.Contains("FastEthernet0/2" & vbCrLf & " no ip address" & vbCrLf & " shutdown", run)
@@ -95,7 +34,7 @@ Public Class RouterConsoleTests
     <Fact>
     Public Sub PingFromTheRouterReachesALinkedPC()
         Dim f = EmptyMap()
-        Dim t = OpenRouter(f)
+        Dim t = StartConsole(f, 0)
         Try
             LinkPC(f)
             For Each l In {"en", "conf t", "int fa0/1", "ip add 10.0.0.254 255.255.255.0", "no shut", "end", "ping 10.0.0.1"}
@@ -103,13 +42,13 @@ Public Class RouterConsoleTests
             Next
             Dim start As Integer = t.TextBoxConsole.Text.Length
             Assert.True(t.busy)
-            WaitIdle(t, 15)
+            WaitFor(Function() Not t.busy, 15, 20)
             ' The first echo waits for ARP, as on IOS.
             Assert.StartsWith(".!!!!" & vbCrLf & "Success rate is 80 percent (4/5), round-trip min/avg/max = ", t.TextBoxConsole.Text.Substring(start))
             ' No route: nothing is sent and every echo times out.
             Type(t, "ping 10.9.9.9")
             start = t.TextBoxConsole.Text.Length
-            WaitIdle(t, 15)
+            WaitFor(Function() Not t.busy, 15, 20)
             Assert.Equal("....." & vbCrLf & "Success rate is 0 percent (0/5)" & vbCrLf & "Router#", t.TextBoxConsole.Text.Substring(start))
             Assert.Contains("% Unrecognized host or address", Type(t, "ping 10.0.0"))
         Finally
@@ -120,13 +59,13 @@ Public Class RouterConsoleTests
     <Fact>
     Public Sub CopyRunStartThenReloadKeepsTheSavedConfigOnly()
         Dim f = EmptyMap()
-        Dim t = OpenRouter(f)
+        Dim t = StartConsole(f, 0)
         Try
             For Each l In {"en", "conf t", "hostname R1", "int fa0/2", "description to core", "no shut", "end", "copy run start", "conf t", "hostname R2", "end"}
                 Type(t, l)
             Next
             Assert.StartsWith("reload" & vbCrLf, Type(t, "reload"))
-            WaitIdle(t, 40)
+            WaitFor(Function() Not t.busy, 40, 20)
             Assert.False(t.busy)
             Assert.Contains("System Bootstrap", t.TextBoxConsole.Text)
             Assert.True(t.SessionStart)
@@ -143,7 +82,7 @@ Public Class RouterConsoleTests
     <Fact>
     Public Sub AbbreviationsHelpAndTabInTwoModes()
         Dim f = EmptyMap()
-        Dim t = OpenRouter(f)
+        Dim t = StartConsole(f, 0)
         Try
             ' "?" after a space lists the next words, after a partial word the words it starts.
             Assert.Equal("sh ip ?" & vbCrLf & "  arp" & vbCrLf & "  protocols" & vbCrLf & "  route" & vbCrLf & "Router>sh ip ", Ask(t, "sh ip "))
@@ -181,7 +120,7 @@ Public Class RouterConsoleTests
     <Fact>
     Public Sub InvalidIncompleteAndAmbiguousCommandsGiveTheirMessages()
         Dim f = EmptyMap()
-        Dim t = OpenRouter(f)
+        Dim t = StartConsole(f, 0)
         Try
             ' The caret stands under the first word that fits no command, after the prompt.
             Assert.Equal("sh ip rote" & vbCrLf & Space(13) & "^" & vbCrLf & "% Invalid input detected at '^' marker." & vbCrLf & "Router>", Type(t, "sh ip rote"))
@@ -202,7 +141,7 @@ Public Class RouterConsoleTests
     <Fact>
     Public Sub StaticRouteAndStandardAccessListShowUp()
         Dim f = EmptyMap()
-        Dim t = OpenRouter(f)
+        Dim t = StartConsole(f, 0)
         Try
             For Each l In {"en", "conf t", "ip route 192.168.5.0 255.255.255.0 10.0.0.2", "access-list 5 permit host 10.1.1.1", "access-list 5 deny 10.2.0.0 0.0.255.255", "access-list 7 permit any", "no access-list 7", "end"}
                 Type(t, l)
@@ -218,7 +157,7 @@ Public Class RouterConsoleTests
     <Fact>
     Public Sub ModesPasswordsAndConsoleLogin()
         Dim f = EmptyMap()
-        Dim t = OpenRouter(f)
+        Dim t = StartConsole(f, 0)
         Try
             Type(t, "en")
             Type(t, "conf t")

@@ -2,20 +2,6 @@
 ' (issue 6).
 Public Class SimulationTests
 
-    Private Function EmptyMap() As Zenvitra.Form1
-        Dim f = Zenvitra.My.MyProject.Forms.Form1
-        If Not f.Visible Then
-            f.Show()
-            System.Windows.Forms.Application.DoEvents()
-        End If
-        f.ClearMap()
-        Return f
-    End Function
-
-    Private Sub Link(ByVal f As Zenvitra.Form1, ByVal a As Integer, ByVal b As Integer, ByVal portA As String, ByVal portB As String)
-        f.AddConn(a, b, "", portA, portB, "", Drawing.Color.Black, 0, 2, "", "")
-    End Sub
-
     ' Drops a PC with an address and opens its console; returns the PC.
     Private Function AddPC(ByVal f As Zenvitra.Form1, ByVal ip As String, Optional ByVal gateway As String = Nothing) As Zenvitra.PC
         f.AddIcon(2, 100, 100)
@@ -25,51 +11,6 @@ Public Class SimulationTests
         p.ipgateway = gateway
         f.EditSelection()
         Return p
-    End Function
-
-    ' Drops a router (0) or switch (1) and opens its console as a double-click does.
-    Private Function AddDevice(ByVal f As Zenvitra.Form1, ByVal devType As Integer) As Zenvitra.Terminal
-        f.AddIcon(devType, 200, 200)
-        f.EditSelection()
-        System.Windows.Forms.Application.DoEvents()
-        Dim t = f.terminal.Last(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed)
-        t.termsize = 1000
-        Type(t, "")
-        Return t
-    End Function
-
-    ' Types a line and RETURN; returns what the console printed for it. Past 50000 characters
-    ' the console drops its first 30000 before it reads the line.
-    Private Function Type(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
-        Dim start As Integer = t.TextBoxConsole.Text.Length
-        t.TextBoxConsole.AppendText(line)
-        If t.TextBoxConsole.Text.Length > 50000 Then start -= 30000
-        GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Enter)})
-        Return t.TextBoxConsole.Text.Substring(start)
-    End Function
-
-    ' Types the lines in global configuration mode.
-    Private Sub Configure(ByVal t As Zenvitra.Terminal, ByVal ParamArray lines() As String)
-        Type(t, "enable")
-        Type(t, "configure terminal")
-        For Each l In lines
-            Type(t, l)
-        Next
-        Type(t, "end")
-    End Sub
-
-    ' Pumps the message loop until cond, tested every half second, holds or seconds pass.
-    Private Function WaitFor(ByVal cond As Func(Of Boolean), ByVal seconds As Integer) As Boolean
-        Dim until As Date = Now.AddSeconds(seconds)
-        While Now < until
-            If cond() Then Return True
-            Dim pause As Date = Now.AddMilliseconds(500)
-            While Now < pause
-                System.Windows.Forms.Application.DoEvents()
-                Threading.Thread.Sleep(10)
-            End While
-        End While
-        Return cond()
     End Function
 
     ' Pings from the PC's console and returns its output once the summary is printed.
@@ -83,7 +24,7 @@ Public Class SimulationTests
 
     ' Router Fa0/1 10.0.0.254/24 with a PC on it (icons 0 and 1).
     Private Function RouterWithPC(ByVal f As Zenvitra.Form1, ByRef t As Zenvitra.Terminal) As Zenvitra.PC
-        t = AddDevice(f, 0)
+        t = StartConsole(f, 0)
         Dim p = AddPC(f, "10.0.0.1", "10.0.0.254")
         Link(f, 1, 0, "Eth. NIC", "Fa0/1")
         Configure(t, "interface FastEthernet0/1", "ip address 10.0.0.254 255.255.255.0", "no shutdown")
@@ -128,8 +69,8 @@ Public Class SimulationTests
     <Fact>
     Public Sub TwoRoutersOnASerialLineLearnEachOthersNetworksByRip()
         Dim f = EmptyMap()
-        Dim r1 = AddDevice(f, 0)
-        Dim r2 = AddDevice(f, 0)
+        Dim r1 = StartConsole(f, 0)
+        Dim r2 = StartConsole(f, 0)
         Try
             ' Side a of the map link is the DCE, which gives the clock.
             Link(f, 0, 1, "Serial 1/0", "Serial 1/0")
@@ -155,7 +96,7 @@ Public Class SimulationTests
     <Fact>
     Public Sub PCPingsPCThroughASwitch()
         Dim f = EmptyMap()
-        Dim t = AddDevice(f, 1)
+        Dim t = StartConsole(f, 1)
         Try
             Dim a = AddPC(f, "10.0.0.1")
             Dim b = AddPC(f, "10.0.0.2")
@@ -175,8 +116,8 @@ Public Class SimulationTests
     <Fact>
     Public Sub RouterShowsTheSwitchAsCdpNeighbor()
         Dim f = EmptyMap()
-        Dim r = AddDevice(f, 0)
-        Dim s = AddDevice(f, 1)
+        Dim r = StartConsole(f, 0)
+        Dim s = StartConsole(f, 1)
         Try
             Link(f, 0, 1, "Fa0/1", "Fa0/3")
             Configure(s, "hostname SW1", "cdp timer 5")
@@ -193,8 +134,8 @@ Public Class SimulationTests
     <Fact>
     Public Sub TwoCabledSwitchesAgreeOnOneRootAndBlockTheRedundantLink()
         Dim f = EmptyMap()
-        Dim s1 = AddDevice(f, 1)
-        Dim s2 = AddDevice(f, 1)
+        Dim s1 = StartConsole(f, 1)
+        Dim s2 = StartConsole(f, 1)
         Try
             Link(f, 0, 1, "Fa0/1", "Fa0/1")
             Link(f, 0, 1, "Fa0/2", "Fa0/2")
@@ -218,8 +159,8 @@ Public Class SimulationTests
     <Fact>
     Public Sub VtpClientLearnsAVlanCreatedOnTheServer()
         Dim f = EmptyMap()
-        Dim server = AddDevice(f, 1)
-        Dim client = AddDevice(f, 1)
+        Dim server = StartConsole(f, 1)
+        Dim client = StartConsole(f, 1)
         Try
             Link(f, 0, 1, "Fa0/1", "Fa0/1")
             Configure(client, "vtp domain LAB", "vtp mode client")

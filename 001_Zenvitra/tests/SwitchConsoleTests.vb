@@ -1,54 +1,6 @@
 ' Switch console: the command-line parser typed through the switch's Terminal.
 Public Class SwitchConsoleTests
 
-    Private Function EmptyMap() As Zenvitra.Form1
-        Dim f = Zenvitra.My.MyProject.Forms.Form1
-        If Not f.Visible Then
-            f.Show()
-            System.Windows.Forms.Application.DoEvents()
-        End If
-        f.ClearMap()
-        Return f
-    End Function
-
-    ' Drops a switch and opens its console as a double-click does; RETURN gives "Switch>".
-    Private Function OpenSwitch(ByVal f As Zenvitra.Form1) As Zenvitra.Terminal
-        f.AddIcon(1, 100, 100)
-        f.EditSelection()
-        System.Windows.Forms.Application.DoEvents()
-        Dim t = f.terminal.Last(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed)
-        Type(t, "")
-        t.termsize = 1000
-        Return t
-    End Function
-
-    Private Sub Press(ByVal t As Zenvitra.Terminal, ByVal key As System.Windows.Forms.Keys, Optional ByVal ch As Char = Nothing)
-        Dim flags = System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance
-        If ch = Nothing Then
-            GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyDown", flags).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(key)})
-        Else
-            GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyPress", flags).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyPressEventArgs(ch)})
-        End If
-    End Sub
-
-    ' Types a line and RETURN; returns what the console printed for it, prompt included.
-    Private Function Type(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
-        Dim start As Integer = t.TextBoxConsole.Text.Length
-        t.TextBoxConsole.AppendText(line)
-        Press(t, System.Windows.Forms.Keys.Enter)
-        Return t.TextBoxConsole.Text.Substring(start)
-    End Function
-
-    ' Help on the line typed so far, as the "?" key gives it; returns the printed text.
-    Private Function Help(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
-        Dim start As Integer = t.TextBoxConsole.Text.Length
-        t.TextBoxConsole.AppendText(line)
-        Press(t, System.Windows.Forms.Keys.OemQuestion, "?"c)
-        Dim printed As String = t.TextBoxConsole.Text.Substring(start)
-        t.ReplaceLine("")
-        Return printed
-    End Function
-
     ' The row of "show vlan brief" for one VLAN, ports included.
     Private Function VlanRow(ByVal t As Zenvitra.Terminal, ByVal vlanID As String) As String
         Dim rows = Type(t, "show vlan brief").Split(New String() {vbCrLf}, StringSplitOptions.None)
@@ -58,7 +10,7 @@ Public Class SwitchConsoleTests
     <Fact>
     Public Sub VlanDatabaseAppliesNewVlansAndAbortDropsThem()
         Dim f = EmptyMap()
-        Dim t = OpenSwitch(f)
+        Dim t = StartConsole(f, 1)
         Try
             Type(t, "en")
             Assert.EndsWith("documentation for configuring VTP/VLAN in config mode." & vbCrLf & vbCrLf & "Switch(vlan)#", Type(t, "vlan database"))
@@ -80,7 +32,7 @@ Public Class SwitchConsoleTests
     <Fact>
     Public Sub AccessVlanMovesThePortIntoThatVlan()
         Dim f = EmptyMap()
-        Dim t = OpenSwitch(f)
+        Dim t = StartConsole(f, 1)
         Try
             Type(t, "enable")
             Type(t, "configure terminal")
@@ -100,7 +52,7 @@ Public Class SwitchConsoleTests
     <Fact>
     Public Sub InterfaceVlan1AddressAndNoShutdownShowInRunningConfig()
         Dim f = EmptyMap()
-        Dim t = OpenSwitch(f)
+        Dim t = StartConsole(f, 1)
         Try
             Type(t, "en")
             Type(t, "conf t")
@@ -118,7 +70,7 @@ Public Class SwitchConsoleTests
     <Fact>
     Public Sub VtpModeClientShowsInStatusAndRefusesVlans()
         Dim f = EmptyMap()
-        Dim t = OpenSwitch(f)
+        Dim t = StartConsole(f, 1)
         Try
             Type(t, "en")
             Type(t, "conf t")
@@ -134,7 +86,7 @@ Public Class SwitchConsoleTests
     <Fact>
     Public Sub BadCommandsGetThePercentMessages()
         Dim f = EmptyMap()
-        Dim t = OpenSwitch(f)
+        Dim t = StartConsole(f, 1)
         Try
             Assert.Equal("shw vlan" & vbCrLf & "       ^" & vbCrLf & "% Invalid input detected at '^' marker." & vbCrLf & "Switch>", Type(t, "shw vlan"))
             ' configure is a privileged command.
@@ -151,7 +103,7 @@ Public Class SwitchConsoleTests
     <Fact>
     Public Sub QuestionMarkAndTabInInterfaceMode()
         Dim f = EmptyMap()
-        Dim t = OpenSwitch(f)
+        Dim t = StartConsole(f, 1)
         Try
             Type(t, "en")
             Type(t, "conf t")
@@ -179,7 +131,7 @@ Public Class SwitchConsoleTests
     <Fact>
     Public Sub ModesEnableSecretAndLeavingSubModes()
         Dim f = EmptyMap()
-        Dim t = OpenSwitch(f)
+        Dim t = StartConsole(f, 1)
         Try
             Type(t, "en")
             Type(t, "conf t")

@@ -1,14 +1,6 @@
 ' Switch ports follow the map's cables and the port's shutdown (issue 6).
 Public Class SwitchPortTests
 
-    ' Types a line and RETURN on the console; returns what it printed.
-    Private Function Type(ByVal t As Zenvitra.Terminal, ByVal line As String) As String
-        Dim start As Integer = t.TextBoxConsole.Text.Length
-        t.TextBoxConsole.AppendText(line)
-        GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyDown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Enter)})
-        Return t.TextBoxConsole.Text.Substring(start)
-    End Function
-
     ' The Fa0/3 row of "show interfaces status".
     Private Function StatusRow(ByVal t As Zenvitra.Terminal) As String
         Return Type(t, "show interfaces status").Split(New String() {vbCrLf}, StringSplitOptions.None).First(Function(r) r.StartsWith("Fa0/3 "))
@@ -16,22 +8,12 @@ Public Class SwitchPortTests
 
     <Fact>
     Public Sub ACabledPortIsUpInTheSpanningTreeUntilShutOrUncabled()
-        Dim f = Zenvitra.My.MyProject.Forms.Form1
-        If Not f.Visible Then
-            f.Show()
-            System.Windows.Forms.Application.DoEvents()
-        End If
-        f.ClearMap()
-        f.AddIcon(1, 200, 200)
-        f.EditSelection()
-        System.Windows.Forms.Application.DoEvents()
-        Dim t = f.terminal.Last(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed)
-        t.termsize = 1000
+        Dim f = EmptyMap()
+        Dim t = StartConsole(f, 1)
         Try
-            Type(t, "")
             Type(t, "enable")
             f.AddIcon(2, 100, 100)
-            f.AddConn(1, 0, "", "Eth. NIC", "Fa0/3", "", Drawing.Color.Black, 0, 2, "", "")
+            Link(f, 1, 0, "Eth. NIC", "Fa0/3")
             Assert.Contains("connected ", StatusRow(t))
             Assert.Contains("Fa0/3 ", Type(t, "show spanning-tree"))
 

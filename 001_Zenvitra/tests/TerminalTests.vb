@@ -1,39 +1,6 @@
 ' Router/switch console: opening from the map, prompt, paging, history, notifications.
 Public Class TerminalTests
 
-    Private Function EmptyMap() As Zenvitra.Form1
-        Dim f = Zenvitra.My.MyProject.Forms.Form1
-        If Not f.Visible Then
-            f.Show()
-            System.Windows.Forms.Application.DoEvents()
-        End If
-        f.ClearMap()
-        Return f
-    End Function
-
-    ' Drops a device icon and opens it the way a double-click does; returns its Terminal.
-    Private Function OpenConsole(ByVal f As Zenvitra.Form1, ByVal type As Integer) As Zenvitra.Terminal
-        f.AddIcon(type, 100, 100)
-        f.EditSelection()
-        System.Windows.Forms.Application.DoEvents()
-        Return f.terminal.Last(Function(t) t IsNot Nothing AndAlso Not t.IsDisposed)
-    End Function
-
-    ' Presses a key in the console (KeyDown, then KeyPress for a character key).
-    Private Sub Press(ByVal t As Zenvitra.Terminal, ByVal key As System.Windows.Forms.Keys, Optional ByVal ch As Char = Nothing)
-        Dim flags = System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance
-        If ch = Nothing Then
-            GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyDown", flags).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(key)})
-        Else
-            GetType(Zenvitra.Terminal).GetMethod("TextBoxConsole_KeyPress", flags).Invoke(t, {t.TextBoxConsole, New System.Windows.Forms.KeyPressEventArgs(ch)})
-        End If
-    End Sub
-
-    Private Sub Type(ByVal t As Zenvitra.Terminal, ByVal line As String)
-        t.TextBoxConsole.AppendText(line)
-        Press(t, System.Windows.Forms.Keys.Enter)
-    End Sub
-
     <Fact>
     Public Sub RouterConsoleOpensWithTheBannerAndEnterGivesThePrompt()
         Dim f = EmptyMap()

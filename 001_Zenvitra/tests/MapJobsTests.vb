@@ -1,0 +1,131 @@
+' Map jobs: export as image, delete, and a PC's console commands, through Form1's own handlers.
+Public Class MapJobsTests
+    Private ReadOnly f As Zenvitra.Form1 = Zenvitra.My.MyProject.Forms.Form1
+
+    Public Sub New()
+        If Not f.Visible Then f.Show()
+        f.ClearMap()
+    End Sub
+
+    Private Sub CallPrivate(ByVal name As String, ParamArray ByVal args() As Object)
+        GetType(Zenvitra.Form1).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+    End Sub
+
+    ' Runs action while a timer answers each modal form: a message box by its answer button,
+    ' Mono's save dialog by typing file as the file name and pressing Save. Returns the captions.
+    Private Function Answering(ByVal answer As String, ByVal file As String, ByVal action As Action) As List(Of String)
+        Dim captions As New List(Of String)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each frm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList
+                                   If frm.GetType.Name = "MessageBoxForm" And frm.Visible Then
+                                       captions.Add(frm.Text)
+                                       Dim b = frm.Controls.OfType(Of System.Windows.Forms.Button).FirstOrDefault(Function(x) x.Text.Replace("&", "") = answer)
+                                       If b Is Nothing Then frm.Close() Else b.PerformClick()
+                                   ElseIf frm.GetType.Name = "DialogForm" And frm.Visible Then
+                                       captions.Add(frm.Text)
+                                       frm.Controls.OfType(Of System.Windows.Forms.ComboBox).Where(Function(c) c.GetType Is GetType(System.Windows.Forms.ComboBox))(1).Text = file
+                                       frm.Controls.OfType(Of System.Windows.Forms.Button).First(Function(x) x.Text = "Save").PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+        Return captions
+    End Function
+
+    <Fact>
+    Public Sub ExportWritesTheMapAsAPngCroppedOrWhole()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(2, 600, 300)
+        f.AddConn(0, 1, "", "Fa0/1", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        Dim cropped As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N") & ".png")
+        Dim whole As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N") & ".png")
+        Try
+            ' Yes crops to the icons: 50 px before the first and 110 px after the last.
+            Assert.Equal({"Zenvitra", "Export Network Map to Image"}, Answering("Yes", cropped, Sub() f.tsmiSaveImage.PerformClick()))
+            Using img = Drawing.Image.FromFile(cropped)
+                Assert.Equal(Drawing.Imaging.ImageFormat.Png.Guid, img.RawFormat.Guid)
+                Assert.Equal(New Drawing.Size(360, 160), img.Size)
+            End Using
+            ' No exports the whole map; Cancel asks nothing more.
+            Answering("No", whole, Sub() f.tsmiSaveImage.PerformClick())
+            Using img = Drawing.Image.FromFile(whole)
+                Assert.Equal(f.pbMap.Size, img.Size)
+            End Using
+            Assert.Equal({"Zenvitra"}, Answering("Cancel", whole, Sub() f.tsmiSaveImage.PerformClick()))
+        Finally
+            IO.File.Delete(cropped)
+            IO.File.Delete(whole)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesTheSelectedDeviceWithItsLinksOrALinkAlone()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(2, 600, 300)
+        f.AddIcon(2, 500, 400)
+        f.AddConn(0, 1, "", "Fa0/1", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        f.AddConn(1, 2, "", "Eth. NIC", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        f.AddConn(0, 2, "", "Fa0/2", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        ' A selected link goes alone.
+        f.selDevInMap = -1
+        GetType(Zenvitra.Form1).GetField("selectConn", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 1)
+        f.ToolStripButton10.PerformClick()
+        Assert.Equal(2, f.connDS.Connections.Count)
+        Assert.Equal(3, f.devinmap.Where(Function(d) d.ID <> -1).Count)
+        ' The Del key on the selected router takes its icon, both its links and the router.
+        f.selDevInMap = 0
+        CallPrivate("Form1_KeyDown", f, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Delete))
+        Assert.Equal(-1, f.devinmap(0).ID)
+        Assert.Null(f.router(0))
+        Assert.Equal(0, f.connDS.Connections.Count)
+        Assert.NotNull(f.pc(0))
+        Assert.False(f.pc(0).connected)
+    End Sub
+
+    ' Types a line and RETURN in the PC's console; returns what it printed for it.
+    Private Function Type(ByVal con As Zenvitra.pcConsole, ByVal line As String) As String
+        Dim start As Integer = con.TextBoxConsole.Text.Length
+        con.TextBoxConsole.AppendText(line)
+        GetType(Zenvitra.pcConsole).GetMethod("TextBoxConsole_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(con, {con.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Enter)})
+        Dim until As Date = Now.AddSeconds(15)
+        Do While con.busy And Now < until
+            System.Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        con.Newline()
+        Return con.TextBoxConsole.Text.Substring(start)
+    End Function
+
+    <Fact>
+    Public Sub PCConsoleShowsItsAddressItsLearnedArpEntryAndRejectsUnknownCommands()
+        f.AddIcon(2, 400, 300)
+        f.AddIcon(2, 600, 300)
+        f.AddConn(0, 1, "", "Eth. NIC", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        Dim a = f.pc(0), b = f.pc(1)
+        a.ip = "10.0.0.1" : a.ipmask = "255.255.255.0" : a.ipgateway = "10.0.0.254"
+        b.ip = "10.0.0.2" : b.ipmask = "255.255.255.0"
+        f.selDevInMap = 0
+        f.EditSelection()
+        Dim con = f.pcConsole(0)
+        Try
+            Dim out = Type(con, "ipconfig")
+            Assert.Contains("IP Address:       10.0.0.1", out)
+            Assert.Contains("Default Gateway:  10.0.0.254", out)
+            Assert.Contains("No ARP entries found", Type(con, "arp -a"))
+            Assert.Contains("Reply from 10.0.0.2: ", Type(con, "ping 10.0.0.2"))
+            out = Type(con, "arp -a")
+            Assert.Contains("Interface: 10.0.0.1 --- 0x1", out)
+            Assert.Contains("10.0.0.2".PadRight(22) & b.mac.PadRight(23) & "Dynamic", out)
+            Assert.Contains("Unknown command", Type(con, "ipconfig /renew"))
+        Finally
+            con.Close()
+        End Try
+    End Sub
+
+End Class
