@@ -103,14 +103,7 @@ Public Class FastEthernetInt
             If _faintShutdown = "shutdown" And value = "no shutdown" Then
                 'Turn up
                 _faintShutdown = "no shutdown"
-                Dim iconid As Integer = Form1.getIconinMapID(Me.routerID, 0)
-                For Each dr As DataRow In Form1.connDS.Connections
-                    If (dr("iconIDa") = iconid And dr("porta") = Me.mapport) Or (dr("iconIDb") = iconid And dr("portb") = Me.mapport) Then
-                        Me.link = LinkUD_enum.up
-                        Me.line = LineUD_enum.up
-                        Exit For
-                    End If
-                Next
+                CheckConnection()
             ElseIf _faintShutdown = "no shutdown" And value = "shutdown" Then
                 'Turn down
                 _faintShutdown = "shutdown"
@@ -120,6 +113,17 @@ Public Class FastEthernetInt
         End Set
     End Property
 
+    ''' <summary>
+    ''' A port that is not shut has link and line up while a map connection uses it, and down
+    ''' without one. Runs on "no shutdown" and whenever the map's connections change.
+    ''' </summary>
+    Public Sub CheckConnection()
+        If _faintShutdown = "shutdown" Then Exit Sub
+        Dim iconid As Integer = Form1.getIconinMapID(Me.routerID, 0)
+        Dim cabled As Boolean = Form1.connDS.Connections.Select("(iconIDa = '" & iconid & "' AND porta = '" & Me.mapport & "') OR (iconIDb = '" & iconid & "' AND portb = '" & Me.mapport & "')").Length > 0
+        Me.link = If(cabled, LinkUD_enum.up, LinkUD_enum.down)
+        Me.line = If(cabled, LineUD_enum.up, LineUD_enum.down)
+    End Sub
     ''' <summary>
     ''' The port's name on the map: "Fa0/1" for ID 0, "Fa0/2" for ID 1.
     ''' </summary>

@@ -224,8 +224,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' A PC is connected while a connection row touches its icon; a switch checks each of its
-    ''' ports the same way.
+    ''' A PC is connected while a connection row touches its icon; a switch or router checks each
+    ''' of its ports the same way.
     ''' </summary>
     Private Sub CheckPCsConnected()
         For i As Integer = 0 To 31
@@ -233,6 +233,8 @@ Partial Public Class Form1
                 pc(devinmap(i).VnetdevID).connected = connDS.Connections.Select("iconIDa = '" & i & "' OR iconIDb = '" & i & "'").Length > 0
             ElseIf devinmap(i).ID <> -1 And devinmap(i).Type = 1 Then
                 switch(devinmap(i).VnetdevID).CheckConnections()
+            ElseIf devinmap(i).ID <> -1 And devinmap(i).Type = 0 Then
+                router(devinmap(i).VnetdevID).CheckConnections()
             End If
         Next
     End Sub

@@ -120,8 +120,8 @@ Public Class IPaddy
     End Function
     ''' <summary>
     ''' True when both addresses agree on every bit inside the mask prefix. Any parse failure or
-    ''' other exception returns False. With Wildcard set, the mask bits are inverted before masking,
-    ''' but the number of compared bits still comes from Sourcemask as written.
+    ''' other exception returns False. With Wildcard set, the mask bits are inverted before masking
+    ''' and all 32 bits are compared, so the bits the wildcard sets never differ.
     ''' </summary>
     Public Shared Function InSameSubnet(ByVal sourceIP As String, ByVal Sourcemask As String, ByVal targetIP As String, Optional ByVal Wildcard As Boolean = False) As Boolean
 
@@ -163,7 +163,7 @@ Public Class IPaddy
             ' can be reused for the second call.
             srcBits = srcBitArray.And(mskBitArray)
             trgBits = trgBitArray.And(mskBitArray)
-            For i = 0 To IPaddy.GetPrefix(Sourcemask) - 1
+            For i = 0 To If(Wildcard, 32, IPaddy.GetPrefix(Sourcemask)) - 1
 
                 'prefix bits run from the high bit of each byte down
                 Dim bit As Integer = (i \ 8) * 8 + (7 - i Mod 8)

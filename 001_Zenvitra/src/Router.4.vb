@@ -12,10 +12,8 @@ Partial Public Class Router
                     ' removes the connected route.
                     If serport(j).ip <> Nothing Then
                         ' Route4LocalIntExists also rewrites the existing row when the network
-                        ' address changed.
+                        ' address changed, so a row is added only where none exists.
                         If Not Route4LocalIntExists(j, "serial", IPaddy.GetNetworkAddress(serport(j).ip, serport(j).ipmask)) Then
-                            AddRoute("C", IPaddy.GetNetworkAddress(serport(j).ip, serport(j).ipmask), IPaddy.GetPrefix(serport(j).ipmask), 0, serport(j).name, "")
-                        Else
                             AddRoute("C", IPaddy.GetNetworkAddress(serport(j).ip, serport(j).ipmask), IPaddy.GetPrefix(serport(j).ipmask), 0, serport(j).name, "")
                         End If
                     Else 'remove connected route by intf
@@ -49,8 +47,6 @@ Partial Public Class Router
                 If Me(j).link = FastEthernetInt.LinkUD_enum.up Then
                     If Me(j).ip <> Nothing Then
                         If Not Route4LocalIntExists(j, "fa", IPaddy.GetNetworkAddress(Me(j).ip, Me(j).ipmask)) Then
-                            AddRoute("C", IPaddy.GetNetworkAddress(Me(j).ip, Me(j).ipmask), IPaddy.GetPrefix(Me(j).ipmask), 0, Me(j).name, "")
-                        Else
                             AddRoute("C", IPaddy.GetNetworkAddress(Me(j).ip, Me(j).ipmask), IPaddy.GetPrefix(Me(j).ipmask), 0, Me(j).name, "")
                         End If
                     Else 'remove connected route by intf
@@ -335,6 +331,7 @@ Partial Public Class Router
                         fp = CreateRIPupdate(serport(j).name, serport(j).ip, serport(j).ipmask, serport(j).ipSplitHorizon)
                         fp._SourceIP = serport(j).ip
                         br = IPaddy.GetBroadcastAddress(serport(j).ip, serport(j).ipmask)
+                        fp._DestinationIP = br
                         SendPacket(br, fp, serport(j).name) 'send it to new major network.
                     End If
                 End If
@@ -356,6 +353,7 @@ Partial Public Class Router
                         fp = CreateRIPupdate(Me(j).name, Me(j).ip, Me(j).ipmask, Me(j).ipSplitHorizon)
                         fp._SourceIP = Me(j).ip
                         br = IPaddy.GetBroadcastAddress(Me(j).ip, Me(j).ipmask)
+                        fp._DestinationIP = br
                         SendPacket(br, fp, Me(j).name) 'send it to new major network.
                     End If
                 End If
@@ -411,22 +409,20 @@ Partial Public Class Router
         ' 2 scenarios: metric = 16 means delete. not < 16. add or update table if metric lower
 
         Dim routeChanged As Boolean 'true if route not to go into table
-        ' count is the zero-based position of this entry among the entries whose metric is not 16.
-        ' It, not entry.Metric, is compared with existing metrics and stored by AddRoute; the
-        ' third such entry gets 2.
-        Dim count As Integer = -1
+        ' metric is the advertised metric plus the one hop to the sender; it is compared with
+        ' existing metrics and stored by AddRoute.
+        Dim metric As Integer
         Dim prefix As String = ""
         For Each entry As dsTables.dtRIProuteRow In fp.RIProutes
             routeChanged = False
-            ' Entries with metric 16 are skipped without touching the table and without advancing
-            ' count.
+            ' Entries with metric 16 are skipped without touching the table.
             If entry.Metric <> 16 Then
-                count += 1
+                metric = entry.Metric + 1
                 ' This reuses the class field route as the loop variable, so afterwards it holds
                 ' the last row visited until AddRoute reassigns it.
                 For Each route In _dtRoute
                     ' Only rows for the same network matter. A row on the arrival interface, or
-                    ' one with a lower metric than count, blocks the add. An equal metric lets it
+                    ' one with a lower metric, blocks the add. An equal metric lets it
                     ' through as a second route. A higher metric is marked deleted and committed
                     ' by AcceptChanges after the loop.
                     If entry.Network = route.Network Then
@@ -435,10 +431,10 @@ Partial Public Class Router
                         If route.OutgoingIntf = fp._DestinationInterface.Replace("Fa0", "FastEthernet0") Then
                             ' route is advertised on the same intf as the fp arrived
                             routeChanged = True : Exit For
-                        ElseIf count > route.Metric Then ' keep current route
+                        ElseIf metric > route.Metric Then ' keep current route
                             routeChanged = True : Exit For
-                        ElseIf count = route.Metric Then  ' do nothing
-                        ElseIf count < route.Metric Then 'replace current route with our entry's information unless its a fleeting state
+                        ElseIf metric = route.Metric Then  ' do nothing
+                        ElseIf metric < route.Metric Then 'replace current route with our entry's information unless its a fleeting state
                             route.Delete()
                         End If
                     End If
@@ -457,9 +453,9 @@ Partial Public Class Router
                     Else 'if ripv2, the subnet mask comes inbuilt already
                         prefix = entry.Prefix
                     End If
-                    ' The route keeps the arrival interface name as received and the sender's IP
-                    ' as next hop.
-                    AddRoute("R", entry.Network, prefix, count, fp._DestinationInterface, fp._SourceIP)
+                    ' The route keeps the arrival interface under its full name, as connected
+                    ' routes and split horizon name it, and the sender's IP as next hop.
+                    AddRoute("R", entry.Network, prefix, metric, fp._DestinationInterface.Replace("Fa0", "FastEthernet0"), fp._SourceIP)
                 End If
             End If
         Next

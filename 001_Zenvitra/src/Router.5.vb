@@ -352,7 +352,6 @@ Partial Public Class Router
     End Function
 
     '-----------ICMP----------------------------------
-    Private _pingIF As String 'outgoing interface of the running ping
 
     ''' <summary>
     ''' Pings target out of the interface that the routing table gives for it; the source address
@@ -365,12 +364,8 @@ Partial Public Class Router
             TermOutput(vbCrLf & "% Unrecognized host or address, or protocol not running." & vbCrLf, termID, False)
             Exit Sub
         End If
-        _pingIF = ""
         rmatch = GetRouteMatch(target)
-        If rmatch.success Then
-            _pingIF = rmatch.outgoingIF
-            sourceIP = getLocalPortIP(_pingIF.Replace("FastEthernet", "Fa"))
-        End If
+        If rmatch.success Then sourceIP = getLocalPortIP(rmatch.outgoingIF.Replace("FastEthernet", "Fa"))
         TermOutput(vbCrLf & "Type escape sequence to abort." & vbCrLf & "Sending 5, 100-byte ICMP Echos to " & target & ", timeout is 2 seconds:" & vbCrLf, termID, False)
         ' The router's own addresses and 127.x answer at once, without frames.
         If target = sourceIP Or target.StartsWith("127.") Then
@@ -384,7 +379,8 @@ Partial Public Class Router
     End Sub
     ''' <summary>
     ''' As on the switch: each tick reports the echo sent on the previous tick and sends the next
-    ''' one, a copy of _SentICMPecho, through SendPacket; after the fifth the results follow.
+    ''' one, a copy of _SentICMPecho, the way RoutePacket sends any packet; after the fifth the
+    ''' results follow.
     ''' </summary>
     Private Sub _icmpTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _icmpTimer.Tick
         _icmpTimer.Enabled = False
@@ -402,7 +398,7 @@ Partial Public Class Router
         End If
 
         If _icmpTimer.Tag < _nrOfEchos Then
-            SendPacket(_SentICMPecho._DestinationIP, _SentICMPecho.Clone(FramePacket.fpTypeEnum.ICMP), _pingIF)
+            RoutePacket(_SentICMPecho.Clone(FramePacket.fpTypeEnum.ICMP))
             _icmpTimer.Tag += 1
             _icmpTimer.Enabled = True
         Else

@@ -120,7 +120,7 @@ Partial Public Class Router
                     obj.Number > 1299 And obj.Number < 2000 Then ' if its a Standard access list
                             ' The first list that denies ends processing and the packet is dropped
                             ' without notice. Every inbound list must permit.
-                            If Not ACLSresults(obj.Number, CInt(fp._SourceIP)) Then Exit Sub 'if not permitted go to next frame
+                            If Not ACLSresults(obj.Number, fp._SourceIP) Then Exit Sub 'if not permitted go to next frame
                         ElseIf (obj.Number > 99 And obj.Number < 200) Or
                    (obj.Number > 1999 And obj.Number < 2700) Then ' if its an extended access list
                             If Not ACLXresults(obj.Number, fp) Then Exit Sub 'access not permitted go to next frame.
@@ -171,7 +171,7 @@ Partial Public Class Router
                     If obj.direction = FastEthernetInt.ipACLinout.in Then ' if outgoing ACL, we skip
                         If obj.Number > 0 And obj.Number < 100 Or
                     obj.Number > 1299 And obj.Number < 2000 Then ' if its a Standard access list
-                            If Not ACLSresults(obj.Number, CInt(fp._SourceIP)) Then Exit Sub 'if not permitted go to next frame
+                            If Not ACLSresults(obj.Number, fp._SourceIP) Then Exit Sub 'if not permitted go to next frame
                         ElseIf (obj.Number > 99 And obj.Number < 200) Or
                    (obj.Number > 1999 And obj.Number < 2700) Then ' if its an extended access list
                             If Not ACLXresults(obj.Number, fp) Then Exit Sub 'access not permitted go to next frame.
@@ -234,9 +234,8 @@ Partial Public Class Router
                             'Not supported yet
                         End Select
                     Else
-                        ' Not meant for this router, we route it
-                        RoutePacket(fp)
-
+                        ' Nothing lies beyond a loopback: routing it again would hand it back
+                        ' here, so a packet for another address of its network is dropped.
                     End If
                 End If
             Next
@@ -251,8 +250,9 @@ Partial Public Class Router
         Dim rmatch As RouteMatch
         rmatch = GetRouteMatch(fp._DestinationIP)
         If rmatch.success Then
-            ' we found the route, we send it out the specified interface
-            SendPacket(fp._DestinationIP, fp, rmatch.outgoingIF)
+            ' we found the route, we send it out the specified interface to its next hop, which on
+            ' a connected route is the destination itself
+            SendPacket(If(rmatch.nextHop = "", fp._DestinationIP, rmatch.nextHop), fp, rmatch.outgoingIF)
         End If
     End Sub
 
@@ -273,7 +273,7 @@ Partial Public Class Router
                     If obj.direction = SerialInt.ipACLinout.out Then ' we process only outgoing ACLs
                         If obj.Number > 0 And obj.Number < 100 Or
                     obj.Number > 1299 And obj.Number < 2000 Then ' if its a Standard access list
-                            If Not ACLSresults(obj.Number, CInt(fp._SourceIP)) Then Exit Sub 'if not permitted go to next frame
+                            If Not ACLSresults(obj.Number, fp._SourceIP) Then Exit Sub 'if not permitted go to next frame
                         ElseIf (obj.Number > 99 And obj.Number < 200) Or
                    (obj.Number > 1999 And obj.Number < 2700) Then ' if its an extended access list
                             If Not ACLXresults(obj.Number, fp) Then Exit Sub 'access not permitted go to next frame.
@@ -285,7 +285,6 @@ Partial Public Class Router
             End If
             ' Serial frames carry no source MAC.
             fp._SourceMAC = Nothing
-            fp._DestinationIP = targetIP ' sets the next-hop-ip
             fp._sourceInterface = outgoingIF 'Source interface the frame will leave
             SendSFrame(outgoingIF, fp)
 
@@ -299,7 +298,7 @@ Partial Public Class Router
                     If obj.direction = FastEthernetInt.ipACLinout.out Then ' we process only outgoing ACLs
                         If obj.Number > 0 And obj.Number < 100 Or
                     obj.Number > 1299 And obj.Number < 2000 Then ' if its a Standard access list
-                            If Not ACLSresults(obj.Number, CInt(fp._SourceIP)) Then Exit Sub 'if not permitted go to next frame
+                            If Not ACLSresults(obj.Number, fp._SourceIP) Then Exit Sub 'if not permitted go to next frame
                         ElseIf (obj.Number > 99 And obj.Number < 200) Or
                    (obj.Number > 1999 And obj.Number < 2700) Then ' if its an extended access list
                             If Not ACLXresults(obj.Number, fp) Then Exit Sub 'access not permitted go to next frame.
@@ -310,14 +309,15 @@ Partial Public Class Router
                 Next
             End If
             fp._SourceMAC = Me(CInt(CDbl(outgoingIF.Replace("FastEthernet", "Fa").Substring(4)) - 1)).mac
-            fp._DestinationIP = targetIP ' sets the next-hop-ip
-            ' When the next hop is this interface's own address, the frame is handed straight back
-            ' to ReceivePacket. Execution continues past this block, so it also reaches the send
-            ' below.
-            If fp._DestinationIP = Me(CInt(CDbl(outgoingIF.Replace("FastEthernet", "Fa").Substring(4)) - 1)).ip Then
+            ' targetIP is the next hop, whose MAC the frame is sent to; the packet keeps its
+            ' destination IP. When the next hop is this interface's own address, the frame is
+            ' handed straight back to ReceivePacket, as arriving on this interface. Execution
+            ' continues past this block, so it also reaches the send below.
+            If targetIP = Me(CInt(CDbl(outgoingIF.Replace("FastEthernet", "Fa").Substring(4)) - 1)).ip Then
                 ' if destination ip is the same as the outgoing interface ip
                 ' We quickly receive it back to the sending interface with the correct mac address
                 fp._DestinationMAC = Me(CInt(CDbl(outgoingIF.Replace("FastEthernet", "Fa").Substring(4)) - 1)).mac
+                fp._DestinationInterface = outgoingIF.Replace("FastEthernet", "Fa")
                 ReceivePacket(fp)
             End If
             ' The broadcast MAC skips the ARP lookup.
@@ -326,12 +326,12 @@ Partial Public Class Router
 
             Else
 
-                If Not InArpCache(fp._DestinationIP) Then
-                    ' we dont know the target's MAC, we send an ARP request for it
-                    SendArpRequest(fp._DestinationIP, outgoingIF.Replace("FastEthernet", "Fa"))
+                If Not InArpCache(targetIP) Then
+                    ' we dont know the next hop's MAC, we send an ARP request for it
+                    SendArpRequest(targetIP, outgoingIF.Replace("FastEthernet", "Fa"))
                 End If
-                ' target MAC should be known by now, we set it
-                fp._DestinationMAC = IP2MAC(fp._DestinationIP, False)
+                ' next hop MAC should be known by now, we set it
+                fp._DestinationMAC = IP2MAC(targetIP, False)
 
             End If
 
@@ -339,9 +339,10 @@ Partial Public Class Router
             SendFrame(outgoingIF.Replace("FastEthernet", "Fa"), fp, False)
         ElseIf outgoingIF.StartsWith("Lo") Then
             ' The frame is delivered back to ReceivePacket once, for the first loopback with that
-            ' name. An unknown name drops it.
+            ' name, as arriving on that loopback. An unknown name drops it.
             For Each obj As LoopbackIF In loopbackInt
                 If obj.name = outgoingIF Then
+                    fp._DestinationInterface = outgoingIF
                     ReceivePacket(fp)
                     Exit For
                 End If
@@ -387,17 +388,10 @@ Partial Public Class Router
             Dim replyFP As New FramePacket(FramePacket.fpTypeEnum.ICMP)
             replyFP._ICMPtype = 1
             replyFP._SourceIP = fp._DestinationIP
-            ' The reply carries basemac, not the MAC of the receiving interface.
-            replyFP._SourceMAC = basemac
-            replyFP._DestinationMAC = fp._SourceMAC
             replyFP._DestinationIP = fp._SourceIP
-            If Not InArpCache(fp._SourceIP) Then
-                ' we dont know the target's MAC, we send an ARP request for it
-                SendArpRequest(fp._SourceIP, fp._DestinationInterface)
-            End If
-            ' The reply leaves on the interface the request arrived on, with no route lookup and
-            ' no outbound list.
-            SendFrame(fp._DestinationInterface, replyFP, False)
+            ' The reply leaves the way any packet to that address does: by the routing table,
+            ' through the outbound lists, to the next hop's MAC or out of a serial interface.
+            RoutePacket(replyFP)
         ElseIf fp._ICMPtype = 1 Then
             Try
                 ' Replies older than 940 on the Age counter are discarded.

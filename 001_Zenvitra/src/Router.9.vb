@@ -439,7 +439,7 @@ REM Otherwise use the given one.
 
     End Sub
 
-    Public Function ACLSresults(ByVal ACLnr As Integer, ByVal sourceAddress As Integer) As Boolean
+    Public Function ACLSresults(ByVal ACLnr As Integer, ByVal sourceAddress As String) As Boolean
         Dim alist As New List(Of ipACLEntryS)
         For Each ACL As ipACLS In ipAccessListsS
             ' alist refers to the stored list, so the sort reorders the ACL itself, and later show
@@ -451,7 +451,7 @@ REM Otherwise use the given one.
         ' The lowest sequence number that matches decides; if no entry matches, the result is
         ' False.
         For Each thisone As ipACLEntryS In alist
-            If IPaddy.InSameSubnet(thisone.Address, thisone.Wildcard, CStr(sourceAddress), True) Then
+            If IPaddy.InSameSubnet(thisone.Address, thisone.Wildcard, sourceAddress, True) Then
                 REM see what access {permit|deny} to give to this source address
                 If thisone.Priv = ipACLdenypermit.permit Then Return True
                 If thisone.Priv = ipACLdenypermit.deny Then Return False

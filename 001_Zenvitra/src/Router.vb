@@ -907,6 +907,21 @@ Partial Public Class Router
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Runs when map connections change: each FastEthernet port follows its cable and its
+    ''' connected route follows it; each serial port looks for its far end again (its line
+    ''' updates its own route).
+    ''' </summary>
+    Sub CheckConnections()
+        For i As Integer = 0 To 1
+            Me(i).CheckConnection()
+        Next
+        For Each s As SerialInt In _serports
+            s.DoCTSRTScheck()
+        Next
+        If iprouting Then UpdateRoutes4LocalInts(-1, "fa")
+    End Sub
+
     Private Sub CLIupdateRoutes()
         If Not iprouting Then Exit Sub
         If intFA > -1 Then

@@ -174,4 +174,96 @@ Public Class SimulationTests
         End Try
     End Sub
 
+    ' Routers R1 -Fa0/1- R2 -Serial1/0- R3 (icons 0, 1, 2), each port configured before its cable is
+    ' drawn; R2 is the DCE, R3 has Loopback0 3.3.3.3/8. Returns the three consoles.
+    Private Function RouterChain(ByVal f As Zenvitra.Form1) As Zenvitra.Terminal()
+        Dim r = {StartConsole(f, 0), StartConsole(f, 0), StartConsole(f, 0)}
+        Configure(r(0), "interface FastEthernet0/1", "ip address 10.0.12.1 255.255.255.0", "no shutdown")
+        Configure(r(1), "interface FastEthernet0/1", "ip address 10.0.12.2 255.255.255.0", "no shutdown", "exit",
+                  "interface Serial1/0", "ip address 10.0.23.2 255.255.255.0", "clock rate 64000", "no shutdown")
+        Configure(r(2), "interface Serial1/0", "ip address 10.0.23.3 255.255.255.0", "no shutdown", "exit",
+                  "interface Loopback0", "ip address 3.3.3.3 255.0.0.0")
+        Link(f, 0, 1, "Fa0/1", "Fa0/1")
+        Link(f, 1, 2, "Serial 1/0", "Serial 1/0")
+        Return r
+    End Function
+
+    ' Pings from a router's console and returns its output once the summary is printed.
+    Private Function RouterPing(ByVal t As Zenvitra.Terminal, ByVal target As String) As String
+        Dim start As Integer = t.TextBoxConsole.Text.Length
+        Type(t, "ping " & target)
+        WaitFor(Function() Not t.busy, 15, 20)
+        Return t.TextBoxConsole.Text.Substring(start)
+    End Function
+
+    <Fact>
+    Public Sub RoutersCabledAfterConfigurationPingEndToEndByStaticRoutesUntilUncabled()
+        Dim f = EmptyMap()
+        Dim r = RouterChain(f)
+        Try
+            Assert.Contains("FastEthernet0/1 is up, line protocol is up", Type(r(0), "show interfaces"))
+            Assert.Contains("Serial1/0 is up, line protocol is up", Type(r(2), "show interfaces"))
+            Configure(r(0), "ip route 3.0.0.0 255.0.0.0 10.0.12.2")
+            Configure(r(1), "ip route 3.0.0.0 255.0.0.0 10.0.23.3")
+            Configure(r(2), "ip route 10.0.12.0 255.255.255.0 10.0.23.2")
+            ' R1 reaches R3's loopback through R2's next hop and the serial link; R3 reaches R2's
+            ' far interface.
+            Assert.Contains("!!!", RouterPing(r(0), "3.3.3.3"))
+            Assert.Contains("!!!", RouterPing(r(2), "10.0.12.2"))
+
+            f.DelConn(1)
+            f.DelConn(0)
+            Assert.Contains("FastEthernet0/1 is down, line protocol is down", Type(r(0), "show interfaces"))
+            Assert.Contains("Serial1/0 is down, line protocol is down", Type(r(2), "show interfaces"))
+            Assert.DoesNotContain("C    10.0.12.0/24", Type(r(0), "show ip route"))
+        Finally
+            For Each t In r
+                t.Close()
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RipOnThreeRoutersLearnsTheFarNetworkOnceWithMetricTwo()
+        Dim f = EmptyMap()
+        Dim r = RouterChain(f)
+        Try
+            Configure(r(0), "interface Loopback0", "ip address 1.1.1.1 255.0.0.0", "exit",
+                      "router rip", "timers basic 2 180 180 240", "network 10.0.0.0", "network 1.0.0.0")
+            Configure(r(1), "router rip", "timers basic 2 180 180 240", "network 10.0.0.0")
+            Configure(r(2), "router rip", "timers basic 2 180 180 240", "network 10.0.0.0", "network 3.0.0.0")
+            Assert.True(WaitFor(Function() Type(r(0), "show ip route").Contains("R    3.0.0.0/8 [120/2] via 10.0.12.2, "), 15))
+            ' A few more updates add no copies and bring R1's own network back neither.
+            WaitFor(Function() False, 6)
+            Dim routes = Type(r(0), "show ip route")
+            Assert.Equal(1, Split(routes, "R    3.0.0.0/8 ").Length - 1)
+            Assert.Equal(1, Split(routes, "R    10.0.23.0/24 [120/1] ").Length - 1)
+            Assert.DoesNotContain("R    1.0.0.0/8", routes)
+        Finally
+            For Each t In r
+                t.Close()
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StandardAccessListDeniesOneSourceAndPermitsAnother()
+        Dim f = EmptyMap()
+        Dim t As Zenvitra.Terminal = Nothing
+        Dim a = RouterWithPC(f, t)
+        Try
+            Dim b = AddPC(f, "10.0.2.1", "10.0.2.254")
+            Link(f, 2, 0, "Eth. NIC", "Fa0/2")
+            Configure(t, "interface FastEthernet0/2", "ip address 10.0.2.254 255.255.255.0", "no shutdown", "exit",
+                      "access-list 1 deny host 10.0.0.1", "access-list 1 permit any",
+                      "interface FastEthernet0/1", "ip access-group 1 in", "exit",
+                      "interface FastEthernet0/2", "ip access-group 1 out")
+            ' a's echo is denied coming in; the router's reply to b is permitted going out.
+            Assert.DoesNotContain("Reply from", Ping(f, a, "10.0.0.254"))
+            Assert.Contains("Reply from 10.0.2.254: ", Ping(f, b, "10.0.2.254"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
 End Class
