@@ -664,8 +664,7 @@ skip:
     End Sub
 
     ''' <summary>
-    ''' Only the first member port that meets a condition is made designated, because each branch
-    ''' returns. A single call changes at most one port.
+    ''' Every member port that meets a condition is made designated, in one pass.
     ''' </summary>
     Sub DPSelection()
         Dim count As Integer
@@ -675,32 +674,27 @@ skip:
             If Me.designated_port(count) Then
 
                 Me.BecomeDP(count)
-                Exit Sub
 
             ElseIf stpPorts(count).DesignatedRoot <> _
             CStr(rootIDPriority) & "." & _
             rootAddress Then
 
                 Me.BecomeDP(count)
-                Exit Sub
                 'Rule #2
             ElseIf (rootCost < stpPorts(count).DesignatedCost) Then
                 Me.BecomeDP(count)
-                Exit Sub
 
             ElseIf rootCost = stpPorts(count).DesignatedCost Then
 
                 If bridgeIDPriority < stpPorts(count).DesignatedBridge.Substring(0, stpPorts(count).DesignatedBridge.IndexOf(".")) Then
 
                     Me.BecomeDP(count)
-                    Exit Sub
 
                 ElseIf bridgeIDPriority = stpPorts(count).DesignatedBridge.Substring(0, stpPorts(count).DesignatedBridge.IndexOf(".")) Then
 
                     'Bridge Tiebreaker rule 3
                     If Form1.isLowerMAC(stpPorts(count).DesignatedBridge.Substring(stpPorts(count).DesignatedBridge.IndexOf(".") + 1), bridgeAddress) Then
                         Me.BecomeDP(count)
-                        Exit Sub
 
                         'Bridge Tiebreaker rule 4
                     ElseIf bridgeAddress = stpPorts(count).DesignatedBridge.Substring(stpPorts(count).DesignatedBridge.IndexOf(".") + 1) Then
@@ -709,7 +703,6 @@ skip:
 
 
                             Me.BecomeDP(count)
-                            Exit Sub
                         End If
 
 

@@ -435,7 +435,9 @@ Partial Public Class Switch
                 ' Duplicate names stop the apply before AcceptChanges, so the pending edits can
                 ' still be discarded. The comparison is case-sensitive.
                 For Each row As DataRow In _dtVLANS.Rows
-
+                    ' A row deleted since the last apply has no name to read, and AcceptChanges
+                    ' removes it.
+                    If row.RowState = DataRowState.Deleted Then Continue For
                     If n.Contains(row.Item(1).ToString) Then
                         If termID > -1 Then
                             If termID > -1 Then TermOutput(vbCrLf & "APPLY failed." & vbCrLf _

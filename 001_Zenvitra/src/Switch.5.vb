@@ -297,10 +297,13 @@ Partial Public Class Switch
                 CreateVlan(termID, vlanID, "", "", -1, True)
             End If
         Else
-            ' The "no" form never removes anything. VLAN 1 and the reserved IDs report that they
-            ' cannot be removed, and every other ID reports that it does not exist.
+            ' The "no" form deletes the VLAN as the vlan database form does and applies it at once.
+            ' VLAN 1 and the reserved IDs report that they cannot be removed, and an ID that is not
+            ' there reports that it does not exist.
             If vlanID = "1" Or vlanID = "1002" Or vlanID = "1003" Or vlanID = "1004" Or vlanID = "1005" Then
                 TermOutput(vbNewLine & "% Vlan " & vlanID & " cannot be removed.*", termID, False)
+            ElseIf VLANexists(vlanID, , True) Then
+                VLAN_apply(termID, "vlanconfigmode")
             Else
                 TermOutput(vbNewLine & "% Vlan does not exist*", termID, False)
             End If

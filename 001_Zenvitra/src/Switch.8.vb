@@ -268,14 +268,15 @@ Partial Public Class Switch
             If Me(x).DTPnegotiating = False Then Continue For
             ' Each call takes 30 off the timeout, and negotiation ends once it drops below 30,
             ' e.g. 90 leads to 60, 30, then 0, so it ends on the third call. The port then
-            ' falls back to trunk if configured as trunk, otherwise access, with status
-            ' not-trunking.
+            ' trunks (status trunking) if configured as trunk, otherwise it falls back to access
+            ' with status not-trunking.
             Me(x).DTPnegotiateTimeout -= 30
             If Me(x).DTPnegotiateTimeout < 30 Then
                 Me(x).DTPnegotiating = False
                 Me(x).trunkstatus = "not-trunking"
                 If Me(x).mode = SwitchPort.TrunkMode_enum.trunk Then
                     Me(x).opmode = SwitchPort.TrunkMode_enum.trunk
+                    Me(x).trunkstatus = "trunking"
                 Else
                     Me(x).opmode = SwitchPort.TrunkMode_enum.access
                 End If
@@ -298,6 +299,8 @@ Partial Public Class Switch
                 Me(portIndex).opmode = SwitchPort.TrunkMode_enum.trunk
                 Me(portIndex).trunkstatus = "trunking"
                 Me(portIndex).DTPnegotiating = False
+            Case SwitchPort.TrunkMode_enum.trunk
+                Me(portIndex).trunkstatus = "trunking"
         End Select
         ' Any received ad ends negotiation on this port, whether or not it became a trunk.
         Me(portIndex).DTPnegotiating = False

@@ -157,6 +157,58 @@ Public Class SimulationTests
     End Sub
 
     <Fact>
+    Public Sub AfterARootChangeTheNewRootBlocksNoPortAndTheOtherSwitchBlocksOne()
+        Dim f = EmptyMap()
+        Dim s1 = StartConsole(f, 1)
+        Dim s2 = StartConsole(f, 1)
+        Try
+            Link(f, 0, 1, "Fa0/1", "Fa0/1")
+            Link(f, 0, 1, "Fa0/2", "Fa0/2")
+            Dim other As Zenvitra.Terminal = Nothing
+            Assert.True(WaitFor(Function()
+                                    other = If(Type(s1, "show spanning-tree").Contains("This bridge is the root"), s2, s1)
+                                    Return Type(other, "show spanning-tree").Contains("Fa0/2                 BLK")
+                                End Function, 15))
+            ' The switch that blocked becomes root: both its ports are designated, the old root blocks one.
+            Configure(other, "spanning-tree vlan 1 priority 4096")
+            Dim oldRoot = If(other Is s1, s2, s1)
+            Assert.True(WaitFor(Function() Type(oldRoot, "show spanning-tree").Contains(" BLK "), 10))
+            Dim newRoot = Type(other, "show spanning-tree")
+            Assert.Contains("This bridge is the root", newRoot)
+            Assert.DoesNotContain(" BLK ", newRoot)
+            Assert.Contains("Fa0/2            Desg ", newRoot)
+        Finally
+            s1.Close()
+            s2.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APortInModeTrunkIsTrunking()
+        Dim f = EmptyMap()
+        Dim a = StartConsole(f, 1)
+        Dim b = StartConsole(f, 1)
+        Dim c = StartConsole(f, 1)
+        Try
+            ' a's Fa0/1 faces a dynamic auto port, which sends no DTP, and its Fa0/2 a trunk port.
+            Configure(a, "interface FastEthernet0/1", "switchport mode trunk", "interface FastEthernet0/2", "switchport mode trunk")
+            Configure(b, "interface FastEthernet0/1", "switchport mode dynamic auto")
+            Configure(c, "interface FastEthernet0/2", "switchport mode trunk")
+            Link(f, 0, 1, "Fa0/1", "Fa0/1")
+            Link(f, 0, 2, "Fa0/2", "Fa0/2")
+            ' Negotiation ends after 10 seconds without an answer.
+            Assert.True(WaitFor(Function() Type(a, "show interfaces FastEthernet0/1 trunk").Contains(" trunking"), 15))
+            Assert.Contains("Operational Mode: trunking", Type(a, "show interfaces FastEthernet0/1 switchport"))
+            Assert.Contains(" trunking", Type(a, "show interfaces FastEthernet0/2 trunk"))
+            Assert.Contains(" trunking", Type(c, "show interfaces FastEthernet0/2 trunk"))
+        Finally
+            a.Close()
+            b.Close()
+            c.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub VtpClientLearnsAVlanCreatedOnTheServer()
         Dim f = EmptyMap()
         Dim server = StartConsole(f, 1)

@@ -50,6 +50,24 @@ Public Class SwitchConsoleTests
     End Sub
 
     <Fact>
+    Public Sub NoVlanInConfigurationModeRemovesTheVlan()
+        Dim f = EmptyMap()
+        Dim t = StartConsole(f, 1)
+        Try
+            Configure(t, "vlan 20", "name Eng", "exit")
+            Assert.StartsWith("20   Eng ", VlanRow(t, "20"))
+            Type(t, "configure terminal")
+            Assert.Equal("no vlan 20" & vbCrLf & "Switch(config)#", Type(t, "no vlan 20"))
+            Assert.Contains("% Vlan does not exist", Type(t, "no vlan 20"))
+            Assert.Contains("% Vlan 1 cannot be removed.", Type(t, "no vlan 1"))
+            Type(t, "end")
+            Assert.Null(VlanRow(t, "20"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub InterfaceVlan1AddressAndNoShutdownShowInRunningConfig()
         Dim f = EmptyMap()
         Dim t = StartConsole(f, 1)
