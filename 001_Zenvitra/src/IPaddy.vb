@@ -511,6 +511,10 @@ Public Class IPaddy
                 Return 29 '"255.255.255.248"
             Case "255.255.255.252"
                 Return 30 '"255.255.255.252"
+            Case "255.255.255.254"
+                Return 31 '"255.255.255.254"
+            Case "255.255.255.255"
+                Return 32 '"255.255.255.255"
             Case Else
                 Return -1
         End Select

@@ -47,6 +47,9 @@ Partial Public Class Router
         StartupConfig.defaultgateway = defaultgateway
         StartupConfig.httpserver = httpserver
         StartupConfig.httpport = httpport
+        StartupConfig.cdprun = cdprun
+        StartupConfig.cdptimer = cdptimer
+        StartupConfig.cdpholdtime = cdpholdtime
 
         'FastEthernetInts and SerPorts
         For X As Int32 = 0 To 1
@@ -93,6 +96,11 @@ Partial Public Class Router
         If StartupConfig.httpserver <> CStr(Nothing) Then httpserver = StartupConfig.httpserver
         ' For an Integer, Nothing is 0, so a saved port of 0 keeps the current running port.
         If StartupConfig.httpport <> Nothing Then httpport = StartupConfig.httpport
+        ' A saved "no cdp run" is False as in a startup config never saved, so only a saved one
+        ' sets cdprun.
+        If StartupConfig.Exists Then cdprun = StartupConfig.cdprun
+        If StartupConfig.cdptimer <> Nothing Then cdptimer = StartupConfig.cdptimer
+        If StartupConfig.cdpholdtime <> Nothing Then cdpholdtime = StartupConfig.cdpholdtime
 
         'FastEthernetInts and SerPorts
         For X As Int32 = 0 To 1
@@ -179,10 +187,10 @@ Partial Public Class Router
             ' "default" is the marker for an unset shutdown state. Any other stored text, such as
             ' "shutdown", is printed as the command.
             If StartupConfig.port(X).shutdown <> "default" Then str = str & " " & StartupConfig.port(X).shutdown & vbCrLf
-            ' An enum value of 0 means unset and is left out. Otherwise the underlying number is
-            ' printed, not the enum name.
-            If StartupConfig.port(X).speed <> CDbl("0") Then str = str & " speed " & CType(StartupConfig.port(X).speed, Int32).ToString & vbCrLf
-            If StartupConfig.port(X).duplex <> CDbl("0") Then str = str & " duplex " & CType(StartupConfig.port(X).duplex, Int32).ToString & vbCrLf
+            ' An enum value of 0 means unset and is left out. Otherwise the word ShowRunning prints
+            ' is printed, for example " speed 100" and " duplex full".
+            If StartupConfig.port(X).speed <> CDbl("0") Then str = str & " speed " & StartupConfig.port(X).speed.ToString.Replace("ten", "10").Replace("hundred", "100") & vbCrLf
+            If StartupConfig.port(X).duplex <> CDbl("0") Then str = str & " duplex " & StartupConfig.port(X).duplex.ToString & vbCrLf
             str = str & "!" & vbCrLf
         Next
 

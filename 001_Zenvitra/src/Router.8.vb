@@ -275,7 +275,7 @@ Partial Public Class Router
                         If intID > -1 Then
                             i = intID
                         End If
-                        shintinfo = shintinfo & "Interface FastEthernet0/" & i & vbCrLf
+                        shintinfo = shintinfo & "Interface FastEthernet0/" & i + 1 & vbCrLf
                         shintinfo = shintinfo & "Hardware is AMD Presidio" & vbCrLf
                         ' The last digit is the port number plus two, so port 0 shows 82BFA6A2 and
                         ' port 1 shows 82BFA6A3.

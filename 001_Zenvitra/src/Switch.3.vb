@@ -154,6 +154,9 @@ Partial Public Class Switch
         StartupConfig.defaultgateway = defaultgateway
         StartupConfig.httpserver = httpserver
         StartupConfig.httpport = httpport
+        StartupConfig.cdprun = cdprun
+        StartupConfig.cdptimer = cdptimer
+        StartupConfig.cdpholdtime = cdpholdtime
 
         Dim i As Integer
         For i = 0 To 11
@@ -183,19 +186,15 @@ Partial Public Class Switch
         Next i
         'parse vsi's
         For i = 0 To 14
-            ' Only slots whose startup ID is already above 1 are overwritten; every other slot is
-            ' left as it is.
-            If StartupConfig.VSI(i).ID > 1 Then
-                StartupConfig.VSI(i).ID = vsi(i).ID
-                StartupConfig.VSI(i).switchID = vsi(i).switchID
-                StartupConfig.VSI(i).description = vsi(i).description
-                StartupConfig.VSI(i).ip = vsi(i).ip
-                StartupConfig.VSI(i).ipmask = vsi(i).ipmask
-                StartupConfig.VSI(i).name = vsi(i).name
-                StartupConfig.VSI(i).shutdown = vsi(i).shutdown
-                StartupConfig.VSI(i).link = vsi(i).link
-                StartupConfig.VSI(i).line = vsi(i).line
-            End If
+            StartupConfig.VSI(i).ID = vsi(i).ID
+            StartupConfig.VSI(i).switchID = vsi(i).switchID
+            StartupConfig.VSI(i).description = vsi(i).description
+            StartupConfig.VSI(i).ip = vsi(i).ip
+            StartupConfig.VSI(i).ipmask = vsi(i).ipmask
+            StartupConfig.VSI(i).name = vsi(i).name
+            StartupConfig.VSI(i).shutdown = vsi(i).shutdown
+            StartupConfig.VSI(i).link = vsi(i).link
+            StartupConfig.VSI(i).line = vsi(i).line
         Next i
 
         If CDbl(termID) > -1 Then TermOutput("[OK]" & vbCrLf, termID, False)
@@ -218,6 +217,11 @@ Partial Public Class Switch
         If Not StartupConfig.defaultgateway = Nothing Then defaultgateway = StartupConfig.defaultgateway
         If Not StartupConfig.httpserver = Nothing Then httpserver = StartupConfig.httpserver
         If Not StartupConfig.httpport = Nothing Then httpport = StartupConfig.httpport
+        ' A saved "no cdp run" is False as in a startup config never saved, so only a saved one
+        ' sets cdprun.
+        If StartupConfig.Exists Then cdprun = StartupConfig.cdprun
+        If Not StartupConfig.cdptimer = Nothing Then cdptimer = StartupConfig.cdptimer
+        If Not StartupConfig.cdpholdtime = Nothing Then cdpholdtime = StartupConfig.cdpholdtime
         Dim i As Integer
         For i = 0 To 11
             If Not StartupConfig.port(i).speed = swStartupConfig.SwitchPortConfig.Speed_enum.default Then

@@ -121,8 +121,16 @@ Partial Public Class Switch
 
         config = config & "!" & vbCrLf
         config = config & "interface Vlan 1" & vbCrLf
-        config = config & " no ip address" & vbCrLf
-        config = config & " shutdown" & vbCrLf
+        If StartupConfig.VSI(0).ip = Nothing Then
+            config = config & " no ip address" & vbCrLf
+        Else
+            config = config & " ip address " & StartupConfig.VSI(0).ip & " " & StartupConfig.VSI(0).ipmask & vbCrLf
+        End If
+        If StartupConfig.VSI(0).shutdown = True Then
+            config = config & " shutdown" & vbCrLf
+        Else
+            config = config & " no shutdown" & vbCrLf
+        End If
         config = config & " no ip route-cache" & vbCrLf
         config = config & "!" & vbCrLf
         config = config & "!" & vbCrLf

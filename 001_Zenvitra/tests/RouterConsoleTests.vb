@@ -80,6 +80,24 @@ Public Class RouterConsoleTests
     End Sub
 
     <Fact>
+    Public Sub StartupConfigShowsSpeedDuplexAndCdpAndA32BitLoopbackShowsSlash32()
+        Dim f = EmptyMap()
+        Dim t = StartConsole(f, 0)
+        Try
+            Configure(t, "interface FastEthernet0/1", "speed 100", "duplex full", "exit", "interface Loopback0", "ip address 1.1.1.1 255.255.255.255")
+            Type(t, "copy running-config startup-config")
+            Dim start As String = Type(t, "show startup-config")
+            Assert.Contains("FastEthernet0/1" & vbCrLf & " shutdown" & vbCrLf & " speed 100" & vbCrLf & " duplex full" & vbCrLf, start)
+            Assert.DoesNotContain("cdp", start)
+            Assert.Contains("Internet address is 1.1.1.1/32", Type(t, "show interfaces Loopback 0"))
+            ' show controllers names the first port as everything else does.
+            Assert.StartsWith("show controllers FastEthernet 0/1" & vbCrLf & "Interface FastEthernet0/1" & vbCrLf, Type(t, "show controllers FastEthernet 0/1"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AbbreviationsHelpAndTabInTwoModes()
         Dim f = EmptyMap()
         Dim t = StartConsole(f, 0)

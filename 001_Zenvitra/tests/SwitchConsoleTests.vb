@@ -86,6 +86,23 @@ Public Class SwitchConsoleTests
     End Sub
 
     <Fact>
+    Public Sub CopyRunStartSavesTheVlan1AddressAndCdp()
+        Dim f = EmptyMap()
+        Dim t = StartConsole(f, 1)
+        Try
+            Configure(t, "interface vlan 1", "ip address 10.0.0.5 255.255.255.0", "no shutdown", "exit", "cdp timer 30")
+            Type(t, "copy running-config startup-config")
+            Dim start As String = Type(t, "show startup-config")
+            Assert.Contains("interface Vlan 1" & vbCrLf & " ip address 10.0.0.5 255.255.255.0" & vbCrLf & " no shutdown" & vbCrLf, start)
+            Assert.DoesNotContain("no cdp run", start)
+            Assert.Contains(vbCrLf & "cdp timer 30" & vbCrLf, start)
+            Assert.DoesNotContain("cdp holdtime", start)
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub VtpModeClientShowsInStatusAndRefusesVlans()
         Dim f = EmptyMap()
         Dim t = StartConsole(f, 1)
