@@ -121,8 +121,16 @@ Partial Public Class Switch
 
         config = config & "!" & vbCrLf
         config = config & "interface Vlan 1" & vbCrLf
-        config = config & " no ip address" & vbCrLf
-        config = config & " shutdown" & vbCrLf
+        If StartupConfig.VSI(0).ip = Nothing Then
+            config = config & " no ip address" & vbCrLf
+        Else
+            config = config & " ip address " & StartupConfig.VSI(0).ip & " " & StartupConfig.VSI(0).ipmask & vbCrLf
+        End If
+        If StartupConfig.VSI(0).shutdown = True Then
+            config = config & " shutdown" & vbCrLf
+        Else
+            config = config & " no shutdown" & vbCrLf
+        End If
         config = config & " no ip route-cache" & vbCrLf
         config = config & "!" & vbCrLf
         config = config & "!" & vbCrLf
@@ -435,7 +443,9 @@ Partial Public Class Switch
                 ' Duplicate names stop the apply before AcceptChanges, so the pending edits can
                 ' still be discarded. The comparison is case-sensitive.
                 For Each row As DataRow In _dtVLANS.Rows
-
+                    ' A row deleted since the last apply has no name to read, and AcceptChanges
+                    ' removes it.
+                    If row.RowState = DataRowState.Deleted Then Continue For
                     If n.Contains(row.Item(1).ToString) Then
                         If termID > -1 Then
                             If termID > -1 Then TermOutput(vbCrLf & "APPLY failed." & vbCrLf _

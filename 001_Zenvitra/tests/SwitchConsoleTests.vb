@@ -50,6 +50,24 @@ Public Class SwitchConsoleTests
     End Sub
 
     <Fact>
+    Public Sub NoVlanInConfigurationModeRemovesTheVlan()
+        Dim f = EmptyMap()
+        Dim t = StartConsole(f, 1)
+        Try
+            Configure(t, "vlan 20", "name Eng", "exit")
+            Assert.StartsWith("20   Eng ", VlanRow(t, "20"))
+            Type(t, "configure terminal")
+            Assert.Equal("no vlan 20" & vbCrLf & "Switch(config)#", Type(t, "no vlan 20"))
+            Assert.Contains("% Vlan does not exist", Type(t, "no vlan 20"))
+            Assert.Contains("% Vlan 1 cannot be removed.", Type(t, "no vlan 1"))
+            Type(t, "end")
+            Assert.Null(VlanRow(t, "20"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub InterfaceVlan1AddressAndNoShutdownShowInRunningConfig()
         Dim f = EmptyMap()
         Dim t = StartConsole(f, 1)
@@ -62,6 +80,23 @@ Public Class SwitchConsoleTests
             Assert.EndsWith("Switch#", Type(t, "end"))
             Assert.Contains("interface Vlan 1" & vbCrLf & " ip address 10.0.0.5 255.0.0.0" & vbCrLf & " no ip route-cache" & vbCrLf & " no shutdown", Type(t, "show running-config"))
             Assert.Contains("Vlan1 is up, line protocol is up" & vbCrLf, Type(t, "sh int vlan 1"))
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CopyRunStartSavesTheVlan1AddressAndCdp()
+        Dim f = EmptyMap()
+        Dim t = StartConsole(f, 1)
+        Try
+            Configure(t, "interface vlan 1", "ip address 10.0.0.5 255.255.255.0", "no shutdown", "exit", "cdp timer 30")
+            Type(t, "copy running-config startup-config")
+            Dim start As String = Type(t, "show startup-config")
+            Assert.Contains("interface Vlan 1" & vbCrLf & " ip address 10.0.0.5 255.255.255.0" & vbCrLf & " no shutdown" & vbCrLf, start)
+            Assert.DoesNotContain("no cdp run", start)
+            Assert.Contains(vbCrLf & "cdp timer 30" & vbCrLf, start)
+            Assert.DoesNotContain("cdp holdtime", start)
         Finally
             t.Close()
         End Try
