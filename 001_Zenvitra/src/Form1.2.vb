@@ -667,6 +667,7 @@ Partial Public Class Form1
             selDevInMap = -1
             ToolStripMenuItem3.Enabled = False
             pbMap.Invalidate() 'force control repaint
+            ChangeSaveState(False)
 
         End If
 
@@ -692,6 +693,7 @@ Partial Public Class Form1
             ' at a different connection.
             selectConn = -1
             pbMap.Invalidate()
+            ChangeSaveState(False)
         End If
     End Sub
 

@@ -399,6 +399,8 @@ Partial Public Class Form1
 
         Dim iptemp As String = ""
         PCconfig.tbHostname.Text = pc(devinmap(selDevInMap).VnetdevID).hostname
+        PCconfig.tbTopLabel.Text = devinmap(selDevInMap).TopLabel
+        PCconfig.tbSubLabel.Text = devinmap(selDevInMap).SubLabel
 
         ' A VB string compared with Nothing also matches "", so an empty address clears the boxes
         ' too.
@@ -456,6 +458,8 @@ Partial Public Class Form1
             ' The hostname box is written to the map device's Name and to the PC.
             devinmap(selDevInMap).Name = PCconfig.tbHostname.Text
             pc(devinmap(selDevInMap).VnetdevID).hostname = PCconfig.tbHostname.Text
+            devinmap(selDevInMap).TopLabel = PCconfig.tbTopLabel.Text
+            devinmap(selDevInMap).SubLabel = PCconfig.tbSubLabel.Text
             Dim i As String = PCconfig.TextBox1.Text & "." & PCconfig.TextBox2.Text & "." & PCconfig.TextBox3.Text & "." & PCconfig.TextBox4.Text
             ' "..." means all four boxes were empty. In that case the stored value is left
             ' unchanged, so emptying the boxes cannot clear a field.

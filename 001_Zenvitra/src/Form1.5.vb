@@ -619,6 +619,7 @@ Partial Public Class Form1
         fntPorts = New Font(fntfamMapTitle, 8)
 
         colMapColor = Color.White
+        pbMap.BackColor = colMapColor
 
         selDevInMap = -1
 

@@ -220,6 +220,10 @@ Partial Public Class Form1
         Dim trMessage As String = ""
 
         trTarget = DialogDiscover.tbTarget.Text
+        If Not IsNumeric(DialogDiscover.tbTimeout.Text) Then
+            MsgBox("Cannot trace " & trTarget & ": the timeout """ & DialogDiscover.tbTimeout.Text & """ is not a number of milliseconds.", MsgBoxStyle.Exclamation, "Traceroute Scan")
+            Exit Sub
+        End If
         trTimeout = Val(DialogDiscover.tbTimeout.Text)
         trTTL = Val(DialogDiscover.tbStartHop.Text)
         trFragment = DialogDiscover.cbFragment.Checked
@@ -338,8 +342,8 @@ Partial Public Class Form1
                                 pos = NextDiscoverPos()
                                 AddIcon(2, pos.X, pos.Y, host, True, CInt(reply.RoundtripTime))
                                 pbMap.Update()
-                                If Array.TrueForAll(devinmap, Function(d) d.ID <> -1) Then
-                                    MsgBox("The map holds no more devices (32); the scan stopped at " & host & ".", MsgBoxStyle.Exclamation, "Ping Subnet Scan")
+                                If Array.TrueForAll(devinmap, Function(d) d.ID <> -1) Or Array.IndexOf(pc, Nothing) = -1 Then
+                                    MsgBox("The map holds no more devices (32) or PCs (25); the scan stopped at " & host & ".", MsgBoxStyle.Exclamation, "Ping Subnet Scan")
                                     Exit Sub
                                 End If
                             End If

@@ -185,7 +185,6 @@ Partial Class PCconfig
         Me.Label12.Size = New System.Drawing.Size(10, 13)
         Me.Label12.TabIndex = 22
         Me.Label12.Text = "."
-        Me.Label12.Visible = False
         '
         'Label11
         '
@@ -196,7 +195,6 @@ Partial Class PCconfig
         Me.Label11.Size = New System.Drawing.Size(10, 13)
         Me.Label11.TabIndex = 23
         Me.Label11.Text = "."
-        Me.Label11.Visible = False
         '
         'Label10
         '
@@ -207,7 +205,6 @@ Partial Class PCconfig
         Me.Label10.Size = New System.Drawing.Size(10, 13)
         Me.Label10.TabIndex = 21
         Me.Label10.Text = "."
-        Me.Label10.Visible = False
         '
         'Label9
         '
@@ -218,7 +215,6 @@ Partial Class PCconfig
         Me.Label9.Size = New System.Drawing.Size(10, 13)
         Me.Label9.TabIndex = 19
         Me.Label9.Text = "."
-        Me.Label9.Visible = False
         '
         'Label8
         '
@@ -229,7 +225,6 @@ Partial Class PCconfig
         Me.Label8.Size = New System.Drawing.Size(10, 13)
         Me.Label8.TabIndex = 20
         Me.Label8.Text = "."
-        Me.Label8.Visible = False
         '
         'Label7
         '
@@ -240,7 +235,6 @@ Partial Class PCconfig
         Me.Label7.Size = New System.Drawing.Size(10, 13)
         Me.Label7.TabIndex = 18
         Me.Label7.Text = "."
-        Me.Label7.Visible = False
         '
         'Label5
         '
@@ -251,7 +245,6 @@ Partial Class PCconfig
         Me.Label5.Size = New System.Drawing.Size(10, 13)
         Me.Label5.TabIndex = 16
         Me.Label5.Text = "."
-        Me.Label5.Visible = False
         '
         'Label6
         '
@@ -262,7 +255,6 @@ Partial Class PCconfig
         Me.Label6.Size = New System.Drawing.Size(10, 13)
         Me.Label6.TabIndex = 17
         Me.Label6.Text = "."
-        Me.Label6.Visible = False
         '
         'Label4
         '
@@ -273,7 +265,6 @@ Partial Class PCconfig
         Me.Label4.Size = New System.Drawing.Size(10, 13)
         Me.Label4.TabIndex = 0
         Me.Label4.Text = "."
-        Me.Label4.Visible = False
         '
         'Label2
         '
@@ -284,7 +275,6 @@ Partial Class PCconfig
         Me.Label2.Size = New System.Drawing.Size(69, 13)
         Me.Label2.TabIndex = 0
         Me.Label2.Text = "Subnetmask:"
-        Me.Label2.Visible = False
         '
         'Label3
         '
@@ -295,7 +285,6 @@ Partial Class PCconfig
         Me.Label3.Size = New System.Drawing.Size(87, 13)
         Me.Label3.TabIndex = 0
         Me.Label3.Text = "Default gateway:"
-        Me.Label3.Visible = False
         '
         'lbIPaddress
         '
@@ -306,7 +295,6 @@ Partial Class PCconfig
         Me.lbIPaddress.Size = New System.Drawing.Size(61, 13)
         Me.lbIPaddress.TabIndex = 0
         Me.lbIPaddress.Text = "IP Address:"
-        Me.lbIPaddress.Visible = False
         '
         'TextBox1
         '
@@ -316,7 +304,6 @@ Partial Class PCconfig
         Me.TextBox1.Size = New System.Drawing.Size(31, 20)
         Me.TextBox1.TabIndex = 3
         Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox1.Visible = False
         '
         'TextBox2
         '
@@ -326,7 +313,6 @@ Partial Class PCconfig
         Me.TextBox2.Size = New System.Drawing.Size(31, 20)
         Me.TextBox2.TabIndex = 4
         Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox2.Visible = False
         '
         'TextBox3
         '
@@ -336,7 +322,6 @@ Partial Class PCconfig
         Me.TextBox3.Size = New System.Drawing.Size(31, 20)
         Me.TextBox3.TabIndex = 5
         Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox3.Visible = False
         '
         'TextBox4
         '
@@ -346,7 +331,6 @@ Partial Class PCconfig
         Me.TextBox4.Size = New System.Drawing.Size(31, 20)
         Me.TextBox4.TabIndex = 6
         Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox4.Visible = False
         '
         'TextBox8
         '
@@ -356,7 +340,6 @@ Partial Class PCconfig
         Me.TextBox8.Size = New System.Drawing.Size(31, 20)
         Me.TextBox8.TabIndex = 7
         Me.TextBox8.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox8.Visible = False
         '
         'TextBox7
         '
@@ -366,7 +349,6 @@ Partial Class PCconfig
         Me.TextBox7.Size = New System.Drawing.Size(31, 20)
         Me.TextBox7.TabIndex = 8
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox7.Visible = False
         '
         'TextBox6
         '
@@ -376,7 +358,6 @@ Partial Class PCconfig
         Me.TextBox6.Size = New System.Drawing.Size(31, 20)
         Me.TextBox6.TabIndex = 9
         Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox6.Visible = False
         '
         'TextBox5
         '
@@ -386,7 +367,6 @@ Partial Class PCconfig
         Me.TextBox5.Size = New System.Drawing.Size(31, 20)
         Me.TextBox5.TabIndex = 10
         Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox5.Visible = False
         '
         'TextBox12
         '
@@ -396,7 +376,6 @@ Partial Class PCconfig
         Me.TextBox12.Size = New System.Drawing.Size(31, 20)
         Me.TextBox12.TabIndex = 11
         Me.TextBox12.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox12.Visible = False
         '
         'TextBox11
         '
@@ -406,7 +385,6 @@ Partial Class PCconfig
         Me.TextBox11.Size = New System.Drawing.Size(31, 20)
         Me.TextBox11.TabIndex = 12
         Me.TextBox11.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox11.Visible = False
         '
         'TextBox10
         '
@@ -416,7 +394,6 @@ Partial Class PCconfig
         Me.TextBox10.Size = New System.Drawing.Size(31, 20)
         Me.TextBox10.TabIndex = 13
         Me.TextBox10.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox10.Visible = False
         '
         'TextBox9
         '
@@ -426,7 +403,6 @@ Partial Class PCconfig
         Me.TextBox9.Size = New System.Drawing.Size(31, 20)
         Me.TextBox9.TabIndex = 14
         Me.TextBox9.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.TextBox9.Visible = False
         '
         'Label1
         '
@@ -437,7 +413,6 @@ Partial Class PCconfig
         Me.Label1.Size = New System.Drawing.Size(96, 13)
         Me.Label1.TabIndex = 16
         Me.Label1.Text = "IP Addressing Info:"
-        Me.Label1.Visible = False
         '
         'rbUseIPaddress
         '
@@ -454,7 +429,7 @@ Partial Class PCconfig
         '
         Me.ButtonCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ButtonCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.ButtonCancel.Location = New System.Drawing.Point(195, 157)
+        Me.ButtonCancel.Location = New System.Drawing.Point(195, 294)
         Me.ButtonCancel.Name = "ButtonCancel"
         Me.ButtonCancel.Size = New System.Drawing.Size(67, 23)
         Me.ButtonCancel.TabIndex = 17
@@ -464,7 +439,7 @@ Partial Class PCconfig
         'ButtonOK
         '
         Me.ButtonOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ButtonOK.Location = New System.Drawing.Point(122, 157)
+        Me.ButtonOK.Location = New System.Drawing.Point(122, 294)
         Me.ButtonOK.Name = "ButtonOK"
         Me.ButtonOK.Size = New System.Drawing.Size(67, 23)
         Me.ButtonOK.TabIndex = 16
@@ -501,13 +476,12 @@ Partial Class PCconfig
         Me.GroupBox1.Controls.Add(Me.Label11)
         Me.GroupBox1.Controls.Add(Me.Label12)
         Me.GroupBox1.ForeColor = System.Drawing.Color.MidnightBlue
-        Me.GroupBox1.Location = New System.Drawing.Point(12, 295)
+        Me.GroupBox1.Location = New System.Drawing.Point(10, 185)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(252, 97)
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
         Me.GroupBox1.Text = "                                      "
-        Me.GroupBox1.Visible = False
         '
         'nudZOneWidth
         '
@@ -558,7 +532,7 @@ Partial Class PCconfig
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.CancelButton = Me.ButtonCancel
-        Me.ClientSize = New System.Drawing.Size(271, 192)
+        Me.ClientSize = New System.Drawing.Size(271, 329)
         Me.Controls.Add(Me.LabelX)
         Me.Controls.Add(Me.nudZoneHeight)
         Me.Controls.Add(Me.lblZoneSize)

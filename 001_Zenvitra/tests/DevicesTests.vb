@@ -194,4 +194,50 @@ Public Class DevicesTests
         Assert.Equal("127.0.0.5", f.pc(0).ip)
     End Sub
 
+    ' Clicks into the box and types there as a user does: each key goes through the focused box's
+    ' KeyDown, which may refuse it or move the focus on, then lands in the box as typed text.
+    Private Sub TypeInto(ByVal dlg As System.Windows.Forms.Form, ByVal box As System.Windows.Forms.TextBox, ByVal keys As String)
+        box.Focus()
+        Dim onKeyDown = GetType(System.Windows.Forms.Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each c As Char In keys
+            Dim tb As System.Windows.Forms.TextBox = dlg.ActiveControl
+            Dim e As New System.Windows.Forms.KeyEventArgs(If(c = "."c, System.Windows.Forms.Keys.OemPeriod, CType(Asc(Char.ToUpper(c)), System.Windows.Forms.Keys)))
+            onKeyDown.Invoke(tb, {e})
+            If Not e.SuppressKeyPress Then tb.SelectedText = c
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PCEditDialogGivesThePCItsAddressingAndTheIconItsLabels()
+        Dim t = StartConsole(f, 0)
+        f.AddIcon(2, 400, 300)
+        Link(f, 1, 0, "Eth. NIC", "Fa0/1")
+        Configure(t, "interface FastEthernet0/1", "ip address 10.0.0.254 255.255.255.0", "no shutdown")
+        Dim dlg = Zenvitra.My.MyProject.Forms.PCconfig
+        WhenShown(dlg, Sub()
+                           TypeInto(dlg, dlg.tbTopLabel, "Lab")
+                           TypeInto(dlg, dlg.tbSubLabel, "desk 1")
+                           ' A dot or a third digit moves to the next box.
+                           TypeInto(dlg, dlg.TextBox1, "10.0.0.1.2552552550.10.0.0.254")
+                           dlg.ButtonOK.PerformClick()
+                       End Sub)
+        f.tsmiConfigure.PerformClick()
+        Dim p = f.pc(0)
+        Assert.Equal("10.0.0.1", p.ip)
+        Assert.Equal("255.255.255.0", p.ipmask)
+        Assert.Equal("10.0.0.254", p.ipgateway)
+        Assert.Equal("Lab", f.devinmap(1).TopLabel)
+        Assert.Equal("desk 1", f.devinmap(1).SubLabel)
+        f.EditSelection()
+        Dim con = f.pcConsole(0)
+        Try
+            p.ParseCommand("ping -n 2 10.0.0.254")
+            WaitFor(Function() Not con.busy, 15)
+            Assert.Contains("Reply from 10.0.0.254: ", con.TextBoxConsole.Text)
+        Finally
+            con.Close()
+            t.Close()
+        End Try
+    End Sub
+
 End Class

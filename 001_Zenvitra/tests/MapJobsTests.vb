@@ -88,6 +88,26 @@ Public Class MapJobsTests
         Assert.False(f.pc(0).connected)
     End Sub
 
+    <Fact>
+    Public Sub DeletingALinkOrADeviceMarksTheMapChanged()
+        f.AddIcon(0, 400, 300)
+        f.AddIcon(2, 600, 300)
+        f.AddConn(0, 1, "", "Fa0/1", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
+        f.ChangeSaveState(True)
+        f.selDevInMap = -1
+        GetType(Zenvitra.Form1).GetField("selectConn", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 0)
+        f.ToolStripButton10.PerformClick()
+        Assert.False(f.mapSaved)
+        Assert.EndsWith("* - Zenvitra", f.Text)
+        ' The PC has no link left, so only the device's own deletion marks the map.
+        f.ChangeSaveState(True)
+        f.selDevInMap = 1
+        CallPrivate("Form1_KeyDown", f, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Delete))
+        Assert.Null(f.pc(0))
+        Assert.False(f.mapSaved)
+        Assert.EndsWith("* - Zenvitra", f.Text)
+    End Sub
+
     ' Types a line and RETURN in the PC's console; returns what it printed for it.
     Private Function Type(ByVal con As Zenvitra.pcConsole, ByVal line As String) As String
         Dim start As Integer = con.TextBoxConsole.Text.Length
