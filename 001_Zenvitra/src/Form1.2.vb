@@ -666,6 +666,8 @@ Partial Public Class Form1
             devinmap(selDevInMap).ID = -1
             devinmap(selDevInMap).Image = Nothing
             devinmap(selDevInMap).Name = Nothing
+            devinmap(selDevInMap).TopLabel = Nothing
+            devinmap(selDevInMap).SubLabel = Nothing
             selDevInMap = -1
             ToolStripMenuItem3.Enabled = False
             pbMap.Invalidate() 'force control repaint
