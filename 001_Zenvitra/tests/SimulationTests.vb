@@ -132,7 +132,7 @@ Public Class SimulationTests
     End Sub
 
     <Fact>
-    Public Sub TwoCabledSwitchesAgreeOnOneRootAndBlockTheRedundantLink()
+    Public Sub TwoCabledSwitchesAgreeOnOneRootAndBlockTheRedundantLinkUntilTheOtherBecomesRoot()
         Dim f = EmptyMap()
         Dim s1 = StartConsole(f, 1)
         Dim s2 = StartConsole(f, 1)
@@ -150,30 +150,11 @@ Public Class SimulationTests
             Dim other = Type(If(root Is s1, s2, s1), "show spanning-tree")
             Assert.Contains("Port        1 (FastEthernet0/1)", other)
             Assert.True(WaitFor(Function() Type(If(root Is s1, s2, s1), "show spanning-tree").Contains("Fa0/2                 BLK"), 5))
-        Finally
-            s1.Close()
-            s2.Close()
-        End Try
-    End Sub
 
-    <Fact>
-    Public Sub AfterARootChangeTheNewRootBlocksNoPortAndTheOtherSwitchBlocksOne()
-        Dim f = EmptyMap()
-        Dim s1 = StartConsole(f, 1)
-        Dim s2 = StartConsole(f, 1)
-        Try
-            Link(f, 0, 1, "Fa0/1", "Fa0/1")
-            Link(f, 0, 1, "Fa0/2", "Fa0/2")
-            Dim other As Zenvitra.Terminal = Nothing
-            Assert.True(WaitFor(Function()
-                                    other = If(Type(s1, "show spanning-tree").Contains("This bridge is the root"), s2, s1)
-                                    Return Type(other, "show spanning-tree").Contains("Fa0/2                 BLK")
-                                End Function, 15))
             ' The switch that blocked becomes root: both its ports are designated, the old root blocks one.
-            Configure(other, "spanning-tree vlan 1 priority 4096")
-            Dim oldRoot = If(other Is s1, s2, s1)
-            Assert.True(WaitFor(Function() Type(oldRoot, "show spanning-tree").Contains(" BLK "), 10))
-            Dim newRoot = Type(other, "show spanning-tree")
+            Configure(If(root Is s1, s2, s1), "spanning-tree vlan 1 priority 4096")
+            Assert.True(WaitFor(Function() Type(root, "show spanning-tree").Contains(" BLK "), 10))
+            Dim newRoot = Type(If(root Is s1, s2, s1), "show spanning-tree")
             Assert.Contains("This bridge is the root", newRoot)
             Assert.DoesNotContain(" BLK ", newRoot)
             Assert.Contains("Fa0/2            Desg ", newRoot)
