@@ -469,6 +469,7 @@ Partial Public Class Form1
             i = PCconfig.TextBox12.Text & "." & PCconfig.TextBox11.Text & "." & PCconfig.TextBox10.Text & "." & PCconfig.TextBox9.Text
             If i <> "..." Then pc(devinmap(selDevInMap).VnetdevID).ipgateway = i
             pbMap.Invalidate()
+            ChangeSaveState(False)
         End If
 
 

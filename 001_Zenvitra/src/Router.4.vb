@@ -75,11 +75,7 @@ Partial Public Class Router
                 If intID <= -1 OrElse intf.ID = intID Then
                     If intf.link = LoopbackIF.LinkUD_enum.up Then
                         If intf.ip <> Nothing Then
-                            ' j is left over from the loops above; the loopback case of
-                            ' Route4LocalIntExists does not use it.
-                            If Not Route4LocalIntExists(j, "loopback", IPaddy.GetNetworkAddress(intf.ip, intf.ipmask)) Then
-                                AddRoute("C", IPaddy.GetNetworkAddress(intf.ip, intf.ipmask), IPaddy.GetPrefix(intf.ipmask), 0, intf.name, "nexthop")
-                            Else
+                            If Not Route4LocalIntExists(intf.ID, "loopback", IPaddy.GetNetworkAddress(intf.ip, intf.ipmask)) Then
                                 AddRoute("C", IPaddy.GetNetworkAddress(intf.ip, intf.ipmask), IPaddy.GetPrefix(intf.ipmask), 0, intf.name, "nexthop")
                             End If
                         Else   'remove connected route by intf
@@ -162,10 +158,9 @@ Partial Public Class Router
                 Next : Return False
             Case "loopback"
                 For Each row As DataRow In _dtRoute
-                    ' The loopback case ignores intID and takes the first connected row on any
-                    ' loopback interface.
+                    ' intID is the loopback's number, e.g. 1 for Loopback1.
                     For Each intf As LoopbackIF In loopbackInt
-                        If row("Type") = "C" And row("OutgoingIntf") = intf.name Then
+                        If intf.ID = intID And row("Type") = "C" And row("OutgoingIntf") = intf.name Then
                             If Not remove Then
                                 'change route
                                 If Not address = row("Network") Then row("Network") = address : row("Mask") = IPaddy.GetPrefix(intf.ipmask)

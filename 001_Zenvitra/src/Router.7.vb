@@ -376,6 +376,13 @@ Partial Public Class Router
                     rm.nrOfMatches += 1
                 End If
             Next
+            ' A static route typed before its next hop was reachable holds no interface; it
+            ' leaves through the interface of the route that reaches the next hop now.
+            If rm.success And rm.outgoingIF = "" Then
+                For Each drow In _dtRoute
+                    If CStr(drow("OutgoingIntf")) <> "" AndAlso IPaddy.InSameSubnet(rm.nextHop, IPaddy.GetMask(CInt(drow("Mask"))), CStr(drow("Network")), False) Then rm.outgoingIF = CStr(drow("OutgoingIntf"))
+                Next
+            End If
         End If
         Return rm
     End Function

@@ -30,7 +30,7 @@ Public Class DiscoveryTests
     End Function
 
     <Fact>
-    Public Sub TraceScanAddsTheTargetAndLinksItToThePreviousIcon()
+    Public Sub TraceScanAddsTheTargetAndLinksItToThePreviousIconWhileAPCSlotIsLeft()
         Dim f = EmptyMap()
 
         Assert.Empty(Trace("0", False, False))
@@ -46,6 +46,13 @@ Public Class DiscoveryTests
         Assert.Equal(0, f.connDS.Connections(0).iconIDa)
         Assert.Equal(1, f.connDS.Connections(0).iconIDb)
         Assert.Equal("127.0.0.1", f.connDS.Connections(0).portb)
+
+        ' With all 25 PC slots taken the target's icon is not kept and gets no link.
+        For i As Integer = 2 To 24
+            f.AddIcon(2, 100, 100)
+        Next
+        Assert.Equal({"Zenvitra ERROR"}, Trace("0", True, False))
+        Assert.Equal(1, f.connDS.Connections.Count)
     End Sub
 
     <Fact>

@@ -157,6 +157,26 @@ Public Class RouterConsoleTests
     End Sub
 
     <Fact>
+    Public Sub EachLoopbackKeepsItsOwnConnectedRoute()
+        Dim f = EmptyMap()
+        Dim t = StartConsole(f, 0)
+        Try
+            Configure(t, "interface Loopback0", "ip address 3.3.3.3 255.255.255.0",
+                      "interface Loopback1", "ip address 10.0.34.3 255.255.255.0", "ip address 10.0.35.3 255.255.255.0")
+            Dim routes = Type(t, "show ip route")
+            Assert.Contains("C    3.3.3.0/24 is directly connected, Loopback0", routes)
+            Assert.Equal(1, Split(routes, "C    10.0.35.0/24 is directly connected, Loopback1").Length - 1)
+            Assert.DoesNotContain("10.0.34.0", routes)
+            Configure(t, "no interface Loopback1")
+            routes = Type(t, "show ip route")
+            Assert.Contains("C    3.3.3.0/24 is directly connected, Loopback0", routes)
+            Assert.DoesNotContain("10.0.35.0", routes)
+        Finally
+            t.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub StaticRouteAndStandardAccessListShowUp()
         Dim f = EmptyMap()
         Dim t = StartConsole(f, 0)

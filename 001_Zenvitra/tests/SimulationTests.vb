@@ -237,7 +237,10 @@ Public Class SimulationTests
             Assert.Contains("FastEthernet0/1 is up, line protocol is up", Type(r(0), "show interfaces"))
             Assert.Contains("Serial1/0 is up, line protocol is up", Type(r(2), "show interfaces"))
             Configure(r(0), "ip route 3.0.0.0 255.0.0.0 10.0.12.2")
+            ' R2's route is typed while the serial line is down, so its next hop is not reached yet.
+            Configure(r(2), "interface Serial1/0", "shutdown")
             Configure(r(1), "ip route 3.0.0.0 255.0.0.0 10.0.23.3")
+            Configure(r(2), "interface Serial1/0", "no shutdown")
             Configure(r(2), "ip route 10.0.12.0 255.255.255.0 10.0.23.2")
             ' R1 reaches R3's loopback through R2's next hop and the serial link; R3 reaches R2's
             ' far interface.
