@@ -88,9 +88,9 @@ Partial Public Class Form1
             ' An icon without its device is not kept.
             devinmap(newIconinMap).ID = -1
             selDevInMap = -1
+        ElseIf discovered And newIconinMap > 0 And pingScanning = False Then
             ' A discovered device is linked to the device in the slot just before it, so slot 0
             ' never gets an automatic link.
-        ElseIf discovered And newIconinMap > 0 And pingScanning = False Then
             Dim connName As String = ""
             If trAddressNearestIntf Then
                 connName = name
