@@ -159,7 +159,7 @@ Public Class SerialInt
 
     ''' <summary>
     ''' Finds the far end on the map, then raises this end's own handshake signal when the port is
-    ''' not shut, and drops it otherwise.
+    ''' not shut, and drops it otherwise, and gives the far end this end's signal.
     ''' </summary>
     Public Sub DoCTSRTScheck()
         'possible clickface
@@ -174,6 +174,9 @@ Public Class SerialInt
         Else
             If Me.DCE Then Me.CTS = False Else Me.RTS = False
         End If
+        ' The setters hand on only a change, so a signal set before the cable came is handed on here.
+        If Not connected Then Exit Sub
+        If Me.DCE Then Me.OtherEndPort().CTS = CTS Else Me.OtherEndPort().RTS = RTS
     End Sub
 
     ''' <summary>

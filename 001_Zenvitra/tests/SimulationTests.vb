@@ -67,25 +67,29 @@ Public Class SimulationTests
     End Sub
 
     <Fact>
-    Public Sub TwoRoutersOnASerialLineLearnEachOthersNetworksByRip()
+    Public Sub TwoRoutersOnASerialLineCabledBetweenTheirNoShutdownsLearnEachOthersNetworksByRip()
         Dim f = EmptyMap()
         Dim r1 = StartConsole(f, 0)
         Dim r2 = StartConsole(f, 0)
         Try
-            ' Side a of the map link is the DCE, which gives the clock.
+            ' The DTE end is brought up before the cable, the DCE end after. Side a of the map link
+            ' is the DCE, which gives the clock.
+            Configure(r2, "interface Serial1/0", "ip address 192.168.12.2 255.255.255.0", "no shutdown", "exit",
+                      "interface Loopback0", "ip address 172.17.1.1 255.255.255.0", "exit",
+                      "router rip", "timers basic 2 180 180 240", "network 192.168.12.0", "network 172.17.0.0")
             Link(f, 0, 1, "Serial 1/0", "Serial 1/0")
             Configure(r1, "interface Serial1/0", "ip address 192.168.12.1 255.255.255.0", "clock rate 64000", "no shutdown", "exit",
                       "interface Loopback0", "ip address 172.16.1.1 255.255.255.0", "exit",
                       "router rip", "timers basic 2 180 180 240", "network 192.168.12.0", "network 172.16.0.0")
-            Configure(r2, "interface Serial1/0", "ip address 192.168.12.2 255.255.255.0", "no shutdown", "exit",
-                      "interface Loopback0", "ip address 172.17.1.1 255.255.255.0", "exit",
-                      "router rip", "timers basic 2 180 180 240", "network 192.168.12.0", "network 172.17.0.0")
+            Assert.Contains("Serial1/0 is up, line protocol is up", Type(r1, "show interfaces"))
+            Assert.Contains("Serial1/0 is up, line protocol is up", Type(r2, "show interfaces"))
+            Assert.Contains("!!!", RouterPing(r1, "192.168.12.2"))
 
             ' RIP version 1 sends the loopbacks' classful networks.
             Assert.True(WaitFor(Function() Type(r1, "show ip route").Contains("R    172.17.0.0/16 ") And Type(r2, "show ip route").Contains("R    172.16.0.0/16 "), 15))
             Dim routes = Type(r1, "show ip route")
             Assert.Contains(" via 192.168.12.2, ", routes)
-            ' r1's line came up when r2's end did, which makes its connected route too.
+            ' r1's line came up with its link, which makes its connected route too.
             Assert.Contains("C    192.168.12.0/24 is directly connected, Serial1/0", routes)
         Finally
             r1.Close()
