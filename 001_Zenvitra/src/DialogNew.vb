@@ -13,12 +13,10 @@ Public Class DialogNew
     End Sub
 
     ''' <summary>
-    ''' Undoes the Load increment, so a cancelled dialog does not use up a title number.
+    ''' Closes the dialog as cancelled; the FormClosed handler undoes the Load increment.
     ''' </summary>
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
 
-        ' reset untitled counter
-        Form1.intUntitled -= 1
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
 
@@ -30,6 +28,16 @@ Public Class DialogNew
         tbNewTitle.Text = "Untitled" & CStr(Form1.intUntitled)
         ' Index 1 preselects "800x600".
         cbNewSize.SelectedIndex = 1
+
+    End Sub
+
+    ''' <summary>
+    ''' Undoes the Load increment, so a cancelled dialog does not use up a title number.
+    ''' </summary>
+    Private Sub DialogNew_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+
+        ' reset untitled counter
+        If Me.DialogResult = Windows.Forms.DialogResult.Cancel Then Form1.intUntitled -= 1
 
     End Sub
 
