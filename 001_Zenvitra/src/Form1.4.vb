@@ -301,11 +301,14 @@ Partial Public Class Form1
                     ' A new Bitmap starts transparent, so it is filled with the map colour first.
                     ' Otherwise JPEG and BMP files, which have no alpha, would show a black
                     ' background.
-                    exp_Graphics.FillRegion(Zbrush, New Region(New Rectangle(0, 0, exp_Bitmap.Width, exp_Bitmap.Height)))
+                    Using fillRegion As New Region(New Rectangle(0, 0, exp_Bitmap.Width, exp_Bitmap.Height))
+                        exp_Graphics.FillRegion(Zbrush, fillRegion)
+                    End Using
+                    Zbrush.Dispose()
 
                     ' Create background
                     If pbMap.BackgroundImage IsNot Nothing Then
-                        exp_Graphics.DrawImage(pbMap.BackgroundImage, 0, 0)
+                        exp_Graphics.DrawImage(pbMap.BackgroundImage, -max_x, -max_y)
                     End If
 
                     temp = exp_Graphics.MeasureString(strNewDocName, fntMapTitle)
@@ -358,7 +361,7 @@ Partial Public Class Form1
                             xRow = DirectCast(connDS.Connections.Rows(ipub), MapFile.ConnectionsRow)
 
                             If xRow.IsconnIDNull = False Then
-                                If (Not (xRow.Name = "")) And (Not xRow.IsNameNull) Then
+                                If (Not xRow.IsNameNull) AndAlso (Not (xRow.Name = "")) Then
                                     ' Each label saves and restores the graphics state, so its
                                     ' translate and rotate do not pile onto the next label.
                                     rotState = exp_Graphics.Save
@@ -390,7 +393,7 @@ Partial Public Class Form1
                                     exp_Graphics.Restore(rotState)
                                 End If
 
-                                If (Not (xRow.porta = "")) And (Not xRow.IsportaNull) Then
+                                If (Not xRow.IsportaNull) AndAlso (Not (xRow.porta = "")) Then
                                     rotState = exp_Graphics.Save
 
                                     If xRow.Rotangle >= -90 And xRow.Rotangle <= 90 Then
@@ -421,7 +424,7 @@ Partial Public Class Form1
                                     exp_Graphics.Restore(rotState)
                                 End If
 
-                                If (Not (xRow.portb = "")) And (Not xRow.IsportbNull) Then
+                                If (Not xRow.IsportbNull) AndAlso (Not (xRow.portb = "")) Then
                                     rotState = exp_Graphics.Save()
 
                                     rotangle = xRow.Rotangle
@@ -502,20 +505,25 @@ Partial Public Class Form1
 
                     Next
 
-                    ' The format follows the exact lower-case file ending. A name ending in
-                    ' anything else, such as ".PNG" or ".jpeg", writes no file and shows no
-                    ' message. TIFF is only reachable by typing a ".tif" name under All files.
-                    If SaveFileDialog1.FileName.EndsWith("jpg") Then
+                    ' The format follows the file ending, in any letter case. A name ending in
+                    ' anything else writes no file and shows a message. TIFF is only reachable
+                    ' by typing a ".tif" name under All files.
+                    Dim saveName As String = SaveFileDialog1.FileName.ToLowerInvariant()
+                    If saveName.EndsWith("jpg") OrElse saveName.EndsWith("jpeg") OrElse saveName.EndsWith("jpe") OrElse saveName.EndsWith("jfif") Then
                         SaveJpeg(SaveFileDialog1.FileName, exp_Bitmap, 100)
-                    ElseIf SaveFileDialog1.FileName.EndsWith("bmp") Then
+                    ElseIf saveName.EndsWith("bmp") Then
                         exp_Bitmap.Save(SaveFileDialog1.FileName, ImageFormat.Bmp)
-                    ElseIf SaveFileDialog1.FileName.EndsWith("png") Then
+                    ElseIf saveName.EndsWith("png") Then
                         exp_Bitmap.Save(SaveFileDialog1.FileName, ImageFormat.Png)
-                    ElseIf SaveFileDialog1.FileName.EndsWith("gif") Then
+                    ElseIf saveName.EndsWith("gif") Then
                         exp_Bitmap.Save(SaveFileDialog1.FileName, ImageFormat.Gif)
-                    ElseIf SaveFileDialog1.FileName.EndsWith("tif") Then
+                    ElseIf saveName.EndsWith("tif") Then
                         exp_Bitmap.Save(SaveFileDialog1.FileName, ImageFormat.Tiff)
+                    Else
+                        MessageBox.Show("Unknown image file ending, nothing was saved.")
                     End If
+                    exp_Graphics.Dispose()
+                    exp_Bitmap.Dispose()
 
                 End If
             End If
