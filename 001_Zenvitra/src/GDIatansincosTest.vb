@@ -36,11 +36,15 @@ Public Class GDIatansincosTest
             While pointTemp.Y >= pointA.Y
                 ' A hit is a click strictly within 4 pixels of the step point on both axes.
                 If (pointClicked.X > pointTemp.X - 4) And (pointClicked.X < pointTemp.X + 4) And (pointClicked.Y > pointTemp.Y - 4) And (pointClicked.Y < pointTemp.Y + 4) Then
+                    ConnPen.Dispose()
+                    shadowPen.Dispose()
                     ConnPen = New Pen(Color.FromArgb(255, Color.Green), 3)
                     shadowPen = New Pen(Color.FromArgb(125, Color.Gray), 5)
                     Exit While
                     'this is to highlight the selected connection
                 Else
+                    ConnPen.Dispose()
+                    shadowPen.Dispose()
                     ConnPen = New Pen(Color.FromArgb(255, Color.Black), 2)
                     shadowPen = New Pen(Color.FromArgb(125, Color.Gray), 3)
                 End If
@@ -50,13 +54,17 @@ Public Class GDIatansincosTest
                 pointTemp.Y = pointTemp.Y - (speed * Math.Sin(radians))
             End While
         Else
-            While pointTemp.Y <= pointA.Y
+            While pointTemp.Y <= pointA.Y And Math.Abs(pointTemp.X - pointB.X) <= Math.Abs(pointA.X - pointB.X)
                 If (pointClicked.X > pointTemp.X - 4) And (pointClicked.X < pointTemp.X + 4) And (pointClicked.Y > pointTemp.Y - 4) And (pointClicked.Y < pointTemp.Y + 4) Then
+                    ConnPen.Dispose()
+                    shadowPen.Dispose()
                     ConnPen = New Pen(Color.FromArgb(255, Color.Green), 3)
                     shadowPen = New Pen(Color.FromArgb(125, Color.Gray), 5)
                     Exit While
                     'this is to highlight the selected connection
                 Else
+                    ConnPen.Dispose()
+                    shadowPen.Dispose()
                     ConnPen = New Pen(Color.FromArgb(255, Color.Black), 2)
                     shadowPen = New Pen(Color.FromArgb(125, Color.Gray), 3)
                 End If
@@ -82,7 +90,9 @@ Public Class GDIatansincosTest
         Else
             e.Graphics.DrawLine(ConnPen, pointA, pointB)
         End If
-        e.Graphics.DrawString(rotangle & " (" & radians & ")", New Font("arial", 12, FontStyle.Bold), Brushes.Black, 10, 10)
+        Using labelFont As New Font("arial", 12, FontStyle.Bold)
+            e.Graphics.DrawString(rotangle & " (" & radians & ")", labelFont, Brushes.Black, 10, 10)
+        End Using
         e.Graphics.DrawImage(imgBall, pointBall.X - 4, pointBall.Y - 4)
     End Sub
 
@@ -93,6 +103,7 @@ Public Class GDIatansincosTest
         With Graphics.FromImage(imgBall)
             .FillRectangle(Brushes.PaleGreen, 1, 1, 11 - 2, 11 - 2)
             .DrawRectangle(ConnPen, 0, 0, 11 - 1, 11 - 1)
+            .Dispose()
         End With
     End Sub
 
