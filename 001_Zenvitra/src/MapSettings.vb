@@ -58,7 +58,7 @@ DefaultValueAttribute("")> _
     End Property
 
     <CategoryAttribute("Map Properties"), _
-  DefaultValueAttribute("")> _
+  Browsable(True)> _
     Public Property Size() As System.Drawing.Size
         Get
             Return Form1.pbMap.Size
@@ -84,7 +84,7 @@ DefaultValueAttribute("")> _
     End Property
 
     <CategoryAttribute("Map Properties"), _
-    DefaultValueAttribute("")> _
+    Browsable(True)> _
     Public Property BackgroundImage() As System.Drawing.Image
         Get
             Return Form1.pbMap.BackgroundImage
@@ -98,7 +98,7 @@ DefaultValueAttribute("")> _
     End Property
 
     <CategoryAttribute("Map Properties"), _
-DefaultValueAttribute("")> _
+DefaultValueAttribute(True)> _
     Public Property ShowLinkers() As Boolean
         Get
             Return Form1.showLinkers
@@ -110,7 +110,7 @@ DefaultValueAttribute("")> _
     End Property
 
     <CategoryAttribute("Map Properties"), _
-    DefaultValueAttribute("")> _
+    Browsable(True)> _
     Public Property Background() As System.Drawing.Color
         Get
             Return Form1.pbMap.BackColor
@@ -122,7 +122,7 @@ DefaultValueAttribute("")> _
     End Property
 
     <CategoryAttribute("Map Properties"), _
-DefaultValueAttribute("")> _
+Browsable(True)> _
     Public Property MapFont() As System.Drawing.Font
         Get
             Return Form1.fntMapTitle
