@@ -307,6 +307,8 @@ Public Class PC
                     ' under 16 and "20" is over it.
                     If nrOfEcho > 16 Then
                         TermOutput(vbCrLf & "Number of packets cannot exceed 16." & vbCrLf)
+                    ElseIf nrOfEcho < 1 Then
+                        TermOutput(vbCrLf & "Number of packets must be at least 1." & vbCrLf)
                     Else
                         targetString = System.Text.RegularExpressions.Regex.Match(targetString, "\d{1,2} (?<bla>((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?))$").Groups("bla").ToString()
                         _nrOfEchos = nrOfEcho
