@@ -35,7 +35,7 @@ Public Class PCconfig
         ' as 300, stays selected for retyping.
         If txtMe.Text.Length = 3 And txtMe.SelectionStart = 3 Then
             If txtMe.Text <> "" Then
-                iOktet = Convert.ToInt32(txtMe.Text)
+                If Not Integer.TryParse(txtMe.Text, iOktet) Then iOktet = -1
             End If
             If iOktet < 0 Or iOktet > 255 Then
                 txtMe.Focus()
