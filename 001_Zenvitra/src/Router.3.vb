@@ -58,7 +58,7 @@ Cisco12:
         For i = 0 To 1
             ' Only the first two interfaces from the default indexer are printed.
             tmpStr &= Me(i).name & vbCrLf
-            If Not Me(i).description = "default" Then tmpStr &= " description " & Me(i).description & vbCrLf
+            If Not Me(i).description = "default" AndAlso Not Me(i).description = Nothing Then tmpStr &= " description " & Me(i).description & vbCrLf
             If Not Me(i).shutdown = "default" Then tmpStr &= " " & Me(i).shutdown & vbCrLf
             If Not Me(i).speed = FastEthernetInt.Speed_enum.[default] Then
                 If Me(i).speed = FastEthernetInt.Speed_enum.auto Then
@@ -85,11 +85,10 @@ Cisco12:
             If Not _serports(i).shutdown = "default" Then tmpStr &= " " & _serports(i).shutdown & vbCrLf
             If Not _serports(i).keepalive = "0" Then  'Don't print facotry default of 10 sec
                 tmpStr &= " keepalive"
-                If Not _serports(i).keepaliveperiod = 10 Then
+                If Not _serports(i).keepaliveperiod = 10 Or Not _serports(i).keepaliveretries = 5 Then
                     tmpStr &= " " & _serports(i).keepaliveperiod
-                    ' Retries are printed only inside the branch for a non-default period. A retry
-                    ' count other than 5 with a period of 10 therefore produces a bare "
-                    ' keepalive" line.
+                    ' The period is printed when either the period or the retry count differs
+                    ' from its default, so that a retry count other than 5 can follow it.
                     If Not _serports(i).keepaliveretries = 5 Then
                         tmpStr &= " " & _serports(i).keepaliveretries
                     End If
@@ -479,8 +478,8 @@ Cisco12:
                 strOutput &= vbCrLf & "Directory of nvram:/" & vbCrLf
                 strOutput &= "    1  -rw-         " & start & "              <no date>  startup-config" & vbCrLf
                 strOutput &= "    2  ----         " & vlan & "              <no date>  private-config" & vbCrLf
-                ' 31810 is 32768 minus the 958 bytes listed for startup-config.
-                strOutput &= "32768 bytes total (31810 bytes free)" & vbCrLf
+                ' Free space is 32768 minus the bytes listed for startup-config.
+                strOutput &= "32768 bytes total (" & (32768 - CInt(start)).ToString & " bytes free)" & vbCrLf
 
         End Select
         TermOutput(strOutput, termID, False)
