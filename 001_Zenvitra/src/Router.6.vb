@@ -156,7 +156,7 @@ Partial Public Class Router
 
             ElseIf entrykeyw = "protocols" Then
                 ' The header prints even when no row matches entry.
-                line &= vbCrLf & "Version information for : " & entry & vbCrLf
+                line &= vbCrLf & "Protocol information for : " & entry & vbCrLf
                 If Me._dtCDP.Rows.Count > 0 Then
                     For Each erow In Me._dtCDP
                         If erow("DeviceID") = entry Then
@@ -204,7 +204,7 @@ Partial Public Class Router
 
             line &= vbCrLf & "CDP counters:"
             line &= vbCrLf & "Total packets output: " & cdppacketsoutput & ", Input: " & cdppacketsinput
-            line &= vbCrLf & "Hdr syntax: " & cdppacketsinput & ", Chksum error: 0, Encaps failed: 0"
+            line &= vbCrLf & "Hdr syntax: 0, Chksum error: 0, Encaps failed: 0"
             line &= vbCrLf & "No memory: 0, Invalid packet: 0, Fragmented: 0 "
             '___________________________________________________________________
         ElseIf keyw = "interface" Then
