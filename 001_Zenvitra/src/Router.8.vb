@@ -62,7 +62,7 @@ Partial Public Class Router
                             Case FastEthernetInt.Speed_enum.hundred
                                 shintinfo = shintinfo & "100-speed"
                         End Select
-                        shintinfo = shintinfo & "  Encapsulation ARPA, loopback not set" & vbCrLf
+                        shintinfo = shintinfo & vbCrLf & "  Encapsulation ARPA, loopback not set" & vbCrLf
                         shintinfo = shintinfo & "  ARP type: ARPA, ARP Timeout 04:00:00" & vbCrLf
                         shintinfo = shintinfo & "  Last input 02:29:44, output never, output hang never" & vbCrLf
                         shintinfo = shintinfo & "  Last clearing of ""show interface"" counters never" & vbCrLf
@@ -527,7 +527,7 @@ Partial Public Class Router
         nbr = _dtOSPFneighbors.NewdtOSPFneighborsRow
         nbr.NeighborID = fp.OSPFpacket.sourceRID
         nbr.Priority = fp.OSPFpacket.sourcePriority
-        nbr.IPaddress = fp._DestinationIP
+        nbr.IPaddress = fp._SourceIP
         nbr.State = fp.OSPFpacket.sourceState
         nbr.OutgoingIF = fp._DestinationInterface
         ' Interface names that start with neither "Ser" nor "Fa" leave Deadtime unset.
