@@ -25,6 +25,13 @@ Public Class SelectExamControl
             Dim i As Integer = Nothing
             For i = 0 To DataGridView1.Rows.Count - 1
                 If DataGridView1.Rows(i).Cells("ExamID").Value = value Then
+                    Dim j As Integer
+                    For j = 0 To DataGridView1.Rows.Count - 1
+                        If j <> i AndAlso DataGridView1.Rows(j).Cells("IsParent").Value = False Then
+                            DataGridView1.Rows(j).Cells("IsSelected").Value = False
+                            DataGridView1.Rows(j).DefaultCellStyle.Font = New Font("Verdana", DataGridView1.DefaultCellStyle.Font.SizeInPoints, FontStyle.Regular)
+                        End If
+                    Next
                     ' IsSelected becomes True only when the matching row is not a header. A
                     ' matching header gets False.
                     DataGridView1.Rows(i).Cells("IsSelected").Value = True And DataGridView1.Rows(i).Cells("IsParent").Value = False
@@ -126,13 +133,15 @@ Public Class SelectExamControl
                 If DataGridView1.Rows(e.RowIndex).Cells("IsSelected").Value = True Then
                     ' Header titles are drawn by hand at x = 20 and 5 pixels below the cell top.
                     ' Bold marks an expanded section.
-                    e.Graphics.DrawString(DataGridView1.Rows(e.RowIndex).Cells("Title").Value, _
-                           New Font("Verdana", DataGridView1.DefaultCellStyle.Font.SizeInPoints, _
-                                    FontStyle.Bold), Brushes.MidnightBlue, 20, e.CellBounds.Y + 5)
+                    Using titleFont As New Font("Verdana", DataGridView1.DefaultCellStyle.Font.SizeInPoints, FontStyle.Bold)
+                        e.Graphics.DrawString(DataGridView1.Rows(e.RowIndex).Cells("Title").Value, _
+                               titleFont, Brushes.MidnightBlue, 20, e.CellBounds.Y + 5)
+                    End Using
                 Else
-                    e.Graphics.DrawString(DataGridView1.Rows(e.RowIndex).Cells("Title").Value, _
-                           New Font("Verdana", DataGridView1.DefaultCellStyle.Font.SizeInPoints, _
-                                    FontStyle.Regular), Brushes.MidnightBlue, 20, e.CellBounds.Y + 5)
+                    Using titleFont As New Font("Verdana", DataGridView1.DefaultCellStyle.Font.SizeInPoints, FontStyle.Regular)
+                        e.Graphics.DrawString(DataGridView1.Rows(e.RowIndex).Cells("Title").Value, _
+                               titleFont, Brushes.MidnightBlue, 20, e.CellBounds.Y + 5)
+                    End Using
                 End If
             ElseIf e.ColumnIndex = 2 Then
             End If
