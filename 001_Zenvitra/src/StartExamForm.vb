@@ -130,6 +130,8 @@ Public Class StartExamForm
                   vendor = subNode.InnerText
                End If
 
+               labsList.Add(New labListEntry(theTitle, guid, installationFile, labsList.Count))
+
             Next
          End If
 
@@ -205,6 +207,7 @@ Public Class StartExamForm
       NewRootElement = xmlLabsDoc.CreateElement("Labs")
 
       ' Replace the current documents with the new created document.
+      xmlLabsDoc.RemoveAll()
       xmlLabsDoc.InsertBefore(NewXmlDeclaration, xmlLabsDoc.DocumentElement)
       xmlLabsDoc.InsertBefore(Comment, xmlLabsDoc.DocumentElement)
       xmlLabsDoc.AppendChild(NewRootElement)
@@ -213,7 +216,7 @@ Public Class StartExamForm
       Dim labFileArray As Byte() = {&H0}
       Dim labFileText As New StringBuilder
       For Each fi As System.IO.FileInfo In di.GetFiles()
-         If (IO.Path.GetExtension(fi.Name) = "tetz") Then
+         If (IO.Path.GetExtension(fi.Name) = ".tetz") Then
 
             If (labFileText.Length = 0) Then
                labFileText.Append(Convert.ToChar(48))
