@@ -92,6 +92,7 @@ Partial Public Class Switch
                             Exit Sub
                         Case FramePacket.fpTypeEnum.HTTP
                             Me.ReceiveHTTP(fp)
+                            Exit Sub
                     End Select
 
                 End If
