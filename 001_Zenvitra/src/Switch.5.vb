@@ -19,7 +19,7 @@ Partial Public Class Switch
             Case ""
                 If _dtVLANS.Rows.Count > 0 Then
                     ' Rows with ID 0 or less are never listed.
-                    For Each drVLAN As DataRow In _dtVLANS.Select("ID > 0")
+                    For Each drVLAN As DataRow In _dtVLANS.Select("ID > 0", "", DataViewRowState.CurrentRows Or DataViewRowState.Deleted)
                         ' Accepted rows keep an Original version, so a modified row shows its
                         ' committed values here. A newly added row has no Original version and
                         ' falls back to Default, which shows its pending values.
@@ -58,7 +58,7 @@ Partial Public Class Switch
                 End If
             Case "changes"
                 If _dtVLANS.Rows.Count > 0 Then
-                    For Each drVLAN As DataRow In _dtVLANS.Select("ID > 0")
+                    For Each drVLAN As DataRow In _dtVLANS.Select("ID > 0", "", DataViewRowState.CurrentRows Or DataViewRowState.Deleted)
                         If drVLAN.RowState <> DataRowState.Unchanged Then
                             If drVLAN.RowState = DataRowState.Added Then
                                 switchout &= "Added:" & vbNewLine
@@ -127,7 +127,7 @@ Partial Public Class Switch
                 End If
             Case "current"
                 If _dtVLANS.Rows.Count > 0 Then
-                    For Each drVLAN As DataRow In _dtVLANS.Select("ID > 0")
+                    For Each drVLAN As DataRow In _dtVLANS.Select("ID > 0", "", DataViewRowState.CurrentRows Or DataViewRowState.Deleted)
                         If drVLAN.RowState <> DataRowState.Unchanged Then
                             ' Added rows are left out, and modified or deleted rows show their
                             ' Original values. This view therefore lists the table as it stood
@@ -258,9 +258,9 @@ Partial Public Class Switch
     ''' order: format, range, reserved IDs, Client mode, extended IDs.
     ''' </summary>
     Public Sub VlanConfigModeCmd(ByVal vlanID As String, ByVal termID As Integer, Optional ByVal No As Boolean = False)
-        ' A number of five or more digits has no word boundary after its first four digits, so it
-        ' fails this check.
-        If Not Regex.IsMatch(vlanID, "\b\d{1,4}\b") Then
+        ' The whole argument must be one to four digits, so a number of five or more digits, or
+        ' one followed by other text, fails this check.
+        If Not Regex.IsMatch(vlanID, "^\d{1,4}$") Then
             TermOutput(vbNewLine & "% Invalid Vlan ID.*", termID, False)
             Exit Sub
         End If
