@@ -24,6 +24,8 @@ Partial Public Class Switch
             Exit Sub
         End If
 
+        If ID = 0 Then ID = CShort(_dtVLANS.Rows.Count)
+
         ' Server mode adds and reports. Transparent mode adds nothing. Any other mode value falls
         ' through to the client branch, which adds silently.
         If vtpmode = "Server" Then
@@ -36,8 +38,8 @@ Partial Public Class Switch
                 Else
                     _dtVLANSrow.ID = ID
                 End If
-                ' The default name is built from the ID argument, so an auto-numbered VLAN gets
-                ' DEFAULT0000 and ID 20 gets DEFAULT0020.
+                ' The default name is built from the ID, so an auto-numbered VLAN gets its assigned
+                ' number and ID 20 gets DEFAULT0020.
                 If name = "" Then name = "DEFAULT" & ID.ToString.PadLeft(4, "0")
                 _dtVLANSrow.Name = name
                 If state = "" Then state = "active"
@@ -87,7 +89,7 @@ Partial Public Class Switch
                 revnr = vtprevisionnr + 1
             End If
             For Each drow In _dtVLANS
-                If drow.Item("ID") = ID AndAlso drow.RowState <> DataRowState.Deleted Then
+                If drow.RowState <> DataRowState.Deleted AndAlso drow.Item("ID") = ID Then
                     If name <> "" Then
                         drow.Item("Name") = name
                     End If
@@ -141,7 +143,7 @@ Partial Public Class Switch
                     Next
                     ' This drops the trailing ", " after the last port. iln stays Nothing when no
                     ' port is in the VLAN, and then nothing is added.
-                    If iln IsNot Nothing Then iln = iln.Substring(0, iln.Length - 2)
+                    If iln IsNot Nothing Then iln = iln.TrimEnd().TrimEnd(","c)
                     str &= iln & vbNewLine
                 End If
             Next
@@ -190,7 +192,7 @@ Partial Public Class Switch
                             End If
                         End If
                     Next
-                    If iln IsNot Nothing Then iln = iln.Substring(0, iln.Length - 2)
+                    If iln IsNot Nothing Then iln = iln.TrimEnd().TrimEnd(","c)
                     str &= iln & vbNewLine
                 End If
             Next
@@ -240,7 +242,7 @@ Partial Public Class Switch
                             End If
                         End If
                     Next
-                    If iln IsNot Nothing Then iln = iln.Substring(0, iln.Length - 2)
+                    If iln IsNot Nothing Then iln = iln.TrimEnd().TrimEnd(","c)
                     str &= iln & vbNewLine
                 End If
             Next
@@ -297,7 +299,7 @@ Partial Public Class Switch
                     End If
                 End If
             Next
-            If iln IsNot Nothing Then iln = iln.Substring(0, iln.Length - 2)
+            If iln IsNot Nothing Then iln = iln.TrimEnd().TrimEnd(","c)
             str &= iln & vbNewLine
         Next
 
