@@ -580,7 +580,7 @@ Partial Public Class Switch
                 ShowMACtable(termID)
             Case "show mac-address-table aging-time|count|dynamic|static", "show mac-address-table address WORD",
                  "show mac-address-table interface FastEthernet 0/<1-12>", "show mac-address-table vlan <1-4094>"
-                ShowMACtable(termID, w(2))
+                ShowMACtable(termID, String.Join(" ", w, 2, w.Length - 2))
             Case "show vlan"
                 ShowVlan(termID)
             Case "show vlan brief|summary"

@@ -163,7 +163,7 @@ Partial Public Class Switch
         ElseIf keyw = "traffic" Then
             strCDP &= vbCrLf & "CDP counters:"
             strCDP &= vbCrLf & "Total packets output: " & cdppacketsoutput & ", Input: " & cdppacketsinput
-            strCDP &= vbCrLf & "Hdr syntax: " & cdppacketsinput & ", Chksum error: 0, Encaps failed: 0"
+            strCDP &= vbCrLf & "Hdr syntax: 0, Chksum error: 0, Encaps failed: 0"
             strCDP &= vbCrLf & "No memory: 0, Invalid packet: 0, Fragmented: 0 "
 
         ElseIf keyw = "interface" Then
@@ -303,18 +303,23 @@ Partial Public Class Switch
             strMAC &= vbCrLf & "Total Mac Addresses for this criterion: 4" & vbCrLf
 
         ElseIf keyw.StartsWith("address") Then
+            Dim addr As String = keyw.Substring(7).Trim()
+            Dim n As Integer = 0
             strMAC = vbCrLf & "Vlan    Mac Address       Type       Ports" & vbCrLf
             strMAC &= "----    -----------       ----       -----" & vbCrLf
             If _dtMAC.Count > 0 Then
                 Dim r As DataRow
                 For Each r In _dtMAC
-                    strMAC &= r("VLAN").ToString.PadRight(8, " ")
-                    strMAC &= r("MACaddress").ToString.PadRight(18, " ")
-                    strMAC &= "Dynamic    "
-                    strMAC &= r("Ports").ToString & vbCrLf
+                    If String.Equals(r("MACaddress").ToString, addr, StringComparison.OrdinalIgnoreCase) Then
+                        strMAC &= r("VLAN").ToString.PadRight(8, " ")
+                        strMAC &= r("MACaddress").ToString.PadRight(18, " ")
+                        strMAC &= "Dynamic    "
+                        strMAC &= r("Ports").ToString & vbCrLf
+                        n += 1
+                    End If
                 Next
             End If
-            strMAC &= vbCrLf & "Total Mac Addresses for this criterion: " & _dtMAC.Count & vbCrLf
+            strMAC &= vbCrLf & "Total Mac Addresses for this criterion: " & n & vbCrLf
 
         ElseIf keyw.StartsWith("interface") Then
             strMAC = vbCrLf & "Vlan    Mac Address       Type       Ports" & vbCrLf
@@ -330,18 +335,23 @@ Partial Public Class Switch
             End If
             strMAC &= vbCrLf & "Total Mac Addresses for this criterion: " & _dtMAC.Count & vbCrLf
         ElseIf keyw.StartsWith("vlan") Then
+            Dim vl As String = keyw.Substring(4).Trim()
+            Dim n As Integer = 0
             strMAC = vbCrLf & "Vlan    Mac Address       Type       Ports" & vbCrLf
             strMAC &= "----    -----------       ----       -----" & vbCrLf
             If _dtMAC.Count > 0 Then
                 Dim r2 As DataRow
                 For Each r2 In _dtMAC
-                    strMAC &= r2("VLAN").ToString.PadRight(8, " ")
-                    strMAC &= r2("MACaddress").ToString.PadRight(18, " ")
-                    strMAC &= "Dynamic    "
-                    strMAC &= r2("Ports").ToString & vbCrLf
+                    If r2("VLAN").ToString = vl Then
+                        strMAC &= r2("VLAN").ToString.PadRight(8, " ")
+                        strMAC &= r2("MACaddress").ToString.PadRight(18, " ")
+                        strMAC &= "Dynamic    "
+                        strMAC &= r2("Ports").ToString & vbCrLf
+                        n += 1
+                    End If
                 Next
             End If
-            strMAC &= vbCrLf & "Total Mac Addresses for this criterion: " & _dtMAC.Count & vbCrLf
+            strMAC &= vbCrLf & "Total Mac Addresses for this criterion: " & n & vbCrLf
         End If
 
         ' Every report is preceded by a blank line.
