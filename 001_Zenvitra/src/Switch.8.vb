@@ -19,7 +19,7 @@ Partial Public Class Switch
         End If
 
         If StartupConfig.Exists = True Then
-            outp &= "    5  -rwx           5   " & Form1.strMonths(_ConfigDate.Month - 1) & " " & _ConfigDate.Day.ToString.PadLeft(2, "0") & " " & _ConfigDate.Year & " " & _ConfigDate.ToLongTimeString & "  private-config.text" & vbCrLf
+            outp &= "    6  -rwx           5   " & Form1.strMonths(_ConfigDate.Month - 1) & " " & _ConfigDate.Day.ToString.PadLeft(2, "0") & " " & _ConfigDate.Year & " " & _ConfigDate.ToLongTimeString & "  private-config.text" & vbCrLf
         End If
         outp &= "    7  -rwx         108   Mar 01 1993 00:01:37  info" & vbCrLf
         outp &= "    8  drwx         640   Mar 01 1993 00:03:43  html" & vbCrLf
