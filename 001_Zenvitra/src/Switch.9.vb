@@ -77,7 +77,6 @@ Partial Public Class Switch
                             For Each row In arptable
                                 If row.Item("IP") = fp._ARPsourceIP Or row.Item("MAC") = fp._ARPsourceMAC Then
                                     row.Delete()
-                                    Exit For
                                 End If
                             Next
                         End If
@@ -328,7 +327,7 @@ Partial Public Class Switch
             '**CDP-4-DUPLEX_MISMATCH: duplex mismatch discovered on FastEthernet0/2 (not half), with neighbor FastEthernet0/2 (full).
             cdpvlan = CInt(fp._DestinationInterface.Remove(0, 4) - 1)
             If fp.CDPduplex <> Me(CInt(fp._DestinationInterface.Remove(0, 4) - 1)).duplex.ToString Then
-                Me.NotifyTerms("%CDP-4-DUPLEX_MISMATCH: duplex mismatch discovered on " & fp._DestinationInterface.Replace("Fa", "FastEthernet") & " (not " & fp.CDPduplex.Replace("default", "full") & "), with " & fp._SourceHost & " " & fp._sourceInterface.Replace("Fa", "FastEthernet") & " (" & fp.CDPduplex.Replace("default", "full") & ").")
+                Me.NotifyTerms("%CDP-4-DUPLEX_MISMATCH: duplex mismatch discovered on " & fp._DestinationInterface.Replace("Fa", "FastEthernet") & " (not " & Me(cdpvlan).duplex.ToString.Replace("default", "full") & "), with " & fp._SourceHost & " " & fp._sourceInterface.Replace("Fa", "FastEthernet") & " (" & fp.CDPduplex.Replace("default", "full") & ").")
             End If
         Catch ex As Exception
             MsgBox("Problem receiving CDP ads on " & Me.hostname)
