@@ -49,6 +49,13 @@ Public Class TrafficLogUserControl
         ProtocolsComboBox.Items.Clear()
         ProtocolsComboBox.Items.Add("All")
 
+        For Each row As DataRow In Form1._dtTrafficLog.Rows
+            If Not DeviceComboBox.Items.Contains(row("Device").ToString()) Then DeviceComboBox.Items.Add(row("Device").ToString())
+            If Not ProtocolsComboBox.Items.Contains(row("Type").ToString()) Then ProtocolsComboBox.Items.Add(row("Type").ToString())
+        Next
+        DeviceComboBox.SelectedItem = selectedDevice
+        ProtocolsComboBox.SelectedItem = selectedProtocols
+
         ' Reapplies the stored filter so the new row shows under it.
         GetData(selectedDevice, selectedProtocols)
     End Sub
@@ -101,7 +108,11 @@ Public Class TrafficLogUserControl
     End Sub
 
     Private Sub DeviceComboBox_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeviceComboBox.SelectionChangeCommitted, ProtocolsComboBox.SelectionChangeCommitted
-        GetData(DeviceComboBox.SelectedItem.ToString(), ProtocolsComboBox.SelectedItem.ToString())
+        Dim dev As String = "All"
+        Dim prot As String = "All"
+        If DeviceComboBox.SelectedItem IsNot Nothing Then dev = DeviceComboBox.SelectedItem.ToString()
+        If ProtocolsComboBox.SelectedItem IsNot Nothing Then prot = ProtocolsComboBox.SelectedItem.ToString()
+        GetData(dev, prot)
     End Sub
 
     Private Sub TrafficLogDataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles TrafficLogDataGridView1.CellContentClick
