@@ -123,9 +123,11 @@ Partial Public Class pcConsole
             ' Newline.
             e.SuppressKeyPress = True
             e.Handled = True
+            Exit Sub
         End If
         If TextBoxConsole.Text.Length > 50000 Then      'prevent overload in memory, for some reason app hangs on lager text if memory i full... not limited to 327670 char like documentation states
             TextBoxConsole.Text = TextBoxConsole.Text.Substring(30000)
+            termlength = Math.Max(0, termlength - 30000)
         End If
 
 
@@ -385,7 +387,7 @@ Partial Public Class pcConsole
         Me.BringToFront()
         If (e.Button = Windows.Forms.MouseButtons.Left) Then
             'Get the offset between the mouse and form location
-            Dim click As Point = e.Location
+            Dim click As Point = Control.MousePosition
             Dim location As Point = Me.Location
             ' Form position minus click point; adding it to the screen cursor on each move keeps
             ' the grab point under the cursor.
