@@ -39,6 +39,7 @@ Public Class SharpZipLib
                 Next f
             Catch e As Exception
                 Debug.WriteLine(e.ToString)
+                Return False
             Finally
                 ' Finish writes the archive's closing directory, and it runs even if the loop
                 ' fails partway.
@@ -58,8 +59,9 @@ Public Class SharpZipLib
             Debug.WriteLine("Archive file does not exist: " & zipFile)
             Return retVal
         End If
+        Dim zipFile_ As ICSharpCode.SharpZipLib.Zip.ZipInputStream = Nothing
         Try
-            Dim zipFile_ As ICSharpCode.SharpZipLib.Zip.ZipInputStream = New ICSharpCode.SharpZipLib.Zip.ZipInputStream(IO.File.OpenRead(zipFile))
+            zipFile_ = New ICSharpCode.SharpZipLib.Zip.ZipInputStream(IO.File.OpenRead(zipFile))
             zipFile_.Password = password
             Dim zipEntry As ICSharpCode.SharpZipLib.Zip.ZipEntry
             Do
@@ -69,13 +71,25 @@ Public Class SharpZipLib
                 If zipEntry.Name = extractedFile Then Exit Do
             Loop
             If Not zipEntry Is Nothing Then
-                extractedFileData = New Byte(CInt(zipEntry.Size - 1)) {}
-                zipFile_.Read(extractedFileData, 0, extractedFileData.Length)
+                If zipEntry.Size < 0 Then
+                    Dim buffer As New IO.MemoryStream()
+                    Dim chunk(4095) As Byte
+                    Dim n As Integer = zipFile_.Read(chunk, 0, chunk.Length)
+                    Do While n > 0
+                        buffer.Write(chunk, 0, n)
+                        n = zipFile_.Read(chunk, 0, chunk.Length)
+                    Loop
+                    extractedFileData = buffer.ToArray()
+                Else
+                    extractedFileData = New Byte(CInt(zipEntry.Size - 1)) {}
+                    zipFile_.Read(extractedFileData, 0, extractedFileData.Length)
+                End If
                 retVal = True
             End If
             zipFile_.Close()
             Return retVal
         Catch e As Exception
+            If zipFile_ IsNot Nothing Then zipFile_.Close()
             Throw New Exception("Filename: " & extractedFile & vbCrLf & vbCrLf & e.ToString)
         End Try
     End Function
