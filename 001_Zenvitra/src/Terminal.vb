@@ -341,7 +341,7 @@ Public Class Terminal
         Me.BringToFront()
         If (e.Button = Windows.Forms.MouseButtons.Left) Then
             ' Form position minus click point keeps the grab point under the cursor.
-            mouseOffset = New Point(Me.Location.X - e.Location.X, Me.Location.Y - e.Location.Y)
+            mouseOffset = New Point(Me.Location.X - Control.MousePosition.X, Me.Location.Y - Control.MousePosition.Y)
             isMouseDown = True
         End If
     End Sub
