@@ -112,7 +112,7 @@ Partial Public Class Switch
                     Next
                 End If
             ElseIf entrykeyw = "protocols" Then
-                strCDP &= vbCrLf & "Version information for : " & entry & vbCrLf
+                strCDP &= vbCrLf & "Protocol information for : " & entry & vbCrLf
                 If _dtCDP.Rows.Count > 0 Then
                     Dim r As DataRow
                     For Each r In _dtCDP
