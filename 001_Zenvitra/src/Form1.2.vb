@@ -312,7 +312,7 @@ Partial Public Class Form1
                 xRow = connDS.Connections.Rows(ipub)
                 If Not xRow.IsconnIDNull Then
                     ' Draw text
-                    If Not xRow.Name = "" And Not xRow.IsNameNull = True Then
+                    If Not xRow.IsNameNull AndAlso Not xRow.Name = "" Then
                         ' Save and Restore keep each label's transforms from carrying over into
                         ' the next label.
                         rotState = e.Graphics.Save()
@@ -338,7 +338,7 @@ Partial Public Class Form1
                     End If
 
                     'draw porta
-                    If Not xRow.porta = "" And Not xRow.IsportaNull = True Then
+                    If Not xRow.IsportaNull AndAlso Not xRow.porta = "" Then
                         rotState = e.Graphics.Save()
                         If xRow.Rotangle >= -90 And xRow.Rotangle <= 90 Then
                             e.Graphics.TranslateTransform(xRow.connPosaX, xRow.connPosaY)
@@ -366,7 +366,7 @@ Partial Public Class Form1
                     End If
 
                     'draw portb
-                    If Not xRow.portb = "" And Not xRow.IsportbNull = True Then
+                    If Not xRow.IsportbNull AndAlso Not xRow.portb = "" Then
                         rotState = e.Graphics.Save()
                         rotangle = xRow.Rotangle
 
