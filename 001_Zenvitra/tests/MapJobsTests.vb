@@ -45,6 +45,7 @@ Public Class MapJobsTests
         f.AddConn(0, 1, "", "Fa0/1", "Eth. NIC", "", Drawing.Color.Black, 0, 2, "", "")
         Dim cropped As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N") & ".png")
         Dim whole As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N") & ".png")
+        Dim upper As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N") & ".PNG")
         Try
             ' Yes crops to the icons: 50 px before the first and 110 px after the last.
             Assert.Equal({"Zenvitra", "Export Network Map to Image"}, Answering("Yes", cropped, Sub() f.tsmiSaveImage.PerformClick()))
@@ -58,9 +59,13 @@ Public Class MapJobsTests
                 Assert.Equal(f.pbMap.Size, img.Size)
             End Using
             Assert.Equal({"Zenvitra"}, Answering("Cancel", whole, Sub() f.tsmiSaveImage.PerformClick()))
+            ' The file ending counts in any letter case.
+            Answering("No", upper, Sub() f.tsmiSaveImage.PerformClick())
+            Assert.True(IO.File.Exists(upper))
         Finally
             IO.File.Delete(cropped)
             IO.File.Delete(whole)
+            IO.File.Delete(upper)
         End Try
     End Sub
 
@@ -143,6 +148,13 @@ Public Class MapJobsTests
             Assert.Contains("Interface: 10.0.0.1 --- 0x1", out)
             Assert.Contains("10.0.0.2".PadRight(22) & b.mac.PadRight(23) & "Dynamic", out)
             Assert.Contains("Unknown command", Type(con, "ipconfig /renew"))
+            Assert.Contains("Number of packets must be at least 1.", Type(con, "ping -n 0 10.0.0.2"))
+            ' While a ping runs, Enter runs nothing.
+            Dim start As Integer = con.TextBoxConsole.Text.Length
+            con.busy = True
+            con.TextBoxConsole.AppendText("ipconfig")
+            GetType(Zenvitra.pcConsole).GetMethod("TextBoxConsole_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(con, {con.TextBoxConsole, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Enter)})
+            Assert.Equal("ipconfig", con.TextBoxConsole.Text.Substring(start))
         Finally
             con.Close()
         End Try

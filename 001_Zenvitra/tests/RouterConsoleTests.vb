@@ -23,6 +23,7 @@ Public Class RouterConsoleTests
             Dim int As String = Type(t, "show interfaces FastEthernet0/1")
             Assert.StartsWith("show interfaces FastEthernet0/1" & vbCrLf & "FastEthernet0/1 is up, line protocol is up", int)
             Assert.Contains("Internet address is 10.0.0.254/24", int)
+            Assert.Contains("  Auto-duplex, Auto-speed" & vbCrLf & "  Encapsulation ARPA", int)
             Assert.DoesNotContain("FastEthernet0/2", int)
             ' The connected route follows the interface.
             Assert.Contains("C    10.0.0.0/24 is directly connected, FastEthernet0/1", Type(t, "show ip route"))

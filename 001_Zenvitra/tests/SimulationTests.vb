@@ -112,6 +112,11 @@ Public Class SimulationTests
             ' Ports listen and learn for 15 seconds each before they forward.
             Assert.True(WaitFor(Function() Type(t, "show spanning-tree vlan 10").Contains("Fa0/2            Desg FWD"), 40))
             Assert.Contains("Received = 4", Ping(f, a, "10.0.0.2"))
+            ' The MAC table lists only the entries of the address or VLAN asked for.
+            Dim mac As String = Type(t, "show mac-address-table address " & a.mac)
+            Assert.Contains(a.mac, mac)
+            Assert.DoesNotContain(b.mac, mac)
+            Assert.DoesNotContain(a.mac, Type(t, "show mac-address-table vlan 1"))
         Finally
             t.Close()
         End Try

@@ -24,6 +24,16 @@ Public Class SwitchConsoleTests
             Type(t, "vlan 20")
             Assert.Equal("abort" & vbCrLf & "Aborting...." & vbCrLf & "Switch#", Type(t, "abort"))
             Assert.Null(VlanRow(t, "20"))
+
+            ' A deletion waiting for apply shows among the changes, and a later VLAN can still be renamed.
+            Type(t, "vlan database")
+            Type(t, "vlan 30")
+            Type(t, "apply")
+            Type(t, "no vlan 10")
+            Type(t, "vlan 30 name ops")
+            Dim changes As String = Type(t, "show changes")
+            Assert.Contains("DELETED:" & vbCrLf & "  VLAN ISL Id: 10", changes)
+            Assert.Contains("MODIFIED:" & vbCrLf & "  VLAN ISL Id: 30" & vbCrLf & "    Name: ops", changes)
         Finally
             t.Close()
         End Try
