@@ -329,7 +329,7 @@ Public Class SwitchPort
         End Get
         Set(ByVal Value As TrunkMode_enum)
             _swpTrunkMode = Value
-            If line = LineUD_enum.up Then 'fix for issue 225 
+            If line = LineUD_enum.up Then
                 If Value = TrunkMode_enum.dynamicdesirable Or Value = TrunkMode_enum.trunk Then
                     If Not trunknonegotiate Then DTPnegotiating = True 'default is that hosts try to negotiate trunk
                 End If

@@ -1,4 +1,4 @@
-' Device tables and slots that a new switch is built with (issue 5).
+' Device tables and slots that a new switch is built with.
 Public Class DeviceTablesTests
 
     ' A new switch holds the default vlan.dat, interface Vlan1 and a running VLAN 1 spanning tree.

@@ -1,5 +1,4 @@
-' Frames travelling between devices on a map built through Form1, configured through the consoles
-' (issue 6).
+' Frames travelling between devices on a map built through Form1, configured through the consoles.
 Public Class SimulationTests
 
     ' Drops a PC with an address and opens its console; returns the PC.

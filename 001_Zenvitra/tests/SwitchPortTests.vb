@@ -1,4 +1,4 @@
-' Switch ports follow the map's cables and the port's shutdown (issue 6).
+' Switch ports follow the map's cables and the port's shutdown.
 Public Class SwitchPortTests
 
     ' The Fa0/3 row of "show interfaces status".
