@@ -301,7 +301,7 @@ Public Class PC
                 targetString = _Command.Substring(8)
 
                 If System.Text.RegularExpressions.Regex.IsMatch(targetString, "\d{1,2} ((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$") Then
-                    nrOfEcho = System.Text.RegularExpressions.Regex.Match(targetString, "(?<bla>\d{1,2}) ((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$").Groups("bla").ToString
+                    nrOfEcho = System.Text.RegularExpressions.Regex.Match(targetString, "(?<cmdArg>\d{1,2}) ((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$").Groups("cmdArg").ToString
 
                     ' nrOfEcho is a string here. The comparison turns it into a number, so "9" is
                     ' under 16 and "20" is over it.
@@ -310,7 +310,7 @@ Public Class PC
                     ElseIf nrOfEcho < 1 Then
                         TermOutput(vbCrLf & "Number of packets must be at least 1." & vbCrLf)
                     Else
-                        targetString = System.Text.RegularExpressions.Regex.Match(targetString, "\d{1,2} (?<bla>((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?))$").Groups("bla").ToString()
+                        targetString = System.Text.RegularExpressions.Regex.Match(targetString, "\d{1,2} (?<cmdArg>((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?))$").Groups("cmdArg").ToString()
                         _nrOfEchos = nrOfEcho
                         PingSub(Me.ID, targetString)
                     End If

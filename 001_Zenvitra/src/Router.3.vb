@@ -314,7 +314,7 @@ Cisco12:
             'header of the table
             tmpStr &= "Non-static Address Table:              " & vbCrLf
 
-            'the bla on columns titles
+            'the column titles
             tmpStr &= _
             "Destination Address  Address Type  VLAN  Destination Port" & vbCrLf & _
             "-------------------  ------------  ----  --------------------" & vbCrLf
@@ -548,11 +548,11 @@ Cisco12:
         ' The caller must pass a command starting with the 9 characters "hostname ". Everything
         ' after them becomes the name, so "hostname R1" gives "R1". The length check above ensures
         ' at least one character remains.
-        bla = command.Substring(9)
+        cmdArg = command.Substring(9)
         ' This needs only one word character anywhere. Names with spaces or other symbols, such as
         ' "R 1", are still accepted as they stand.
-        If Regex.IsMatch(bla, "\w") = True Then
-            hostname = bla
+        If Regex.IsMatch(cmdArg, "\w") = True Then
+            hostname = cmdArg
         Else : TermOutput(vbCrLf & "Enter a valid hostname", termID, False)
         End If
 

@@ -114,9 +114,9 @@ Partial Public Class Router
     Private intSER As Integer = -1 'Serial portnummer
     Private intSubFA As Integer = -1 'Subinterface number
     Private intLoop As Integer = -1 'Loopback number
-    Private bla As String
-    Private bla2 As String
-    Private bla3 As String
+    Private cmdArg As String
+    Private cmdArg2 As String
+    Private cmdArg3 As String
     ''' <summary>
     ''' The port suffix is port + 1 in decimal, appended to the first 13 characters of the base MAC,
     ''' so _baseMac must be at least 13 characters long.
@@ -1312,13 +1312,13 @@ Partial Public Class Router
 
             ' (config-line)#
             Case "password WORD", "no password"
-                If cmd = "password WORD" Then bla = w(1) Else bla = Nothing
-                If lineType = "con" Then consolepassword = bla Else vtypassword = bla
+                If cmd = "password WORD" Then cmdArg = w(1) Else cmdArg = Nothing
+                If lineType = "con" Then consolepassword = cmdArg Else vtypassword = cmdArg
                 ' The session that sets the password is already logged in.
                 If Not loginDone.Contains(Form1.terminal(termID)) Then loginDone.Add(Form1.terminal(termID))
             Case "login", "no login"
-                If cmd = "login" Then bla = "login" Else bla = Nothing
-                If lineType = "con" Then conlogin = bla Else vtylogin = bla
+                If cmd = "login" Then cmdArg = "login" Else cmdArg = Nothing
+                If lineType = "con" Then conlogin = cmdArg Else vtylogin = cmdArg
                 If Not loginDone.Contains(Form1.terminal(termID)) Then loginDone.Add(Form1.terminal(termID))
 
             ' (config-router)#

@@ -719,13 +719,13 @@ Partial Public Class Switch
 
             ' (config-line)#
             Case "password WORD", "no password"
-                If cmd = "password WORD" Then bla = w(1) Else bla = Nothing
-                If lineType = "con" Then consolepassword = bla Else vtypassword = bla
+                If cmd = "password WORD" Then cmdArg = w(1) Else cmdArg = Nothing
+                If lineType = "con" Then consolepassword = cmdArg Else vtypassword = cmdArg
                 ' The session that sets the password is already logged in.
                 If Not loginDone.Contains(Form1.terminal(termID)) Then loginDone.Add(Form1.terminal(termID))
             Case "login", "no login"
-                If cmd = "login" Then bla = "login" Else bla = Nothing
-                If lineType = "con" Then conlogin = bla Else vtylogin = bla
+                If cmd = "login" Then cmdArg = "login" Else cmdArg = Nothing
+                If lineType = "con" Then conlogin = cmdArg Else vtylogin = cmdArg
                 If Not loginDone.Contains(Form1.terminal(termID)) Then loginDone.Add(Form1.terminal(termID))
 
             ' (config-vlan)#

@@ -336,31 +336,31 @@ Partial Public Class Switch
             ElseIf Regex.IsMatch(keyw, "^(\d{1,4}\b) n(a(m(e ?)?)?)?$") Then
                 TermOutput(vbNewLine & "%Incomplete command.", termID, False)
             ElseIf Regex.IsMatch(keyw, "^(\d{1,4}\b) n(a(m(e ?)?)?)? ") Then
-                ' Example: "10 nam sales" gives bla "10" and bla2 "sales". The name group is \w*,
+                ' Example: "10 nam sales" gives cmdArg "10" and cmdArg2 "sales". The name group is \w*,
                 ' so it stops at the first character that is not a letter, digit or underscore.
-                bla = Regex.Match(keyw, "^(?<bla>\d{1,4}\b) n(a(m(e ?)?)?)? (\w*)").Groups("bla").ToString
-                bla2 = Regex.Match(keyw, "^(\d{1,4}\b) n(a(m(e ?)?)?)? (?<bla>\w*)").Groups("bla").ToString
-                If Not VLANexists(bla, "", False) Then
-                    CreateVlan(termID, bla, bla2, "", -1, False)
+                cmdArg = Regex.Match(keyw, "^(?<cmdArg>\d{1,4}\b) n(a(m(e ?)?)?)? (\w*)").Groups("cmdArg").ToString
+                cmdArg2 = Regex.Match(keyw, "^(\d{1,4}\b) n(a(m(e ?)?)?)? (?<cmdArg>\w*)").Groups("cmdArg").ToString
+                If Not VLANexists(cmdArg, "", False) Then
+                    CreateVlan(termID, cmdArg, cmdArg2, "", -1, False)
                 Else
-                    ModifyVlan(termID, bla, bla2, "", -1)
+                    ModifyVlan(termID, cmdArg, cmdArg2, "", -1)
                 End If
             ElseIf Regex.IsMatch(keyw, "^(\d{1,4}\b) sta(t(e ?)?)?$") Then
                 TermOutput(vbNewLine & "%Incomplete command.", termID, False)
             ElseIf Regex.IsMatch(keyw, "^(\d{1,4}\b) sta(t(e ?)?)? (a(c(t(i(ve?)?)?)?)?|s(u(s(p(e(nd?)?)?)?)?)?)$") Then
-                bla = Regex.Match(keyw, "^(?<bla>\d{1,4}\b) sta(t(e ?)?)? (a(c(t(i(ve?)?)?)?)?|s(u(s(p(e(nd?)?)?)?)?)?)$").Groups("bla").ToString
-                bla2 = Regex.Match(keyw, "^(\d{1,4}\b) sta(t(e ?)?)? (?<bla>a(c(t(i(ve?)?)?)?)?|s(u(s(p(e(nd?)?)?)?)?)?)$").Groups("bla").ToString
-                If bla2.StartsWith("a") Then
-                    If Not VLANexists(bla, "", False) Then
-                        CreateVlan(termID, bla, "", "active", -1, False)
+                cmdArg = Regex.Match(keyw, "^(?<cmdArg>\d{1,4}\b) sta(t(e ?)?)? (a(c(t(i(ve?)?)?)?)?|s(u(s(p(e(nd?)?)?)?)?)?)$").Groups("cmdArg").ToString
+                cmdArg2 = Regex.Match(keyw, "^(\d{1,4}\b) sta(t(e ?)?)? (?<cmdArg>a(c(t(i(ve?)?)?)?)?|s(u(s(p(e(nd?)?)?)?)?)?)$").Groups("cmdArg").ToString
+                If cmdArg2.StartsWith("a") Then
+                    If Not VLANexists(cmdArg, "", False) Then
+                        CreateVlan(termID, cmdArg, "", "active", -1, False)
                     Else
-                        ModifyVlan(termID, bla, "", "active", -1)
+                        ModifyVlan(termID, cmdArg, "", "active", -1)
                     End If
-                ElseIf bla2.StartsWith("s") Then
-                    If Not VLANexists(bla, "", False) Then
-                        CreateVlan(termID, bla, "", "suspend", -1, False)
+                ElseIf cmdArg2.StartsWith("s") Then
+                    If Not VLANexists(cmdArg, "", False) Then
+                        CreateVlan(termID, cmdArg, "", "suspend", -1, False)
                     Else
-                        ModifyVlan(termID, bla, "", "suspend", -1)
+                        ModifyVlan(termID, cmdArg, "", "suspend", -1)
                     End If
                 End If
             End If

@@ -342,18 +342,18 @@ Partial Public Class Switch
                 TermOutput(vbNewLine & "%Incomplete command." & vbNewLine, termID, False)
                 Exit Sub
             End If
-            bla = command.Substring(11)
+            cmdArg = command.Substring(11)
             ' \w needs only one word character anywhere, so text with spaces or symbols around a
             ' single letter is accepted.
-            If Regex.IsMatch(bla, "\w") Then
+            If Regex.IsMatch(cmdArg, "\w") Then
                 ' In Visual Basic a string compared to Nothing with = also matches "", so an empty
                 ' domain is shown as NULL.
                 If _vtpdomain = Nothing Then
-                    TermOutput(vbNewLine & "Changing the VTP domain from NULL to " & bla, termID, False)
+                    TermOutput(vbNewLine & "Changing the VTP domain from NULL to " & cmdArg, termID, False)
                 Else
-                    TermOutput(vbNewLine & "Changing the VTP domain from " & _vtpdomain & " to " & bla, termID, False)
+                    TermOutput(vbNewLine & "Changing the VTP domain from " & _vtpdomain & " to " & cmdArg, termID, False)
                 End If
-                vtpdomain = bla
+                vtpdomain = cmdArg
                 ' A new domain restarts the configuration revision at 0.
                 vtprevisionnr = 0
             Else
@@ -424,11 +424,11 @@ Partial Public Class Switch
                 TermOutput(vbNewLine & "%Incomplete command." & vbNewLine, termID, False)
                 Exit Sub
             End If
-            bla = command.Substring(13)
-            If Regex.IsMatch(bla, "\w") Then
-                vtppassword = bla
+            cmdArg = command.Substring(13)
+            If Regex.IsMatch(cmdArg, "\w") Then
+                vtppassword = cmdArg
                 ' The password is echoed in clear on the terminal.
-                TermOutput(vbNewLine & "Setting device VLAN database password to " & bla, termID, False)
+                TermOutput(vbNewLine & "Setting device VLAN database password to " & cmdArg, termID, False)
             Else
                 TermOutput(vbNewLine & "Enter a valid password", termID, False)
                 Exit Sub

@@ -43,10 +43,10 @@ Partial Public Class Switch
 
         REM extract hostname from parameter
         newhostname = command.Substring(9)
-        bla = newhostname
+        cmdArg = newhostname
         REM check hostname validity
-        If System.Text.RegularExpressions.Regex.IsMatch(bla, "\w") Then
-            hostname = bla
+        If System.Text.RegularExpressions.Regex.IsMatch(cmdArg, "\w") Then
+            hostname = cmdArg
         Else
             TermOutput(vbCrLf & "Enter a valid hostname", termID, False)
         End If

@@ -116,9 +116,9 @@ Partial Public Class Switch
 	Private intFA As Integer = -1
 	Private intVSI As Integer = -1
 	Private intVLAN As Integer = -1
-    Private bla As String
-    Private bla2 As String
-    Private bla3 As String
+    Private cmdArg As String
+    Private cmdArg2 As String
+    Private cmdArg3 As String
 
     Public Function newMAC(ByVal port As Integer) As String
         port += 1
