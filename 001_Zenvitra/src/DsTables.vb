@@ -613,7 +613,7 @@ Partial Public Class dsTables
         End Property
     End Class
 
-    ' Column order of FramePacket.AddSubsetEntry; Switch.8 selects on vlanID and revnr.
+    ' Column order of FramePacket.AddSubsetEntry; Switch.ReceiveVTPads selects on vlanID and revnr.
     Partial Public Class dtVTPSubsetDataTable
         Inherits Global.System.Data.TypedTableBase(Of dtVTPSubsetRow)
 
