@@ -30,6 +30,8 @@ Partial Public Class Form1
                         'Then we pass that file to be loaded into the project
                         Dim ms As New MemoryStream(xcontent)
                         xmlMapDoc.Load(ms)
+                    Else
+                        Return False
                     End If
                 Else
                     Return True
@@ -489,12 +491,11 @@ Partial Public Class Form1
         ' deleted.
         Dim xmlDocFilename As String = Path.GetDirectoryName(filename) & "\" & Path.GetFileNameWithoutExtension(filename) & ".xml"
 
-        xmlMapDoc.Save(xmlDocFilename)
-
         ' The archive name is rebuilt from the XML name, so any extension typed by the user
         ' becomes .vnm. "Office.map" ends up as "Office.vnm".
         filename = Path.GetDirectoryName(xmlDocFilename) & "\" & Path.GetFileNameWithoutExtension(xmlDocFilename) & ".vnm"
         Try
+            xmlMapDoc.Save(xmlDocFilename)
             ' The entry is added under the XML file's own name, which is the name LoadMap asks
             ' for.
             If SharpZipLibGPLShim.SharpZipLib.CreateZIPArchiveFile(filename, Path.GetDirectoryName(filename), Path.GetFileName(xmlDocFilename), "<zip-password>", False, True) Then
@@ -536,16 +537,14 @@ Partial Public Class Form1
         If saveas = False And My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "\" & SaveFileDialog1.FileName & ".vnm") Then
 
             If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                SaveMapFile(SaveFileDialog1.FileName)
-                ChangeSaveState(True)
+                If SaveMapFile(SaveFileDialog1.FileName) Then ChangeSaveState(True) Else MsgBox("Failed saving map file.", MsgBoxStyle.Critical, "Zenvitra")
             Else
 
             End If
         Else
 
             If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                SaveMapFile(SaveFileDialog1.FileName)
-                ChangeSaveState(True)
+                If SaveMapFile(SaveFileDialog1.FileName) Then ChangeSaveState(True) Else MsgBox("Failed saving map file.", MsgBoxStyle.Critical, "Zenvitra")
             Else
 
             End If

@@ -97,6 +97,8 @@ Public Class GDIatansincosTest
     End Sub
 
     Private Sub GDIatansincosTest_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Each step of the hit test and of the marker is 8 pixels, as on the map.
+        speed = 8
         ' The marker is drawn once with the pen current at load, so later highlight pens leave it
         ' unchanged.
         imgBall = New Bitmap(11, 11)

@@ -623,12 +623,18 @@ Public Class IPaddy
     End Function
     
     
+    ''' <summary>
+    ''' The highest address of the list, compared octet by octet, or "-1" for an empty list. The
+    ''' caller's list is left as it is.
+    ''' </summary>
     Public Shared Function getHighestIP(ByVal IPList As List(Of String)) As String
         Dim output As String = "-1"
-        output = IPList(0).Replace(".", "")
+        IPList = New List(Of String)(IPList)
+        If IPList.Count = 0 Then Return output
+        output = IPList(0)
         IPList.RemoveAt(0)
         While IPList.Count > 0
-            If Convert.ToInt32(output) > Convert.ToInt32(IPList(0).Replace(".", "")) Then
+            If New Version(output) < New Version(IPList(0)) Then
                 output = IPList(0)
             End If
             IPList.RemoveAt(0)

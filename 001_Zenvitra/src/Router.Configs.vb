@@ -69,6 +69,10 @@ Partial Public Class Router
             StartupConfig.port(X).name = Me.port(X).name
 
         Next
+        For Y As Int32 = 0 To 3
+            StartupConfig.serport(Y).shutdown = Me.serport(Y).shutdown
+            If Me.serport(Y).description <> CStr(Nothing) Then StartupConfig.serport(Y).description = Me.serport(Y).description
+        Next
 
         If CDbl(termID) > -1 Then TermOutput("[OK]" & vbCrLf, CInt(termID), False)
 
@@ -118,6 +122,10 @@ Partial Public Class Router
             port(X).type = StartupConfig.port(X).type
             port(X).shutdown = StartupConfig.port(X).shutdown
 
+        Next
+        For Y As Int32 = 0 To 3
+            If StartupConfig.serport(Y).description <> CStr(Nothing) Then serport(Y).description = StartupConfig.serport(Y).description
+            serport(Y).shutdown = StartupConfig.serport(Y).shutdown
         Next
 
     End Sub
@@ -206,29 +214,29 @@ Partial Public Class Router
         If StartupConfig.defaultgateway <> CStr(Nothing) Then str = str & "ip default-gateway " & StartupConfig.defaultgateway & vbCrLf & "!" & vbCrLf
 
         str = str & "line con 0" & vbCrLf
-        ' Console login and password come from the running fields here, not from StartupConfig.
+        ' Console and vty login and password come from StartupConfig, as saved.
         If termID <> "Clipboard" Then
 
-            If conlogin <> CStr(Nothing) Then str = str & " " & conlogin & vbCrLf
-            If consolepassword <> CStr(Nothing) Then
+            If StartupConfig.conlogin <> CStr(Nothing) Then str = str & " " & StartupConfig.conlogin & vbCrLf
+            If StartupConfig.consolepassword <> CStr(Nothing) Then
                 ' Passwords appear in plain text only when the encryption line is exactly "no
                 ' service password-encryption". Any other value prints them hashed.
-                If servPWencrypt = "no service password-encryption" Then
-                    str = str & " password " & consolepassword & vbCrLf
+                If StartupConfig.servPWencrypt = "no service password-encryption" Then
+                    str = str & " password " & StartupConfig.consolepassword & vbCrLf
                 Else
-                    str = str & " password " & Form1.getMd5Hash(consolepassword, 1) & vbCrLf
+                    str = str & " password " & Form1.getMd5Hash(StartupConfig.consolepassword, 1) & vbCrLf
                 End If
             End If
         End If
         str = str & " transport input none"
         str = str & vbCrLf & "line vty 0 4" & vbCrLf
         If termID <> "Clipboard" Then
-            If vtylogin <> CStr(Nothing) Then str = str & " " & vtylogin & vbCrLf
-            If vtypassword <> CStr(Nothing) Then
-                If servPWencrypt = "no service password-encryption" Then
-                    str = str & " password " & vtypassword & vbCrLf
+            If StartupConfig.vtylogin <> CStr(Nothing) Then str = str & " " & StartupConfig.vtylogin & vbCrLf
+            If StartupConfig.vtypassword <> CStr(Nothing) Then
+                If StartupConfig.servPWencrypt = "no service password-encryption" Then
+                    str = str & " password " & StartupConfig.vtypassword & vbCrLf
                 Else
-                    str = str & " password " & Form1.getMd5Hash(vtypassword, 1) & vbCrLf
+                    str = str & " password " & Form1.getMd5Hash(StartupConfig.vtypassword, 1) & vbCrLf
                 End If
             End If
         End If

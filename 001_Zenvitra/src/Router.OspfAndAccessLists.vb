@@ -95,8 +95,7 @@ Partial Public Class Router
     End Sub
 
     Public Sub ElectOSPFrouterID()    REM Router ID selection according to Cisco procedure
-        If OSPFrouterIDconfigured Then REM Configured RouterID
-            OSPFrouterID = CStr(OSPFrouterIDconfigured)
+        If OSPFrouterIDconfigured Then REM Configured RouterID, which the router-id command stored in OSPFrouterID
             Exit Sub
         End If
         Dim IPadd As New List(Of String)
@@ -305,14 +304,11 @@ REM Otherwise use the given one.
         For Each thisACL As ipACLS In ipAccessListsS
             If thisACL.Number = ACLnr Then
                 aclfound = True
+                REM the entry with the given sequenceNR goes, or without one, each entry that AddACLEntry would have made of these values
+                thisACL.ACLs.RemoveAll(Function(access) If(sequenceNR > -1, access.SequenceNR = sequenceNR, access.Priv = priv And access.Address = address And access.Wildcard = If(host, "0.0.0.0", wildcard)))
                 Exit For
             End If
         Next
-        If Not aclfound Then REM create ACL
-            Dim newACL As New ipACLS
-            newACL.Number = ACLnr
-            ipAccessListsS.Add(newACL)
-        End If
 
     End Sub
 

@@ -410,7 +410,8 @@ Partial Public Class Router
         Dim prefix As String = ""
         For Each entry As dsTables.dtRIProuteRow In fp.RIProutes
             routeChanged = False
-            ' Entries with metric 16 are skipped without touching the table.
+            ' An entry with metric 16 is unreachable: it deletes the route learned from its
+            ' sender (the Else branch below) and adds nothing.
             If entry.Metric <> 16 Then
                 metric = entry.Metric + 1
                 ' This reuses the class field route as the loop variable, so afterwards it holds
@@ -452,6 +453,10 @@ Partial Public Class Router
                     ' routes and split horizon name it, and the sender's IP as next hop.
                     AddRoute("R", entry.Network, prefix, metric, fp._DestinationInterface.Replace("Fa0", "FastEthernet0"), fp._SourceIP)
                 End If
+            Else
+                For Each route In _dtRoute
+                    If entry.Network = route.Network And route.Type = "R" And route.Nexthop = fp._SourceIP Then route.Delete()
+                Next : _dtRoute.AcceptChanges()
             End If
         Next
     End Sub

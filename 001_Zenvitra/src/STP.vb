@@ -840,11 +840,12 @@ skip:
         Me.bridgeAddress
         configBPDU.portID = PORT
         configBPDU.portPriority = stpPorts(PORT).Priority
-        ' A non-root bridge passes on the age recorded on its root port.
+        ' A non-root bridge passes on the age of the root's information on its root port: the
+        ' 20-second max age less what is left of its countdown.
         If iAmRoot Then
             configBPDU.MessageAge = 0
         Else
-            configBPDU.MessageAge = stpPorts(rootPort).MessageAge
+            configBPDU.MessageAge = 20 - stpPorts(rootPort).MessageAge
         End If
 
         configBPDU.TCA = stpPorts(PORT).TCA
@@ -876,7 +877,8 @@ skip:
 
     End Sub
     ''' <summary>
-    ''' The recorded MessageAge becomes the port's countdown in the tick handler.
+    ''' The port's countdown in the tick handler starts at the 20-second max age less the received
+    ''' MessageAge, so information that is not repeated ages out.
     ''' </summary>
     Sub RecordConfigInfo(ByVal inConfigBPDU As BPDU, _
         ByVal PORT As Integer)
@@ -885,7 +887,7 @@ skip:
         stpPorts(PORT).DesignatedCost = inConfigBPDU.costToRoot
         stpPorts(PORT).DesignatedBridge = inConfigBPDU.bridgeID
         stpPorts(PORT).DesignatedPort = inConfigBPDU.portID
-        stpPorts(PORT).MessageAge = inConfigBPDU.MessageAge
+        stpPorts(PORT).MessageAge = 20 - inConfigBPDU.MessageAge
 
 
     End Sub
@@ -1033,15 +1035,17 @@ skip:
     End Sub
     Sub ChangeBridgePriority(ByVal priority As Integer)
         Dim count As Integer
-        bridgeIDPriority = priority
+        ' The ports this bridge is designated for are found under the old priority, then take the
+        ' new one.
         For count = 0 To 11
             If Not stpPorts(count).InstanceMember Then
                 Continue For
             End If
             If Me.designated_port(count) Then
-                stpPorts(count).DesignatedBridge = CStr(bridgeIDPriority) & "." & bridgeAddress
+                stpPorts(count).DesignatedBridge = CStr(priority) & "." & bridgeAddress
             End If
         Next
+        bridgeIDPriority = priority
         ConfigUpdate()
         PortStateSelection()
         ' If this bridge is root after the change, it announces the change and stops any TCN

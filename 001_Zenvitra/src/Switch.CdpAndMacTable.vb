@@ -322,18 +322,24 @@ Partial Public Class Switch
             strMAC &= vbCrLf & "Total Mac Addresses for this criterion: " & n & vbCrLf
 
         ElseIf keyw.StartsWith("interface") Then
+            ' "interface FastEthernet 0/3" selects the entries learned on Fa0/3.
+            Dim prt As String = keyw.Substring(9).Replace("FastEthernet", "Fa").Replace(" ", "")
+            Dim n As Integer = 0
             strMAC = vbCrLf & "Vlan    Mac Address       Type       Ports" & vbCrLf
             strMAC &= "----    -----------       ----       -----" & vbCrLf
             If _dtMAC.Count > 0 Then
                 Dim r As DataRow
                 For Each r In _dtMAC
-                    strMAC &= r("VLAN").ToString.PadRight(8, " ")
-                    strMAC &= r("MACaddress").ToString.PadRight(18, " ")
-                    strMAC &= "Dynamic    "
-                    strMAC &= r("Ports").ToString & vbCrLf
+                    If r("Ports").ToString = prt Then
+                        strMAC &= r("VLAN").ToString.PadRight(8, " ")
+                        strMAC &= r("MACaddress").ToString.PadRight(18, " ")
+                        strMAC &= "Dynamic    "
+                        strMAC &= r("Ports").ToString & vbCrLf
+                        n += 1
+                    End If
                 Next
             End If
-            strMAC &= vbCrLf & "Total Mac Addresses for this criterion: " & _dtMAC.Count & vbCrLf
+            strMAC &= vbCrLf & "Total Mac Addresses for this criterion: " & n & vbCrLf
         ElseIf keyw.StartsWith("vlan") Then
             Dim vl As String = keyw.Substring(4).Trim()
             Dim n As Integer = 0

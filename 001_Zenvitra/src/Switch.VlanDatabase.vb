@@ -147,15 +147,15 @@ Partial Public Class Switch
         'console
         config = config & "line con 0" & vbCrLf
         If Not termID = "Clipboard" Then
-            If Not conlogin = Nothing Then
-                config = config & " " & conlogin & vbCrLf
+            If Not StartupConfig.conlogin = Nothing Then
+                config = config & " " & StartupConfig.conlogin & vbCrLf
             End If
-            If Not consolepassword = Nothing Then
+            If Not StartupConfig.consolepassword = Nothing Then
                 'Md5 Support
-                If servPWencrypt = "no service password-encryption" Then
-                    config = config & " password " & consolepassword & vbCrLf
+                If StartupConfig.servPWencrypt = "no service password-encryption" Then
+                    config = config & " password " & StartupConfig.consolepassword & vbCrLf
                 Else
-                    config = config & " password " & Zenvitra.Form1.GetMd5Hash(consolepassword, 1) & vbCrLf
+                    config = config & " password " & Zenvitra.Form1.GetMd5Hash(StartupConfig.consolepassword, 1) & vbCrLf
                 End If
             End If
         End If
@@ -164,15 +164,15 @@ Partial Public Class Switch
         'telnet
         config = config & "line vty 0 15" & vbCrLf
         If Not termID = "Clipboard" Then
-            If Not vtylogin = Nothing Then
-                config = config & " " & vtylogin & vbCrLf
+            If Not StartupConfig.vtylogin = Nothing Then
+                config = config & " " & StartupConfig.vtylogin & vbCrLf
             End If
-            If Not vtypassword = Nothing Then
+            If Not StartupConfig.vtypassword = Nothing Then
                 'Md5 Support
-                If servPWencrypt = "no service password-encryption" Then
-                    config = config & " password " & vtypassword & vbCrLf
+                If StartupConfig.servPWencrypt = "no service password-encryption" Then
+                    config = config & " password " & StartupConfig.vtypassword & vbCrLf
                 Else
-                    config = config & " password " & Zenvitra.Form1.GetMd5Hash(vtypassword, 1) & vbCrLf
+                    config = config & " password " & Zenvitra.Form1.GetMd5Hash(StartupConfig.vtypassword, 1) & vbCrLf
                 End If
             End If
         End If
@@ -407,6 +407,8 @@ Partial Public Class Switch
             'Keeps existing entries
             Try
                 TermOutput(vbCrLf & "Apply not allowed when device is in CLIENT state.", termID, False)
+                ' Only the changes that VTP brought in are taken; the user's own edits are dropped.
+                If source = "VTP" Then _dtVLANS.AcceptChanges() Else _dtVLANS.RejectChanges()
                 ' Slots with ID 1006 or above are reserved and survive; every other slot is reset
                 ' to a free slot before the refill.
                 For i = 0 To 63
@@ -430,9 +432,7 @@ Partial Public Class Switch
                     Next
 
                 Next
-                ' In Client mode the table changes are not accepted, so they stay pending for
-                ' abort or reset.
-                Return True
+                Return source = "VTP"
             Catch ex As Exception
                 Return False
             End Try

@@ -102,6 +102,31 @@ Public Class DevicesTests
         Assert.Equal("127.0.0.2", f.pc(0).ip)
         Assert.Equal("255.0.0.0", f.pc(0).ipmask)
         Assert.True(f.pc(0).connected)
+
+        ' A map renamed after saving has no entry of its new name, and loading it fails.
+        Dim renamed As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N") & ".vnm")
+        Assert.True(CallPrivate("SaveMapFile", file))
+        IO.File.Move(file, renamed)
+        Assert.False(CallPrivate("LoadMap", renamed))
+        IO.File.Delete(renamed)
+
+        ' A save that fails says so and leaves the map unsaved.
+        f.ChangeSaveState(False)
+        Assert.Equal({"Save Network Map", "Zenvitra"}, Answering("OK", "/proc/zv.vnm", Sub() CallPrivate("SaveMap", False)))
+        Assert.False(f.mapSaved)
+
+        ' Files of one name in two subfolders are two entries.
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zv" & Guid.NewGuid.ToString("N"))
+        For Each folder In {"a", "b"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(dir, folder))
+            IO.File.WriteAllText(IO.Path.Combine(dir, folder, "x.txt"), folder)
+        Next
+        Dim data() As Byte = Nothing
+        Assert.True(SharpZipLibGPLShim.SharpZipLib.CreateZIPArchiveFile(dir & ".zip", dir, "*.txt", "pw", True, True))
+        Assert.True(SharpZipLibGPLShim.SharpZipLib.ReadZIPArchiveFile(dir & ".zip", "b/x.txt", "pw", data))
+        Assert.Equal("b", Text.Encoding.ASCII.GetString(data))
+        IO.Directory.Delete(dir, True)
+        IO.File.Delete(dir & ".zip")
     End Sub
 
     <Fact>

@@ -62,9 +62,14 @@ Public Class RouterConsoleTests
         Dim f = EmptyMap()
         Dim t = StartConsole(f, 0)
         Try
-            For Each l In {"en", "conf t", "hostname R1", "int fa0/2", "description to core", "no shut", "end", "copy run start", "conf t", "hostname R2", "end"}
+            For Each l In {"en", "conf t", "hostname R1", "int fa0/2", "description to core", "no shut", "int s1/0", "description wan", "no shut", "exit",
+                           "no service password-encryption", "line vty 0 4", "password abc", "login", "end", "copy run start", "conf t", "hostname R2", "line vty 0 4", "password xyz", "end"}
                 Type(t, l)
             Next
+            ' The startup config lists the serial port and the vty lines as saved.
+            Dim start As String = Type(t, "sh start")
+            Assert.Contains("Serial1/0" & vbCrLf & " description wan" & vbCrLf & " no shutdown" & vbCrLf, start)
+            Assert.Contains("line vty 0 4" & vbCrLf & " login" & vbCrLf & " password abc" & vbCrLf, start)
             Assert.StartsWith("reload" & vbCrLf, Type(t, "reload"))
             WaitFor(Function() Not t.busy, 40, 20)
             Assert.False(t.busy)
@@ -75,6 +80,7 @@ Public Class RouterConsoleTests
             Dim run As String = Type(t, "sh run")
             Assert.Contains("hostname R1" & vbCrLf, run)
             Assert.Contains("FastEthernet0/2" & vbCrLf & " description to core" & vbCrLf & " no ip address" & vbCrLf & "!", run)
+            Assert.Contains("Serial1/0" & vbCrLf & " description wan" & vbCrLf, run)
         Finally
             t.Close()
         End Try
@@ -172,6 +178,15 @@ Public Class RouterConsoleTests
             routes = Type(t, "show ip route")
             Assert.Contains("C    3.3.3.0/24 is directly connected, Loopback0", routes)
             Assert.DoesNotContain("10.0.35.0", routes)
+
+            ' OSPF takes the highest loopback address as router ID, or the one configured.
+            Configure(t, "interface Loopback2", "ip address 1.1.1.1 255.255.255.0", "interface Loopback3", "ip address 192.168.100.100 255.255.255.0")
+            Dim r = f.router(f.devinmap(0).VnetdevID)
+            r.ElectOSPFrouterID()
+            Assert.Equal("192.168.100.100", r.OSPFrouterID)
+            Configure(t, "router ospf 1", "router-id 9.9.9.9")
+            r.ElectOSPFrouterID()
+            Assert.Equal("9.9.9.9", r.OSPFrouterID)
         Finally
             t.Close()
         End Try
@@ -188,6 +203,11 @@ Public Class RouterConsoleTests
             Assert.Contains(vbCrLf & "S    192.168.5.0/24 [1/0] via 10.0.0.2", Type(t, "sh ip route"))
             Assert.Contains(vbCrLf & "S    192.168.5.0/24 [1/0] via 10.0.0.2", Type(t, "sh ip route static"))
             Assert.Equal("sh access-lists" & vbCrLf & "Standard IP access list 5" & vbCrLf & "    10 permit 10.1.1.1" & vbCrLf & "    20 deny 10.2.0.0, 0.0.255.255" & vbCrLf & vbCrLf & "Router#", Type(t, "sh access-lists"))
+            ' Deleting an entry removes it alone and makes no list of a missing number.
+            Dim r = f.router(f.devinmap(0).VnetdevID)
+            r.DelACLEntry(True, 5, Zenvitra.Router.ipACLdenypermit.permit, "10.1.1.1", "0.0.0.0", True)
+            r.DelACLEntry(True, 8, Zenvitra.Router.ipACLdenypermit.permit, "10.1.1.1", "0.0.0.0", True)
+            Assert.Equal("sh access-lists" & vbCrLf & "Standard IP access list 5" & vbCrLf & "    20 deny 10.2.0.0, 0.0.255.255" & vbCrLf & vbCrLf & "Router#", Type(t, "sh access-lists"))
         Finally
             t.Close()
         End Try

@@ -116,6 +116,9 @@ Public Class SimulationTests
             Assert.Contains(a.mac, mac)
             Assert.DoesNotContain(b.mac, mac)
             Assert.DoesNotContain(a.mac, Type(t, "show mac-address-table vlan 1"))
+            mac = Type(t, "show mac-address-table interface fa0/2")
+            Assert.Contains(b.mac, mac)
+            Assert.DoesNotContain(a.mac, mac)
         Finally
             t.Close()
         End Try
@@ -166,6 +169,9 @@ Public Class SimulationTests
             Assert.Contains("This bridge is the root", newRoot)
             Assert.DoesNotContain(" BLK ", newRoot)
             Assert.Contains("Fa0/2            Desg ", newRoot)
+            ' Raised above the default, it hands the root back once what it sent last has aged out.
+            Configure(If(root Is s1, s2, s1), "spanning-tree vlan 1 priority 61440")
+            Assert.True(WaitFor(Function() Type(root, "show spanning-tree").Contains("This bridge is the root"), 40))
         Finally
             s1.Close()
             s2.Close()

@@ -107,6 +107,9 @@ Public Class SwitchConsoleTests
             Assert.DoesNotContain("no cdp run", start)
             Assert.Contains(vbCrLf & "cdp timer 30" & vbCrLf, start)
             Assert.DoesNotContain("cdp holdtime", start)
+            ' A vty password set after the save is not in the startup config.
+            Configure(t, "line vty 0 15", "password abc")
+            Assert.DoesNotContain(" password ", Type(t, "show startup-config"))
         Finally
             t.Close()
         End Try
@@ -123,6 +126,12 @@ Public Class SwitchConsoleTests
             Assert.Contains("VTP VLAN configuration not allowed when device is in CLIENT mode.", Type(t, "vlan 30"))
             Type(t, "end")
             Assert.Contains("VTP Operating Mode              : Client", Type(t, "show vtp status"))
+            ' The vlan database's apply is refused too, and the VLAN stays out.
+            Type(t, "vlan database")
+            Type(t, "vlan 40 name Lab")
+            Assert.Contains("Apply not allowed when device is in CLIENT state.", Type(t, "apply"))
+            Type(t, "exit")
+            Assert.DoesNotContain("Lab", Type(t, "show vlan"))
         Finally
             t.Close()
         End Try

@@ -96,4 +96,31 @@ Friend Module TestDriver
         Return cond()
     End Function
 
+    ' Runs action while a timer answers each modal form: a message box by its answer button,
+    ' Mono's save dialog by typing file as the file name and pressing Save. Returns the captions.
+    Friend Function Answering(ByVal answer As String, ByVal file As String, ByVal action As Action) As List(Of String)
+        Dim captions As New List(Of String)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each frm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList
+                                   If frm.GetType.Name = "MessageBoxForm" And frm.Visible Then
+                                       captions.Add(frm.Text)
+                                       Dim b = frm.Controls.OfType(Of System.Windows.Forms.Button).FirstOrDefault(Function(x) x.Text.Replace("&", "") = answer)
+                                       If b Is Nothing Then frm.Close() Else b.PerformClick()
+                                   ElseIf frm.GetType.Name = "DialogForm" And frm.Visible Then
+                                       captions.Add(frm.Text)
+                                       frm.Controls.OfType(Of System.Windows.Forms.ComboBox).Where(Function(c) c.GetType Is GetType(System.Windows.Forms.ComboBox))(1).Text = file
+                                       frm.Controls.OfType(Of System.Windows.Forms.Button).First(Function(x) x.Text = "Save").PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+        Return captions
+    End Function
+
 End Module

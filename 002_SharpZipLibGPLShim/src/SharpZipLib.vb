@@ -28,8 +28,9 @@ Public Class SharpZipLib
                     Dim fileData(CInt(zipFileData.Length - 1)) As Byte
                     ' Stores file data into buffer:
                     zipFileData.Read(fileData, 0, fileData.Length)
-                    ' Entries keep only the file name, not the subfolder path.
-                    Dim zipEntry As ICSharpCode.SharpZipLib.Zip.ZipEntry = New ICSharpCode.SharpZipLib.Zip.ZipEntry(IO.Path.GetFileName(f))
+                    ' Entries are named by their path below directoryToArchive, so a file in the
+                    ' folder itself keeps only its name and one in a subfolder "sub/name".
+                    Dim zipEntry As ICSharpCode.SharpZipLib.Zip.ZipEntry = New ICSharpCode.SharpZipLib.Zip.ZipEntry(ICSharpCode.SharpZipLib.Zip.ZipEntry.CleanName(f.Substring(directoryToArchive.Length).TrimStart("\"c, "/"c)))
                     zipEntry.DateTime = Date.Now
                     zipEntry.Size = zipFileData.Length
                     zipFileData.Close()
